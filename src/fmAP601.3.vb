@@ -1,0 +1,519 @@
+Imports ADODB
+Imports System.Math
+Partial Public Class fmAP601
+    Inherits System.Windows.Forms.Form
+
+
+    Private Sub UpdateS2SubOrderNo()
+
+        On Error GoTo err_Renamed
+        Dim rsA As FitsRS
+        Dim vOrderNo As String
+        Dim rnoQueryStr As String
+        Dim vOrderNoSql As String
+
+        rnoQueryStr = "update po_i set itemname = " & QuotStr(msChgItemName, False) & " , itemcode = " & " " & QuotStr(msChgItemCode, False)
+        rnoQueryStr = rnoQueryStr & " where orderno in "
+        ' Orders are picked by po_h.invCustName equal to msUpdOrderNo. Only items still named
+        ' msOItemName in those orders get the new name and code.
+        rnoQueryStr = rnoQueryStr & " ( select distinct orderno from po_h where invCustName = " & QuotStr(msUpdOrderNo, False) & "  ) "
+        rnoQueryStr = rnoQueryStr & "  and itemname = " & QuotStr(msOItemName, False)
+        WriteLog(rnoQueryStr)
+        goFC.Execute(rnoQueryStr, 0)
+        ' The same order set is read again after the update, so a file is regenerated for every
+        ' order under that invCustName, including orders where no item matched.
+        vOrderNoSql = "select distinct orderno from po_h where invCustName = " & QuotStr(msUpdOrderNo, False)
+        rsA = goFC.Execute(vOrderNoSql, 0)
+
+        While rsA.EOF = False
+            vOrderNo = rsA("OrderNo") & ""
+            GenPOFile(textSendDir.Text, vOrderNo)
+            rsA.MoveNext()
+        End While
+
+
+        If chkAutoSendPO.Checked = True Then
+            ' The file list is refreshed first, so it holds the files just written before sending
+            ' starts.
+            ListDirPOfiles(textSendDir.Text, fgFile)
+            SendOrderProc()
+        End If
+        ' The rename state is cleared, so a later call cannot reapply the previous rename.
+        mbUpdateS2 = False
+        msUpdOrderNo = ""
+        msOItemName = ""
+        msChgItemName = ""
+        msChgItemCode = ""
+        On Error Resume Next
+        Exit Sub
+err_Renamed:
+        ' Resume Next continues at the statement after the one that failed, so the steps that
+        ' follow still run.
+        ErrorProc("fmAP601_UpdateS2SubOrderNo")
+        Resume Next
+    End Sub
+
+    Private Sub InitGrid()
+
+        On Error GoTo err_Renamed
+
+        Dim vtemp1 As String = ""
+        Dim vtemp2 As String = ""
+        Dim vSQL As String
+        Dim rowindex As Integer
+        With fgFile
+            .Cols = 2
+
+            .ColWidth(0) = 300
+            .ColWidth(1) = 100
+
+            .ColAlignment(0) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter
+            .ColAlignment(0) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
+            .SelectionMode = C1.Win.C1FlexGrid.Classic.SelModeSettings.flexSelectionListBox
+            .Rows = 1
+            .Editable = C1.Win.C1FlexGrid.Classic.EditableSettings.flexEDNone
+
+        End With
+
+        GridFunc.FGSetHeader(fgFile, _T("訂單檔名|作業狀態", ""))
+
+        ' DataDisp and ExecQuery read fgList by column index in this SELECT order, for example 28
+        ' = Status, 15 = AreaCode and 16 = UBNo. Inserting or reordering a column shifts every one
+        ' of those reads.
+        mvQuerySQL = "Select RNo , SourceID , OrderType ,  OrderNo , OrderDate ,"
+        mvQuerySQL = mvQuerySQL & " ShipDate , ShipTime  ,"
+        mvQuerySQL = mvQuerySQL & " CustName , VIPNo , Addr ,"
+        mvQuerySQL = mvQuerySQL & " TEL1 , TEL2 , INVCustName , INVType , PayType  , "
+        mvQuerySQL = mvQuerySQL & " AreaCode , UBNo ,  ShipCustName , ShipAddr , ShipTerm , "
+        mvQuerySQL = mvQuerySQL & " ShipTEL1 ,ShipTEL2 , Discount ,"
+        mvQuerySQL = mvQuerySQL & " MiscAmt , PayedAmt , Amt  , INVMark , ClearMark , Status ,"
+        mvQuerySQL = mvQuerySQL & " Remark , POSID , UserID , UpdUserID ,"
+        mvQuerySQL = mvQuerySQL & "StoreID , FileDate , UpdDate  From PO_H"
+
+        vtemp1 = "記錄序號|來源別|類型|訂單編號|訂貨日期|交貨日期|"
+        vtemp1 = vtemp1 & "交貨時間|客戶名稱|會員編號|地址|聯絡電話1|聯絡電話2|"
+        vtemp1 = vtemp1 & "發票抬頭|發票類型|區別|客戶統編|付款別|收貨人名稱|"
+        vtemp1 = vtemp1 & "收貨地址|交貨方式|收貨人電話1|收貨人電話2|折扣|其它金額|"
+        vtemp1 = vtemp1 & "訂金|總金額|發票號碼|已付清|狀態|備註|電腦名稱|"
+        vtemp1 = vtemp1 & "建檔人員|資料更新人員|店代號|建檔日期|更新日期"
+        vtemp1 = _T(vtemp1, "")
+        GridFunc.FGSetHeader(fgList, vtemp1)
+
+
+        With fgList
+            .ColHidden(0) = True
+            .ColHidden(1) = True
+
+            .ColHidden(15) = True
+            .ColHidden(16) = True
+            .ColHidden(12) = True
+            .ColHidden(13) = True
+
+            .ColHidden(26) = True
+
+            .ColHidden(FGLIST_POSID) = True
+            .ColHidden(FGLIST_UserID) = True
+            .ColHidden(FGLIST_StoreID) = True
+
+
+            ' The first six columns stay in place on horizontal scroll. Two of them, RNo and
+            ' SourceID, are hidden.
+            .FrozenCols = 6
+            .Rows = 1
+            .AutoSize(0, fgList.Cols - 1)
+        End With
+
+
+        With fgItem
+            .Cols = FGLIST_Remark
+            vSQL = ""
+
+            vSQL = "記錄序號|來源別|訂單類型|訂單號碼|訂貨日期|區域別|"
+            vSQL = vSQL & "送貨日期|送貨時間|付款方式|排序號|類別代號|"
+            vSQL = vSQL & "類別名稱|產品名稱|單價|價別||數量|"
+            vSQL = vSQL & "金額|部門|產品別|產品代碼|刪除記號|備註說明|"
+            vSQL = vSQL & "POS識別碼|建檔人員代號|更新人員代號|店代號|"
+            vSQL = vSQL & "建檔日期|更新日期"
+            vtemp2 = _T(vSQL, "")
+            GridFunc.FGSetHeader(fgItem, vtemp2)
+
+            .ColHidden(0) = True
+            .ColHidden(1) = True
+            .ColHidden(2) = True
+            .ColHidden(3) = True
+            .ColHidden(4) = True
+            .ColHidden(5) = True
+            .ColHidden(14) = True
+            .ColHidden(6) = True
+            .ColHidden(7) = True
+            .ColHidden(21) = True
+            .ColHidden(23) = True
+            .ColHidden(24) = True
+            .ColHidden(25) = True
+            .ColHidden(27) = True
+            .ColHidden(28) = True
+            .ColHidden(26) = True
+            .ColHidden(10) = True
+
+            .ColHidden(8) = True
+
+
+            ' Every column is left-aligned first. Price, Qty and Amt (13, 16, 17 in the PO_I
+            ' select) are then switched to right alignment.
+            For rowindex = 0 To .Cols - 1
+                .ColAlignment(rowindex) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter
+                .FixedAlignment(rowindex) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
+            Next
+
+            .ColAlignment(13) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(16) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(17) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightCenter
+
+            If gvCustApp = "STL" Then
+                ' Columns 0 to 12, up to ItemName, stay fixed. STL differs only in having sorting
+                ' turned off.
+                .FixedCols = 13
+                .AllowSorting = C1.Win.C1FlexGrid.AllowSortingEnum.None
+
+            Else
+                .FixedCols = 13
+            End If
+            .Rows = 1
+        End With
+
+        On Error Resume Next
+        Exit Sub
+err_Renamed:
+        ErrorProc("InitGrid")
+        Resume Next
+    End Sub
+
+    Private Function ExecQuery()
+        On Error GoTo err_Renamed
+
+        Dim vOrderNo As String
+        Dim rowindex
+        Dim vStatus As String
+
+        lblMsg.Text = ""
+
+        ExecQuery = False
+
+        'Set Query Condition
+        Dim vWhere As String = ""
+        Dim vWhichCase As Integer = 0
+
+        ' SetQuery fills vWhere and returns False when no query is to run. vWhere is appended
+        ' straight after "From PO_H", so it has to carry its own Where keyword.
+        Dim vResult As Object = fmQuery.SetQuery("PO_H", vWhere, vWhichCase)
+
+        If vResult = False Then
+            Exit Function
+        End If
+
+
+        vSQL = mvQuerySQL
+
+        vSQL = vSQL & vWhere
+        ' Latest ship date comes first, then ship time and order number within a day.
+        vSQL = vSQL & " Order By ShipDate Desc , ShipTime , orderNo  "
+
+        GridFunc.FGLoad(fgList, vSQL)
+
+        fgList.AutoSize(0, fgList.Cols - 1)
+
+
+        ' Row 0 is the header, so Rows <= 1 means nothing was found. The function then returns
+        ' False with no row selected.
+        If fgList.Rows <= 1 Then
+            Exit Function
+        End If
+        For rowindex = 1 To fgList.Rows - 1
+
+            vStatus = CStr(fgList(rowindex, 28))
+
+            ' Column 2 is OrderType in mvQuerySQL, so despite its name vOrderNo holds the order
+            ' type, and rows of type MD get their own colour.
+            vOrderNo = fgList(rowindex, 2)
+            If vStatus = "已取貨" Or vStatus = "已出貨" Then
+                fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HC0FFC0", System.Drawing.Color.White)
+            Else
+                If vStatus = "已出貨*" Then
+                    fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HC0C0FF", System.Drawing.Color.White)
+                Else
+                    If vStatus = "已作廢" Then
+                        fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HFFFFC0", System.Drawing.Color.White)
+                        ' For STL the voided colour set just above is replaced.
+                        If gvCustApp = "STL" Then
+                            fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HC0C0C0", System.Drawing.Color.White)
+                        End If
+                    Else
+                        If vOrderNo = "MD" Then
+                            fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&H80FF", System.Drawing.Color.White)
+                        Else
+                            fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HFFFFFF", System.Drawing.Color.White)
+                        End If
+                    End If
+                End If
+            End If
+        Next rowindex
+
+        If fgList.Rows > 1 Then
+            fgList.Row = 1
+            SetBrowseMode()
+            DataDisp()
+
+        End If
+
+        ' True is reached only when at least one order was loaded and displayed.
+        ExecQuery = True
+        ExecQuery = True
+        Exit Function
+err_Renamed:
+        ErrorProc("ExecQuery")
+
+        Resume Next
+    End Function
+
+    Public Sub DataDisp(Optional ByVal pvRow As Integer = 0)
+        On Error GoTo err_Renamed
+
+        Dim rsA As FitsRS
+        Dim vAddr As String
+        Dim vInStr As String
+        Dim vRow
+
+        lblMsg.Text = ""
+
+        Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+
+        If fgList.Rows > 1 Then
+
+            ' With pvRow = 0 the current grid row is shown.
+            If pvRow = 0 Then
+                vRow = fgList.Row
+            Else
+                vRow = pvRow
+            End If
+
+            txtRNo.Text = fgList(vRow, 0)
+            txtSourceID.Text = fgList(vRow, 1)
+            txtOrderType.Text = fgList(vRow, 2)
+            txtOrderNo.Text = fgList(vRow, 3)
+
+
+            txtOrderDate.Text = fgList(vRow, 4)
+
+            txtAreaCode.Text = fgList(vRow, 15)
+            txtCustName.Text = fgList(vRow, 7)
+            txtVIPNo.Text = fgList(vRow, 8)
+
+            vAddr = fgList(vRow, 9)
+
+
+            ' Addresses are stored as ZIP-address and split at the first "-". For example,
+            ' "100-CityArea Road 5" gives ZIP "100" and address "CityArea Road 5".
+            If InStr(vAddr, "-") > 0 Then
+
+                txtZIP.Text = LeftFS(vAddr, InStr(vAddr, "-") - 1)
+                txtAddr.Text = Mid(vAddr, InStr(vAddr, "-") + 1)
+
+                ' The zip table can return several city/area rows. The row whose City & Area
+                ' equals the text before the first space is kept. If none matches, the last row's
+                ' values stay. If no row comes back, the previous fields are left unchanged.
+                If mbUseZIP = True And InStr(txtAddr.Text, " ") > 0 Then
+
+                    vSQL = "select city , area from zip "
+                    vSQL = vSQL & "where zip =  " & QuotStr(txtZIP.Text, False)
+
+                    rsA = mCntZIP.Execute(vSQL, 0)
+                    While rsA.EOF = False
+                        txtAddr1.Text = rsA("City")
+                        txtAddr2.Text = rsA("Area")
+
+                        vInStr = LeftFS(txtAddr.Text, InStr(txtAddr.Text, " ") - 1)
+
+                        If vInStr = txtAddr1.Text & txtAddr2.Text Then
+                            Exit While
+                        End If
+                        rsA.MoveNext()
+                    End While
+                    ' The city/area prefix is cut off whether or not a zip row matched. In the
+                    ' example this leaves "Road 5".
+                    txtAddr.Text = Mid(txtAddr.Text, InStr(txtAddr.Text, " ") + 1)
+                End If
+            Else
+                ' With no "-" the whole value is taken as the address and the zip fields are
+                ' cleared. In the "-" branch without a lookup, txtAddr1 and txtAddr2 keep their
+                ' earlier values.
+                txtAddr.Text = vAddr
+                txtZIP.Text = ""
+                txtAddr1.Text = ""
+                txtAddr2.Text = ""
+            End If
+
+            txtTEL1.Text = fgList(vRow, 10)
+            txtTEL2.Text = fgList(vRow, 11)
+
+            txtUBNo.Text = fgList(vRow, 16)
+
+            txtINVCustName.Text = fgList(vRow, 12)
+            txtINVType.Text = fgList(vRow, 13)
+            txtPayType.Text = fgList(vRow, 14)
+
+            txtShipDate.Text = fgList(vRow, 5)
+            txtShipTime.Text = fgList(vRow, 6)
+
+            txtStatus.Text = fgList(vRow, 28)
+            ' Tag keeps the status as loaded from the grid.
+            txtStatus.Tag = txtStatus.Text
+
+            txtShipCustName.Text = fgList(vRow, 17)
+
+
+            vAddr = fgList(vRow, 18)
+
+
+            If InStr(vAddr, "-") > 0 Then
+
+                txtShipZIP.Text = LeftFS(vAddr, InStr(vAddr, "-") - 1)
+                txtShipAddr.Text = Mid(vAddr, InStr(vAddr, "-") + 1)
+
+                If mbUseZIP = True And InStr(txtShipAddr.Text, " ") > 0 Then
+
+                    vSQL = "select city , area from zip "
+                    vSQL = vSQL & "where zip =  " & QuotStr(txtShipZIP.Text, False)
+
+                    rsA = mCntZIP.Execute(vSQL, 0)
+                    While rsA.EOF = False
+                        txtShipAddr1.Text = rsA("City")
+                        txtShipAddr2.Text = rsA("Area")
+
+                        vInStr = LeftFS(txtShipAddr.Text, InStr(txtShipAddr.Text, " ") - 1)
+
+                        If vInStr = txtShipAddr1.Text & txtShipAddr2.Text Then
+                            Exit While
+                        End If
+                        rsA.MoveNext()
+                    End While
+                    txtShipAddr.Text = Mid(txtShipAddr.Text, InStr(txtShipAddr.Text, " ") + 1)
+                End If
+
+            Else
+                txtShipAddr.Text = vAddr
+                txtShipZIP.Text = ""
+                txtShipAddr1.Text = ""
+                txtShipAddr2.Text = ""
+            End If
+
+            txtShipTerm.Text = fgList(vRow, 19)
+            txtShipTEL1.Text = fgList(vRow, 20)
+            txtShipTEL2.Text = fgList(vRow, 21)
+
+            txtMiscAmt.Text = fgList(vRow, 23)
+            txtAmt.Text = fgList(vRow, 25)
+
+            txtRemark.Text = fgList(vRow, FGLIST_Remark)
+
+
+            txtINVMark.Text = fgList(vRow, 26)
+            txtUserID.Text = fgList(vRow, FGLIST_UserID)
+            txtUpdUserID.Text = fgList(vRow, FGLIST_UpdUserID)
+            txtFileDate.Text = fgList(vRow, FGLIST_FileDate)
+
+            txtPayedAmt.Text = fgList(vRow, 24)
+            ' Only "Y", in any case, counts as cleared. Anything else, including empty, is shown
+            ' unchecked.
+            If UCase(fgList(vRow, 27)) = "Y" Then
+                chkClearMark.Checked = True
+                chkClearMark.BackColor = System.Drawing.Color.LightSkyBlue
+
+            Else
+                chkClearMark.Checked = False
+                chkClearMark.BackColor = System.Drawing.Color.LightYellow
+
+            End If
+            txtStoreID.Text = fgList(vRow, FGLIST_StoreID)
+
+            txtInvTypeDscp.Text = goFC.CodeDscp("InvType", txtINVType.Text)
+            txtOrderTypeDscp.Text = goFC.CodeDscp("OrderType", txtOrderType.Text)
+
+
+            ' The items are loaded by txtOrderNo, so this must come after that box is filled.
+            DataDispItem()
+
+            ' The position excludes the header row. For example, row 3 of a grid with 11 rows
+            ' shows 3/10.
+            lblMsg.Text = _T("第", "") & vRow & "/" & fgList.Rows - 1 & _T("筆資料", "")
+
+        End If
+
+        ' Reached also after an error, so the wait cursor is always reset.
+        On Error Resume Next
+        Me.Cursor = System.Windows.Forms.Cursors.Default
+        Exit Sub
+
+err_Renamed:
+        ErrorProc("DataDisp")
+        Resume Next
+    End Sub
+
+    Private Sub DataDispItem()
+        On Error GoTo err_Renamed
+
+        vSQL = "Select RNo , SourceID , OrderType , OrderNo ,"
+        vSQL = vSQL & "OrderDate , AreaCode , ShipDate , ShipTime , "
+        vSQL = vSQL & "PayType , ListNo , TypeNo , TypeName , ItemName ,"
+        vSQL = vSQL & "Price , PriceType , PriceCap , Qty , Amt , KPType ,"
+        vSQL = vSQL & "ItemType , ItemCode , DelMark , Remark , POSID ,"
+        vSQL = vSQL & "UserID , UpdUserID , StoreID , FileDate , UpdDate  From PO_I"
+        ' Only items of the order shown are loaded, in RNo order.
+        vSQL = vSQL & " Where OrderNo = " & QuotStr(txtOrderNo.Text, False)
+
+
+        vSQL = vSQL & " Order by Rno  "
+
+
+        GridFunc.FGLoad(fgItem, vSQL)
+        fgItem.AutoSize(0, fgItem.Cols - 1)
+
+        On Error Resume Next
+        Exit Sub
+err_Renamed:
+        ErrorProc("DataDispItem")
+
+        Resume Next
+    End Sub
+
+    Public Sub SetBrowseMode()
+        On Error GoTo err_Renamed
+        LockForm(pag1)
+        mvFormMode = "BROWSEMODE"
+        lblMsg.Text = ""
+        cmdAddnew.Enabled = True
+        cmdQuery.Enabled = True
+        cmdUpdate.Enabled = True
+        cmdDelete.Enabled = True
+        cmdPrint.Enabled = True
+        cmdBrowse.Enabled = True
+        cmdFirst.Enabled = True
+        cmdPrevious.Enabled = True
+        cmdNext.Enabled = True
+        cmdLast.Enabled = True
+        cmdExec.Enabled = False
+        cmdCancel.Enabled = False
+        EnableEdit(False)
+        ' Index 1 is the second tab page, so the list is brought into view with focus.
+        TabPage.SelectedIndex = 1
+        fgList.Focus()
+
+
+        On Error Resume Next
+        Exit Sub
+err_Renamed:
+        ErrorProc("SetBrowseMode")
+        Resume Next
+    End Sub
+
+
+End Class

@@ -1,0 +1,336 @@
+Partial Public Class fmAP601
+   Inherits System.Windows.Forms.Form
+
+
+   ''' <summary>
+   ''' Writes the customer order to poPrinter.vsp and passes each printed row to AddFGLine as well.
+   ''' Any runtime error is reported through ErrorProc and ends the print without being rethrown.
+   ''' </summary>
+   Private Function PrintOrder(ByVal poPrinter As frmVSPBlank, Optional ByVal psType As String = "")
+
+      On Error GoTo ErrHandle
+      Dim lsCustName As Object, lsEng_Code As Object
+      Dim lsListFmt As Object, lsCalendar As Object, lv_1 As Object
+      Dim lsAbortRemark As Object = ""
+      Dim lsHead2 As Object, lsHead3 As Object
+      Dim lsRowData As Object
+      Dim lv_3 As Object, lv_4 As Object
+      Dim lnParamFontSize As Object
+      Dim lbc As Object
+      Dim lsAreaCode As String
+      Dim lsFirstChar As Object, lv_6 As Object, lsItemKind As Object
+      Dim lsParaPrice As Object, lv_5 As Object
+      Dim lsBHQ0601Corp As Object, lsS2X As Object
+      Dim lab() As String
+      Dim liCnt As Integer
+      Dim lvRow As Object, lvPart As Object
+
+
+      ' A non-empty BHQ0601Remark parameter replaces the default closing remark. The built-in text
+      ' is used only when gvCustApp is "SP".
+      If bmADODB.GetParamValue("BHQ0601Remark", lsRowData, Nothing) = False Then
+         lsRowData = ""
+      End If
+
+      If lsRowData <> "" Then
+         lsAbortRemark = lsRowData
+      Else
+         If gvCustApp = "SP" Then
+            lsAbortRemark = _T("五天內不得更改訂單(喜餅類7天)", "")
+         End If
+      End If
+
+
+      lsCustName = gCustName
+      ' A non-empty BHQ0601Corp parameter replaces gCustName as the printed shop name.
+      If bmADODB.GetParamValue("BHQ0601Corp", lsRowData, Nothing) = False Then
+         lsRowData = ""
+      End If
+      If lsRowData <> "" Then
+         lsCustName = lsRowData
+      End If
+
+      If bmADODB.GetParamValue("InvHead2", lsHead2, Nothing) = False Then lsHead2 = ""
+      If bmADODB.GetParamValue("InvHead3", lsHead3, Nothing) = False Then lsHead3 = ""
+      ' With no InvHead2 parameter, the source ID is printed in its place.
+      If lsHead2 = "" Then lsHead2 = txtSourceID.Text
+
+      lsListFmt = ""
+      lsCalendar = ""
+      ' Eight '#'-separated header cells, matching the eight-column item format set below. The
+      ' third cell has no caption and receives the letter-led parts of column 22.
+      lsCalendar = _T("序號#品名##價別#單價#數量#金額#備註;", "")
+
+      lnParamFontSize = 12
+
+      With poPrinter.vsp
+         lsEng_Code = .FontName
+         ' Without the signature option, rows are packed tighter and the body font drops from 12
+         ' to 11.
+         If chkPrintSign.Checked = False Then
+            .LineSpacing = 100
+            .SpaceBefore = 10
+            lnParamFontSize = 11
+         End If
+         .TableSep = "#;"
+
+         .Orientation = 0  ' 垂直
+         .TextAlign = 7
+         .FontSize = 16
+         .FontBold = 1
+
+         ' lv_3 marks the top of the title block and lv_4 its bottom. psType and the head lines
+         ' are printed back from lv_3. The tables then resume from lv_4, so the side text never
+         ' pushes them down.
+         lv_3 = .CurrentY
+         .Paragraph = lsCustName
+         poPrinter.AddFGLine(lsCustName)
+
+         .FontName = lsEng_Code
+         .TextAlign = 7
+         .FontSize = 16
+         lv_1 = _T("客戶訂單", "")
+         .Paragraph = lv_1
+         poPrinter.AddFGLine(lv_1)
+         lv_4 = .CurrentY
+         .CurrentY = lv_3
+         .FontBold = 0
+         .TextAlign = 6
+         .FontSize = 12
+         .Paragraph = psType
+         poPrinter.AddFGLine(psType)
+
+         .FontBold = 1
+         .FontSize = lnParamFontSize
+         .FontBold = 0
+         .CurrentY = lv_3 + 50
+
+         .TextAlign = 8
+         .Paragraph = lsHead2
+         poPrinter.AddFGLine(lsHead2)
+         lv_1 = _T("電話:", "") & lsHead3
+         .Paragraph = lv_1
+         poPrinter.AddFGLine(lv_1)
+
+         .CurrentY = lv_4 + 50
+
+         .TableBorder = 0
+         .TextAlign = 6
+         ' Three label/value pairs. Each row string must supply six '#' fields and end with ';'.
+         lsListFmt = ">1250#<2200#>1250#<2200#>1250#<2200;"
+         lv_1 = _T("訂單編號:", "") & "#" & txtOrderNo.Text & "#"
+         lv_1 = lv_1 & _T("訂貨日期:", "") & "#" & txtOrderDate.Text & "#"
+         lv_1 = lv_1 & _T("接單人:", "") & "#" & txtUserID.Text & ";"
+
+         .AddTable(lsListFmt, "", lv_1, "", "", True)
+
+         poPrinter.AddFGLine(lv_1)
+
+         lsListFmt = ">1250#<2200#>1250#<2200#>1250#<2200;"
+         lv_1 = _T("交貨日期:", "") & "#" & txtShipDate.Text & "#"
+         lv_1 = lv_1 & _T("交貨時間:", "") & "#" & txtShipTime.Text & "#"
+            lv_1 = lv_1 & _T("取貨方式:", "") & "#" & txtShipTerm.Text & ";"
+
+
+         .AddTable(lsListFmt, "", lv_1, "", "", True)
+         poPrinter.AddFGLine(lv_1)
+
+
+
+            lsListFmt = ">1250#<2200#>1250#<4400;"
+            lv_1 = _T("客戶姓名:", "") & "#" & txtCustName.Text & "#"
+            If gvCustApp = "STL" Then
+               lv_1 = lv_1 & _T("E-Mail:", "") & "#" & txtAddr.Text & ";"
+            Else
+               lv_1 = lv_1 & _T("地址:", "") & "#" & txtAddr.Text & ";"
+            End If
+
+            .AddTable(lsListFmt, "", lv_1, "", "", True)
+            poPrinter.AddFGLine(lv_1)
+
+
+         lsListFmt = ">1250#<2200#>1250#<2200#>1250#<2200;"
+            lv_1 = _T("聯絡電話:", "") & "#" & txtTEL1.Text & "#"
+            lv_1 = lv_1 & _T("手機:", "") & "#" & txtTEL2.Text & "#"
+            If txtINVType.Text <> "" Then
+               ' With an invoice type, its code description fills the label cell and "統編:" moves
+               ' into the value cell.
+               lv_1 = lv_1 & FitsDB.goFC.CodeDscp("InvType", txtINVType.Text) & "#" & _T("統編:", "") & txtUBNo.Text & ";"
+            Else
+               lv_1 = lv_1 & _T("統編:", "") & "#" & txtUBNo.Text & ";"
+            End If
+
+         .AddTable(lsListFmt, "", lv_1, "", "", True)
+            poPrinter.AddFGLine(lv_1)
+
+            lsListFmt = ">1250#<2200#<6600;"
+            lv_1 = _T("收貨人:  ", "") & "#" & txtShipCustName.Text
+            lv_1 = lv_1 & "#" & _T("地址: ", "") & txtShipAddr.Text & ";"
+
+
+         .AddTable(lsListFmt, "", lv_1, "", "", True)
+            poPrinter.AddFGLine(lv_1)
+
+         lsListFmt = ">1250#<2200#>1250#<2200;"
+            lv_1 = _T("聯絡電話:", "") & "#" & txtShipTEL1.Text & "#"
+            lv_1 = lv_1 & _T("手機:", "") & "#" & txtShipTEL2.Text & ";"
+
+         .AddTable(lsListFmt, "", lv_1, "", "", True)
+            poPrinter.AddFGLine(lv_1)
+
+
+         If chkPrintSign.Checked = False Then
+            lsListFmt = ">1250#<2200#>1250#<2200#>1250#<2200;"
+            lv_1 = _T("訂金:", "") & "#" & FormatFS(txtPayedAmt.Text, gAmtFmt) & "#"
+            lv_1 = lv_1 & _T("金額:", "") & "#" & FormatFS(txtAmt.Text, gAmtFmt) & "#"
+            ' The balance is amount minus deposit and is not passed through gAmtFmt. For example,
+            ' 1000 - 300 prints as 700.
+            lv_1 = lv_1 & _T("餘額:", "") & "#" & Decimal.Subtract(ValFS(txtAmt.Text), ValFS(txtPayedAmt.Text)) & ";"
+
+            .AddTable(lsListFmt, "", lv_1, "", "", True)
+            poPrinter.AddFGLine(lv_1)
+         Else
+
+            lsRowData = .CurrentY
+            lsListFmt = ">1250#<4000;"
+            ' Two columns only. Deposit, amount and balance share the value cell, separated by
+            ' spaces.
+            lv_1 = _T("訂金:", "") & "#" & FormatFS(txtPayedAmt.Text, gAmtFmt) & "   "
+            lv_1 = lv_1 & _T("金額:", "") & FormatFS(txtAmt.Text, gAmtFmt) & "   "
+            lv_1 = lv_1 & _T("餘額:", "") & Decimal.Subtract(ValFS(txtAmt.Text), ValFS(txtPayedAmt.Text)) & ";"
+            .AddTable(lsListFmt, "", lv_1, "", "", True)
+            poPrinter.AddFGLine(lv_1)
+         End If
+
+            .TextAlign = 6
+            lsAreaCode = ""
+            If txtAreaCode.Text <> "" Then
+               lsAreaCode = "[" & txtAreaCode.Text & "]"
+            End If
+            lsListFmt = ">1250#<7000;"
+            lv_1 = ""
+            If gvCustApp = "STL" Then
+               ' For STL, each '*' in the remark starts a new line. An empty remark still yields
+               ' one empty element, so the loop runs once.
+               lab = Split(txtRemark.Text, "*")
+               lv_1 = "備註:" & "#"
+               For liCnt = 0 To UBound(lab)
+                  lv_1 = lv_1 & lab(liCnt) & vbNewLine
+               Next
+               If Trim(txtInvTypeDscp.Text) = "" Then
+                  lv_1 = lv_1 & lsAreaCode
+               Else
+                  lv_1 = lv_1 & lsAreaCode & " " & txtInvTypeDscp.Text
+               End If
+            Else
+               If Trim(txtInvTypeDscp.Text) = "" Then
+                  lv_1 = lv_1 & "備註:" & "#" & txtRemark.Text & " " & lsAreaCode
+               Else
+                  lv_1 = lv_1 & "備註:" & "#" & txtRemark.Text & " " & lsAreaCode & " " & txtInvTypeDscp.Text
+               End If
+            End If
+
+            If Trim(txtPayType.Text) <> "" Then
+               lv_1 = lv_1 & "[" & txtPayType.Text & "]"
+            End If
+
+            lv_1 = lv_1 & ";"
+            .AddTable(lsListFmt, "", lv_1, "", "", True)
+            poPrinter.AddFGLine(lv_1)
+         .TableBorder = 7
+         lsListFmt = "<700#<3000#<800#<700#>800#^800#>1000#<2000;"
+
+         .CurrentY = .CurrentY + 200
+         lv_1 = ""
+         .TextAlign = 7
+         .TableSep = "#;"
+         .AddTable(lsListFmt, "", lsCalendar, "", System.Drawing.Color.Yellow, False)
+
+         poPrinter.AddFGLine(lsCalendar)
+
+         ' Row 0 is the grid header, so item rows start at 1.
+         For lvRow = 1 To fgItem.Rows - 1
+            lsBHQ0601Corp = ""
+            lv_6 = fgItem.Item(lvRow, 12)
+            lv_5 = fgItem.Item(lvRow, 22)
+            lsItemKind = fgItem.Item(lvRow, 19)
+            lsParaPrice = ValFS(fgItem.Item(lvRow, 13))
+
+            ' When this option is ticked, S2 and SX kinds are left out entirely.
+            If chkNoPrintS2Item.Checked = True Then
+               Select Case lsItemKind
+                  Case "S2", "SX"
+                     GoTo NextI2
+               End Select
+            End If
+
+            ' lsS2X keeps the whole column-22 text for the last column. Parts that start with a
+            ' letter A-Z go to the third column and empty parts are dropped. For example,
+            ' "A1/12//B2" gives "A1/B2".
+            lsS2X = lv_5
+            If lv_5 <> "" And InStr(1, lv_5, "/") Then
+               lbc = Split(lv_5, "/")
+               lv_5 = ""
+               For lvPart = LBound(lbc) To UBound(lbc)
+                  lsRowData = lbc(lvPart)
+                  If lsRowData = "" Then GoTo NextL11
+                  lsFirstChar = UCase(Mid(lsRowData, 1, 1))
+                  If lsFirstChar >= "A" And lsFirstChar <= "Z" Then
+                     lsBHQ0601Corp = lsBHQ0601Corp & "/" & lsRowData
+                  Else
+                     lv_5 = lv_5 & "/" & lsRowData
+                  End If
+NextL11:
+               Next
+               ' Drops the leading '/' added by the join.
+               If lv_5 <> "" Then lv_5 = Mid(lv_5, 2)
+               If lsBHQ0601Corp <> "" Then lsBHQ0601Corp = Mid(lsBHQ0601Corp, 2)
+            End If
+
+            lv_1 = ""
+
+            lv_1 = lv_1 & fgItem.Item(lvRow, 9) & "#"
+            lv_1 = lv_1 & fgItem.Item(lvRow, 12) & "#"
+            lv_1 = lv_1 & lsBHQ0601Corp & "#"
+            lv_1 = lv_1 & fgItem.Item(lvRow, 15) & "#"
+            lv_1 = lv_1 & fgItem.Item(lvRow, 13) & "#"
+            lv_1 = lv_1 & fgItem.Item(lvRow, 16) & "#"
+            lv_1 = lv_1 & fgItem.Item(lvRow, 17) & "#"
+            lv_1 = lv_1 & lsS2X & ";"
+
+            .AddTable(lsListFmt, lsCalendar, lv_1, "", "", True)
+            poPrinter.AddFGLine(lv_1)
+NextI2:
+         Next
+
+         .CurrentY = .CurrentY + 200
+
+         .TextAlign = 0
+         If lsAbortRemark <> "" Then
+            .Text = " [" & lsAbortRemark & "]"
+         End If
+         If chkPrintSign.Checked = False Then
+         .FontSize = 12
+         .TextAlign = 8
+         .AddTable("<3000;", "", _T("收貨人簽名:", ""), "", "", True)
+         poPrinter.AddFGLine(_T("收貨人簽名:", ""))
+         End If
+      End With
+
+
+NormalExit:
+      ' Stops cleanup steps from raising a second error on the way out.
+      On Error Resume Next
+      Exit Function
+
+
+ErrHandle:
+      ErrorProc("fmAP601_PrintOrder")
+      ' Resuming at NormalExit clears the error so the function returns normally after it is
+      ' reported.
+      Resume NormalExit
+
+   End Function
+
+
+End Class

@@ -1,0 +1,17 @@
+#!/usr/bin/env bash
+# (Re)creates the store database ap601 on this machine's PostgreSQL from db/schema.sql and db/seed.sql,
+# and builds Zip3.mdb (an SQLite file served by the Jet stand-in) from db/zip3.sql into the folder given ($1).
+set -euo pipefail
+here="$(cd "$(dirname "$0")" && pwd)"
+sudo_pg() { if [ "$(id -un)" = postgres ]; then "$@"; else su postgres -c "$(printf '%q ' "$@")"; fi; }
+sudo_pg psql -q -v ON_ERROR_STOP=1 -c "DROP DATABASE IF EXISTS ap601" >/dev/null
+sudo_pg psql -q -v ON_ERROR_STOP=1 -c "DO \$\$BEGIN IF NOT EXISTS (SELECT FROM pg_roles WHERE rolname='ap601') THEN CREATE ROLE ap601 LOGIN PASSWORD 'ap601'; END IF; END\$\$" >/dev/null
+sudo_pg psql -q -v ON_ERROR_STOP=1 -c "CREATE DATABASE ap601 OWNER ap601 ENCODING 'UTF8' TEMPLATE template0" >/dev/null
+for f in schema.sql seed.sql; do
+  [ -f "$here/$f" ] && PGPASSWORD=ap601 psql -q -v ON_ERROR_STOP=1 -h localhost -U ap601 -d ap601 -f "$here/$f" >/dev/null
+done
+for dir in "$@"; do
+  mkdir -p "$dir" && rm -f "$dir/Zip3.mdb"
+  [ -f "$here/zip3.sql" ] && sqlite3 "$dir/Zip3.mdb" < "$here/zip3.sql"
+done
+exit 0

@@ -7,4 +7,4 @@ if ! PGPASSWORD=ap601 psql -h localhost -U ap601 -d ap601 -c "select 1" >/dev/nu
 [ -f run/bin/Zip3.mdb ] || sqlite3 run/bin/Zip3.mdb < db/zip3.sql
 mkdir -p run/DAT run/LOG run/PRINT
 export MONO_IOMAP=all
-exec mono run/bin/AP601.exe "$@"
+cd run/bin && exec mono AP601.exe "$@"

@@ -57,6 +57,8 @@ INSERT INTO MENUNOTE (TypeNo, ListNo, ItemNote, Remark) VALUES
   (102, 1, '切片', ''),
   (102, 2, '加熱', '');
 
--- One row of quick-note buttons in the menu picker.
+-- One row of quick-note buttons in the menu picker; the order files' backup folder, beside the
+-- program's folder (the start runs in it).
 INSERT INTO Param (ParamName, ParamValue) VALUES
-  ('MenuNoteRow', '1');
+  ('MenuNoteRow', '1'),
+  ('BakPath', '..\BAK');

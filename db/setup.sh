@@ -4,7 +4,7 @@
 set -euo pipefail
 here="$(cd "$(dirname "$0")" && pwd)"
 sudo_pg() { if [ "$(id -un)" = postgres ]; then "$@"; else su postgres -c "$(printf '%q ' "$@")"; fi; }
-sudo_pg psql -q -v ON_ERROR_STOP=1 -c "DROP DATABASE IF EXISTS ap601" >/dev/null
+sudo_pg psql -q -v ON_ERROR_STOP=1 -c "DROP DATABASE IF EXISTS ap601 WITH (FORCE)" >/dev/null
 sudo_pg psql -q -v ON_ERROR_STOP=1 -c "DO \$\$BEGIN IF NOT EXISTS (SELECT FROM pg_roles WHERE rolname='ap601') THEN CREATE ROLE ap601 LOGIN PASSWORD 'ap601'; END IF; END\$\$" >/dev/null
 sudo_pg psql -q -v ON_ERROR_STOP=1 -c "CREATE DATABASE ap601 OWNER ap601 ENCODING 'UTF8' TEMPLATE template0" >/dev/null
 for f in schema.sql seed.sql; do

@@ -249,9 +249,9 @@ Error_Renamed:
 
     Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
         On Error GoTo Error_Renamed
-        ' The form is only hidden, so the instance and its fields stay for the next time it is
+        ' A modal form is only hidden by Close, so the instance and its fields stay for the next time it is
         ' shown.
-        Me.Hide()
+        Me.Close()
 Exit_Renamed:
         On Error Resume Next
         Exit Sub

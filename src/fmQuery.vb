@@ -241,9 +241,9 @@ L1:
         ' after a FROM clause.
         mvSQLWhere = vWhere
         ' A non-zero Tag tells SetQuery the user confirmed. mvRecCount is at least 1 here, so Tag
-        ' is never 0 on this path. Hide ends ShowDialog.
+        ' is never 0 on this path. Close ends ShowDialog.
         Me.Tag = mvRecCount
-        Me.Hide()
+        Me.Close()
         Exit Sub
 L0:
         ErrorProc("cmdOK_Click")
@@ -252,7 +252,7 @@ L0:
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         ' Tag is not changed here, so SetQuery returns False.
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cmdClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClear.Click

@@ -212,7 +212,7 @@ ErrorHandler:
         lsItemNo = ""
         lsRemark = ""
 
-        Me.Hide()
+        Me.Close()
 
 ExitHandler:
         On Error Resume Next

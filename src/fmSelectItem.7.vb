@@ -374,11 +374,11 @@ ErrHand:
         Dim liRow As Integer
         Dim lsTypeNo As String = ""
         Dim lsTypeName As String = ""
-        ' Set before Hide so ShowDialog returns and ShowForm reports true.
+        ' Set before Close so ShowDialog returns and ShowForm reports true.
         mbOK = True
         For liRow = 1 To fgTmp.Rows - 1
         Next
-        Hide()
+        Close()
 
         On Error Resume Next
         Exit Sub

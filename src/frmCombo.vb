@@ -18,8 +18,9 @@ Public Class frmCombo
         fgCode.Cols = 2
         fgCode.SelectionMode = SelModeSettings.flexSelectionByRow
         fgCode.Editable = EditableSettings.flexEDNone
-        fgCode.ExtendLastCol = True
         GridFunc.FGSetHeader(fgCode, _T("代碼", "") & "|" & _T("說明", ""))
+        fgCode.ColWidth(0) = 120
+        fgCode.ColWidth(1) = 360
         ClientSize = New Size(520, 480)
     End Sub
 

@@ -78,23 +78,15 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub ErrorProcKeepsTheErrorWithItsProcedureAndTellsTheUser()
-        Dim lbShown As Boolean
-        Dim lTimer As New Timer With {.Interval = 300}
-        AddHandler lTimer.Tick, Sub()
-                                    For Each lForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                        lbShown = True
-                                        lForm.Close()
-                                    Next
-                                End Sub
+        MainForm()
+        Messages.Clear()
         gERRFile = msFile
-        lTimer.Start()
         Try
             Throw New InvalidOperationException("讀取失敗")
         Catch ex As Exception
             ErrorProc("fmTest_Load")
         End Try
-        lTimer.Stop()
-        Assert.True(lbShown)
+        Assert.Contains(Messages, Function(m) m.Contains("程式錯誤"))
         Dim lsLine As String = File.ReadAllLines(msFile).Single()
         Assert.Contains("fmTest_Load", lsLine)
         Assert.Contains("讀取失敗", lsLine)

@@ -1,8 +1,11 @@
 #!/usr/bin/env bash
-# Builds the program and the tests, then runs them under mono (inside xvfb-run, since tests open windows).
+# Builds the program and the tests, (re)creates the database from db/, then runs the tests under mono
+# (inside xvfb-run, since tests open windows), in the program's folder as the start runs it.
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build Tests.vbproj -nologo -v q
+bash ../db/setup.sh bin/Debug/net48
+cd bin/Debug/net48
 export MONO_IOMAP=all
 xvfb-run -a -s "-screen 0 1280x1024x24" mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
-  bin/Debug/net48/Tests.dll -noshadow -parallel none "$@"
+  Tests.dll -noshadow -parallel none "$@"

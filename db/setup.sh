@@ -3,12 +3,13 @@
 # and builds Zip3.mdb (an SQLite file served by the Jet stand-in) from db/zip3.sql into the folder given ($1).
 set -euo pipefail
 here="$(cd "$(dirname "$0")" && pwd)"
+db="${AP601_DB:-ap601}"   # the database name (the program's App.config names ap601)
 sudo_pg() { if [ "$(id -un)" = postgres ]; then "$@"; else su postgres -c "$(printf '%q ' "$@")"; fi; }
-sudo_pg psql -q -v ON_ERROR_STOP=1 -c "DROP DATABASE IF EXISTS ap601 WITH (FORCE)" >/dev/null
+sudo_pg psql -q -v ON_ERROR_STOP=1 -c "DROP DATABASE IF EXISTS $db WITH (FORCE)" >/dev/null
 sudo_pg psql -q -v ON_ERROR_STOP=1 -c "DO \$\$BEGIN IF NOT EXISTS (SELECT FROM pg_roles WHERE rolname='ap601') THEN CREATE ROLE ap601 LOGIN PASSWORD 'ap601'; END IF; END\$\$" >/dev/null
-sudo_pg psql -q -v ON_ERROR_STOP=1 -c "CREATE DATABASE ap601 OWNER ap601 ENCODING 'UTF8' TEMPLATE template0" >/dev/null
+sudo_pg psql -q -v ON_ERROR_STOP=1 -c "CREATE DATABASE $db OWNER ap601 ENCODING 'UTF8' TEMPLATE template0" >/dev/null
 for f in schema.sql seed.sql; do
-  [ -f "$here/$f" ] && PGPASSWORD=ap601 psql -q -v ON_ERROR_STOP=1 -h localhost -U ap601 -d ap601 -f "$here/$f" >/dev/null
+  [ -f "$here/$f" ] && PGPASSWORD=ap601 psql -q -v ON_ERROR_STOP=1 -h localhost -U ap601 -d "$db" -f "$here/$f" >/dev/null
 done
 for dir in "$@"; do
   mkdir -p "$dir" && rm -f "$dir/Zip3.mdb"

@@ -60,7 +60,7 @@ Partial Public Class fmAP601
         ' (PO_I).
         If vRS.EOF = False Then
             WriteText(vTableID, vDestFilespec)
-            vRS.WriteToCSV(vDestFilespec)
+            vRS.WriteToCSV(vDestFilespec, , True)
         Else
             WriteLog(gPOSID & "_exit GenPOFile_OrderNo:" & psOrderNo & "/SQL:" & vSQL)
             vTableID = "TABLECSV_DELETE"
@@ -82,7 +82,7 @@ Partial Public Class fmAP601
         ' An order with no lines still keeps its header-only file.
         If vRS.EOF = False Then
             WriteText(vTableID, vDestFilespec)
-            vRS.WriteToCSV(vDestFilespec)
+            vRS.WriteToCSV(vDestFilespec, , True)
         End If
         ' The backup is copied only after both sections are written, so it matches the sent file.
         If vBakPath <> "" Then

@@ -11,7 +11,7 @@ Imports System.Windows.Forms
 Public Class StartTests
 
     ''' <summary>新增, the header, two lines from the menu picker, 確認.</summary>
-    Private Function AddOrder(psCustName As String) As String
+    Friend Shared Function AddOrder(psCustName As String) As String
         Dim lForm As fmAP601 = MainForm()
         lForm.cmdAddnew.PerformClick()
         lForm.txtShipDate.Text = Format(Today.AddDays(30), "yyyy/MM/dd")

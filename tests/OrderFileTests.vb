@@ -1,0 +1,57 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.IO
+
+''' <summary>
+''' The order file for head office and its sending by FTP, through the main window as the start
+''' joins it. Head office is the local vsftpd that tests/run.sh starts (tests/vsftpd.conf).
+''' </summary>
+Public Class OrderFileTests
+
+    ''' <summary>The file of order psOrderNo in folder psDir.</summary>
+    Private Shared Function OrderFile(psDir As String, psOrderNo As String) As String
+        Return Path.Combine(psDir, "PO" & psOrderNo & "_" & gStoreID & ".txt")
+    End Function
+
+    <Fact>
+    Public Sub SavedOrderFileHoldsHeaderAndLinesAndIsBackedUp()
+        Dim lsName As String = "File" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim lsFile As String = OrderFile(MainForm().textSendDir.Text, StartTests.AddOrder(lsName))
+        Dim lsLines() As String = File.ReadAllLines(lsFile)
+        Assert.Equal(5, lsLines.Length)
+        Assert.Equal({"TABLECSV_PO_H", "TABLECSV_PO_I"}, {lsLines(0), lsLines(2)})
+        Assert.Contains("""" & lsName & """", lsLines(1))
+        Assert.Equal(File.ReadAllText(lsFile), File.ReadAllText(Path.Combine("..\BAK\PO", Path.GetFileName(lsFile))))
+    End Sub
+
+    ''' <summary>With 自動傳送訂單 ticked, a save lists the send folder and sends it as 傳送 does.</summary>
+    <Fact>
+    Public Sub AutoSendPutsSavedOrderOnFtpServerAndMovesItIntoLog()
+        Dim lForm As fmAP601 = MainForm()
+        Dim lsOrderNo As String
+        SaveSetting("BKSENDBHQ", "FTP", "FtpHostIP", "127.0.0.1:2121")
+        SaveSetting("BKSENDBHQ", "FTP", "FtpUserName", "anonymous")
+        SaveSetting("BKSENDBHQ", "FTP", "SendDir", "in")
+        Messages.Clear()
+        lForm.chkAutoSendPO.Checked = True
+        Try
+            lsOrderNo = StartTests.AddOrder("Send" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        Finally
+            lForm.chkAutoSendPO.Checked = False
+        End Try
+        Assert.Contains("PO檔傳送完成", Messages)
+        Assert.False(File.Exists(OrderFile(lForm.textSendDir.Text, lsOrderNo)))
+        Assert.Equal(File.ReadAllText(OrderFile("/tmp/ap601ftp/in", lsOrderNo)), File.ReadAllText(OrderFile(lForm.textSendDir.Text & "\..\LOG", lsOrderNo)))
+    End Sub
+
+    <Fact>
+    Public Sub SendWithNoHostSetIsRefused()
+        Dim lForm As fmAP601 = MainForm()
+        SaveSetting("BKSENDBHQ", "FTP", "FtpHostIP", "")
+        Messages.Clear()
+        lForm.TabPage.SelectedTab = lForm.pag3
+        lForm.cmdSendOrder.PerformClick()
+        Assert.Equal({"沒有設定訂單上傳主機"}, Messages)
+    End Sub
+End Class

@@ -221,9 +221,9 @@ Public Module bmBase
         Return Environment.MachineName
     End Function
 
-    ''' <summary>The picture in an image file.</summary>
+    ''' <summary>The picture in an image file (read as bytes, so a path with backslashes opens under Mono too).</summary>
     Public Function LoadImageFromFile(ByVal psFile As String) As Image
-        Return Image.FromFile(psFile)
+        Return Image.FromStream(New MemoryStream(File.ReadAllBytes(psFile)))
     End Function
 
     ''' <summary>Shows a text file (a log) to the user in a window of its own, read-only.</summary>

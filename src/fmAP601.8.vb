@@ -161,7 +161,7 @@ ErrorHandler:
             lvOrderNo = ValFS(fgList(i, 0))
 
             Dim lvStatus As Object
-            lvStatus = fgList(i, 19)
+            lvStatus = fgList(i, FGLIST_Status)
             ' Only the SP build updates po_h, and only for orders not already picked up or
             ' shipped.
             If gvCustApp = "SP" Then

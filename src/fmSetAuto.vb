@@ -23,7 +23,7 @@ Public Class fmSetAuto
         Dim lrs As FitsRS, r As FitsRS, lsFlag As String, lsPick As String, liDis As Integer
         Dim lNames As New List(Of String)
         Dim lo As OrderItem
-        lrs = goFC.ExecuteParam("SELECT CtrlFlag, ItemName From MENUITEM Where TypeNo >= 10000 And Remark = ? ORDER BY CtrlFlag, ItemNo", psItemName)
+        lrs = goFC.ExecuteParam(SQL_SIDE & " ORDER BY i.CtrlFlag, i.ItemNo", psItemName)
         Do While Not lrs.EOF
             lsFlag = lrs("CtrlFlag")
             lNames.Clear()

@@ -6,8 +6,8 @@
 Public Class frmDialog
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents cmdOK As Button
-    Friend WithEvents cmdCancel As Button
+    Friend cmdOK As Button
+    Friend cmdCancel As Button
     Friend pnlButtons As FlowLayoutPanel
 
     Public Sub New()

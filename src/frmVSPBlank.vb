@@ -59,10 +59,12 @@ Public Class frmVSPBlank
     End Sub
 
     ''' <summary>
-    ''' True when a printer of that name is installed.
+    ''' True when a printer of that name is installed. On a machine with no printer at all, vsp
+    ''' stands in for every named one (its PrintDoc writes the file under that name).
     ''' </summary>
     Public Function IsPrinterInstalled(pvName As Object) As Boolean
         Dim lsName As String
+        If System.Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0 Then Return pvName & "" <> ""
         For Each lsName In System.Drawing.Printing.PrinterSettings.InstalledPrinters
             If String.Compare(lsName, pvName & "", True) = 0 Then Return True
         Next

@@ -43,6 +43,7 @@ INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemCode, ItemType, CtrlFlag, Op
   (102, 1, '菠蘿麵包', 'B001', 'NT', '', '', 35, 0.01, 0.01, ''),
   (102, 2, '紅豆麵包', 'B002', 'NT', '', '', 30, 0.01, 0.01, ''),
   (102, 3, '全麥吐司', 'B003', 'NT', '', '', 60, 0.01, 0.01, ''),
+  (102, 31, '法國麵包', 'B031', 'NT', '', '', 55, 0.01, 0.01, ''),
   (103, 1, '下午茶套餐', 'S001', 'S1', '', '', 250, 0.01, 0.01, ''),
   (10001, 1, '紅茶', 'D001', 'S2', 'A', '', 0, 0.01, 0.01, '下午茶套餐'),
   (10001, 2, '咖啡', 'D002', 'S2', 'A', '', 0, 0.01, 0.01, '下午茶套餐'),
@@ -50,15 +51,23 @@ INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemCode, ItemType, CtrlFlag, Op
   (10001, 4, '司康', 'K001', 'S2', 'B', '', 0, 0.01, 0.01, '下午茶套餐'),
   (10001, 5, '瑪德蓮', 'K002', 'S2', 'B', '', 0, 0.01, 0.01, '下午茶套餐');
 
+-- A suspended item (KPtype starting with '-') is refused by the picker.
+INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemCode, ItemType, KPtype, Price1) VALUES
+  (102, 4, '季節麵包', 'B004', 'NT', '-', 40);
+
 INSERT INTO MENUNOTE (TypeNo, ListNo, ItemNote, Remark) VALUES
   (101, 1, '少糖', ''),
   (101, 2, '不要水果', ''),
   (101, 3, '附蠟燭', ''),
+  (101, 4, '加鮮奶油', '30'),
   (102, 1, '切片', ''),
   (102, 2, '加熱', '');
 
--- One row of quick-note buttons in the menu picker; the order files' backup folder, beside the
--- program's folder (the start runs in it).
+-- One row of quick-note buttons in the menu picker, with its 換菜 and ^上/v下 buttons; the order
+-- files' backup folder, beside the program's folder (the start runs in it).
 INSERT INTO Param (ParamName, ParamValue) VALUES
   ('MenuNoteRow', '1'),
+  ('UseChangeItem', 'Y'),
+  ('UseItemUpDn', 'Y'),
+  ('DiscountNDItem', 'Y'),
   ('BakPath', '..\BAK');

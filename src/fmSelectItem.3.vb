@@ -314,6 +314,7 @@ ErrorHandler:
             fgTmp.Item(lRow, 5) = lReturn
             ' Column 4 is quantity times unit price. For example, 2 × 45 = 90.
             fgTmp.Item(lRow, 4) = lQty * lReturn
+            CalcTotal()
         End If
 ExitHandler:
         On Error Resume Next

@@ -179,6 +179,7 @@ ErrorHandler:
 
             While (RS.EOF = False)
                 mNoteButtonList(i).Text = RS("ItemNote")
+                mNoteButtonList(i).Tag = RS("Remark")
                 mNoteButtonList(i).Visible = True
                 i = i + 1
                 If (i >= liBtnCount) Then
@@ -385,6 +386,8 @@ ErrorHandler:
         ' caption opens page 1 of that type's items and notes.
         If ((lCmd.Text = _T("下一頁", "")) Or (lCmd.Text = _T("下頁", ""))) Then
             Call DispMENUTYPE(miTypeNo)
+            ' The item buttons still show the open category (its number kept in cmdPrevPage.Tag).
+            miTypeNo = Val(cmdPrevPage.Tag)
         Else
             If (lCmd.Text = _T("代碼輸入", "")) Then
             End If

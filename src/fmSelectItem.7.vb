@@ -361,6 +361,7 @@ ErrHand:
             fgTmp.Item(liRow, 4) = 0  '0600310
             fgTmp.Item(liRow, FGTMP_DelMark) = lsCode
         End If
+        CalcTotal()
 
         On Error Resume Next
         Exit Sub
@@ -390,6 +391,8 @@ ErrHand:
     Public Function ShowForm() As Boolean
         ' Reset on every show, so closing the dialog any way other than OK returns False.
         mbOK = False
+        ' The form is reused: the 小計 is recounted from the lines the caller left (none after 確認).
+        CalcTotal()
         ShowDialog()
 
         Return mbOK

@@ -305,9 +305,9 @@ CheckND_OK2:
         If lcPrice <= 0 Then GoTo EXIT_cmdItemDO_Click
 
 
-        ' A menu key starting with "D" marks a line already discounted, so a second discount is
-        ' refused until the original price is restored.
-        If Mid(lsMenuKey, 1, 1) = "D" Then
+        ' A menu key starting with "D", or "ND" in column 2 (set below), marks a line already
+        ' discounted, so a second discount is refused until the original price is restored.
+        If Mid(lsMenuKey, 1, 1) = "D" Or InStr(lsKPType, "ND") > 0 Then
             lsMsg = _T("本品項已折扣過,請先恢復原價再折價", "")
             frmMsg.ShowMsg(lsMsg, "", False)
             GoTo EXIT_cmdItemDO_Click
@@ -397,6 +397,65 @@ EXIT_cmdItemDO_Click:
 ERR_cmdItemDO_Click:
         ErrorProc(gPOSID & "_cmdItemDO_Click")
         GoTo EXIT_cmdItemDO_Click
+        Resume Next
+    End Sub
+
+    ''' <summary>
+    ''' 總額折價: a discount on the order's subtotal, taken as cmdItemDO_Click takes one on a line
+    ''' (the DiscountPassword, a xxCODE 'Discount' code: a percentage, or S for an amount typed in)
+    ''' and added as one negative line.
+    ''' </summary>
+    Private Sub cmdTotalDO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTotalDO.Click
+        Dim lsKeyInHer As String = ""
+        Dim lsDiscCode As String = ""
+        Dim lsPriceDesc As String = ""
+        Dim lcSubTotal, lcDiscountPrice As Decimal
+        Dim vItem As OrderItem
+
+        On Error GoTo ERR_cmdTotalDO_Click
+
+        lcSubTotal = ValFS(lblSubTotal.Tag)
+        If lcSubTotal <= 0 Then GoTo EXIT_cmdTotalDO_Click
+        If mvDiscountPassword <> "" Then
+            If frmANumKey.ShowInput(lsKeyInHer, "") = False Then GoTo EXIT_cmdTotalDO_Click
+            If lsKeyInHer <> mvDiscountPassword Then
+                frmMsg.ShowMsg(_T("折扣密碼錯誤", "") & "(DiscountPassword)", "", False)
+                GoTo EXIT_cmdTotalDO_Click
+            End If
+        End If
+
+        vSQL = "Select Code, Dscp From xxCODE WHERE CodeType = 'Discount' Order By Code Desc"
+        If Not frmCombo.PickItem(vSQL, lsDiscCode, lsPriceDesc, "", "") Then GoTo EXIT_cmdTotalDO_Click
+        If lsDiscCode = "S" Then
+            lsKeyInHer = ""
+            If frmNumKey.ShowInput(lsKeyInHer, _T("輸入要折價的金額", ""), "") = False Then GoTo EXIT_cmdTotalDO_Click
+            lcDiscountPrice = ValFS(lsKeyInHer)
+        Else
+            ' As in cmdItemDO_Click: "90%" on a subtotal of 1,235 keeps RoundDiscAmt(1,111.5) = 1,112,
+            ' so 123 is taken off.
+            lcDiscountPrice = lcSubTotal - RoundDiscAmt(lcSubTotal * Val(Replace(lsDiscCode, "%", "")) / 100, mvDiscountRound)
+        End If
+
+        vItem.ItemName = _T("總額折價", "") & "-" & lsPriceDesc
+        vItem.TypeNo = 0    ' no category (fmAP601 looks the type's name up by this number)
+        vItem.KPType = "DO"
+        vItem.ItemType = "NS"
+        vItem.Price = lcDiscountPrice * -1
+        vItem.Qty = 1
+        vItem.Amt = vItem.Price
+        vItem.PriceType = "D"
+        vItem.PriceCap = "ND"
+        AddFgTmp(vItem, 0)
+        CalcTotal()
+
+EXIT_cmdTotalDO_Click:
+        On Error Resume Next
+        fgTmp.Focus()
+        Exit Sub
+
+ERR_cmdTotalDO_Click:
+        ErrorProc(gPOSID & "_cmdTotalDO_Click")
+        GoTo EXIT_cmdTotalDO_Click
         Resume Next
     End Sub
 

@@ -14,7 +14,8 @@ Namespace My
         End Sub
 
         Protected Overrides Sub OnCreateMainForm()
-            If Global.AP601.bmStart.InitApp() Then Me.MainForm = Global.AP601.My.Forms.fmAP601
+            If Not Global.AP601.bmStart.InitApp() Then End
+            Me.MainForm = Global.AP601.My.Forms.fmAP601
         End Sub
     End Class
 End Namespace

@@ -334,7 +334,7 @@ err_Renamed:
                     lblMsg.Text = _T("資料已新增", "")
                     ' The last order is remembered under AP601/LASTPO in the application settings.
                     SaveSetting("AP601", "LASTPO", "ORDERNO", txtOrderNo.Text)
-                    SaveSetting("AP601", "LASTPO", "ORDERDATE", Format(txtOrderDate.Text, "YYYYMMDD"))
+                    SaveSetting("AP601", "LASTPO", "ORDERDATE", FormatFS(txtOrderDate.Text, "YYYYMMDD"))
                     SaveSetting("AP601", "LASTPO", "PAID", Val(txtPayedAmt.Text))
                     Call RefreshFGListRow()
                     Call SetBrowseMode()

@@ -622,6 +622,8 @@ ErrHandler:
         ' Rows are shown only in browse mode. mvFormMode is an Object, so this is a late-bound
         ' string comparison.
         If mvFormMode <> "BROWSEMODE" Then
+            ' A row selected outside browse mode (a saved or copied order) is the one the details show.
+            vDoRowColChange = Me.fgList.Row
             Exit Sub
         End If
 

@@ -10,10 +10,9 @@ Imports System.IO
 Public Class DataAccessTests
     Implements IDisposable
 
-    Private Const PG As String = "DRIVER={PostgreSQL Unicode};SERVER=localhost;PORT=5432;DATABASE=ap601;UID=ap601;PWD=ap601"
     Private Const SHIPTERM_SQL As String = "Select Code , Dscp From xxCode  Where CodeType = 'ShipTerm' Order by Code "
     Private ReadOnly mFC As New FitsConnection(PG)
-    Private ReadOnly msKey As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 12)
+    Private ReadOnly msKey As String = Tag("T", 12)
 
     Public Sub Dispose() Implements IDisposable.Dispose
         mFC.Close()

@@ -4,7 +4,6 @@ Option Explicit On
 Imports System.ComponentModel
 Imports System.IO
 Imports System.Linq
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -13,79 +12,20 @@ Imports System.Windows.Forms
 ''' folder and settings tab, the log files and the clock; then the rules they rest on.
 ''' </summary>
 Public Class MainWindowTests
-
-    ''' <summary>The main window, out of an add or modify a test left open.</summary>
-    Private Function Reset() As fmAP601
-        Dim lForm As fmAP601 = MainForm()
-        If lForm.cmdCancel.Enabled Then lForm.cmdCancel.PerformClick()
-        Return lForm
-    End Function
-
-    ''' <summary>新增, ship date in piDays days, the customer, two cakes from the menu picker, 確認; the new order's number.</summary>
-    Private Function NewOrder(psName As String, Optional piDays As Integer = 30) As String
-        Dim lForm As fmAP601 = Reset()
-        lForm.cmdAddnew.PerformClick()
-        lForm.txtShipDate.Text = Format(Today.AddDays(piDays), "yyyy/MM/dd")
-        lForm.txtCustName.Text = psName
-        lForm.txtTEL1.Text = "0223456789"
-        Answer(Of fmSelectItem)(Sub(f)
-                                    Btn(f, "草莓蛋糕").PerformClick()
-                                    Btn(f, "巧克力蛋糕").PerformClick()
-                                    f.cmdOK.PerformClick()
-                                End Sub)
-        lForm.cmdAddItem.PerformClick()
-        lForm.cmdExec.PerformClick()
-        Return lForm.txtOrderNo.Text
-    End Function
-
-    ''' <summary>查詢 on the customer name (a part of it finds all that hold it).</summary>
-    Private Function Find(psName As String) As fmAP601
-        Dim lForm As fmAP601 = Reset()
-        Answer(Of fmQuery)(Sub(f)
-                               f.cmdClear.PerformClick()
-                               f.txtCustName.Text = psName
-                               f.cmdOK.PerformClick()
-                           End Sub)
-        lForm.cmdQuery.PerformClick()
-        Return lForm
-    End Function
-
-    Private Shared Function NewTag() As String
-        Return "W" & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
-    ''' <summary>Raises a control's event as the user's action does (OnDoubleClick, OnValidating).</summary>
-    Private Shared Sub Raise(pCtl As Control, psMethod As String, pArgs As EventArgs)
-        GetType(Control).GetMethod(psMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pCtl, {pArgs})
-    End Sub
-
-    Private Shared Sub DblClick(pCtl As Control)
-        Raise(pCtl, "OnDoubleClick", EventArgs.Empty)
-    End Sub
+    Inherits UITest
 
     ''' <summary>Leaving the field: False when its check keeps the focus there.</summary>
     Private Shared Function Valid(pCtl As Control) As Boolean
         Dim le As New CancelEventArgs
-        Raise(pCtl, "OnValidating", le)
+        Raise(pCtl, "Validating", le)
         Return Not le.Cancel
     End Function
 
-    ''' <summary>Runs pAction as the customer build psCustApp (what gvCustApp selects), then the build the start read.</summary>
-    Private Shared Sub AsBuild(psCustApp As String, pAction As Action)
-        Dim lsOld As String = gvCustApp
-        gvCustApp = psCustApp
-        Try
-            pAction()
-        Finally
-            gvCustApp = lsOld
-        End Try
-    End Sub
-
     <Fact>
     Public Sub BrowseButtonsAndTheListMoveThroughTheFoundOrders()
-        Dim lsTag As String = NewTag()
-        Dim lsNo() As String = {NewOrder(lsTag & "A", 30), NewOrder(lsTag & "B", 20), NewOrder(lsTag & "C", 10)}
-        Dim lForm As fmAP601 = Find(lsTag)          ' latest ship date first: A, B, C
+        Dim lsTag As String = Tag("W")
+        Dim lsNo() As String = {AddOrder(lsTag & "A"), AddOrder(lsTag & "B", piDays:=20), AddOrder(lsTag & "C", piDays:=10)}
+        Dim lForm As fmAP601 = Query(lsTag)          ' latest ship date first: A, B, C
         Dim lsSeen As New List(Of String)
         For Each lBtn As Button In {lForm.cmdLast, lForm.cmdLast, lForm.cmdPrevious, lForm.cmdFirst, lForm.cmdNext}
             lBtn.PerformClick()
@@ -94,7 +34,7 @@ Public Class MainWindowTests
         Dim liItems As Integer = lForm.fgItem.Rows
         lForm.fgList.Row = 3                        ' a click on the last row
         Dim lsClicked As String = lForm.txtCustName.Text
-        DblClick(lForm.fgList)
+        Raise(lForm.fgList, "DoubleClick")
         Dim liTab As Integer = lForm.TabPage.SelectedIndex
         lForm.cmdBrowse.PerformClick()
         Assert.Equal({lsNo(2) & " 第3/3筆資料", lsNo(2) & " RecEOF", lsNo(1) & " 第2/3筆資料", lsNo(0) & " 第1/3筆資料", lsNo(1) & " 第2/3筆資料"}, lsSeen)
@@ -106,13 +46,13 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub RowPickedAfterAnOrderIsSavedShowsThatRowsOrder()
-        Dim lsTag As String = NewTag()
-        Dim lsFirst As String = NewOrder(lsTag & "A", 30)
-        NewOrder(lsTag & "B", 20)
-        Dim lForm As fmAP601 = Find(lsTag)
+        Dim lsTag As String = Tag("W")
+        Dim lsFirst As String = AddOrder(lsTag & "A")
+        AddOrder(lsTag & "B", piDays:=20)
+        Dim lForm As fmAP601 = Query(lsTag)
         lForm.cmdLast.PerformClick()
         lForm.cmdFirst.PerformClick()
-        NewOrder(lsTag & "C", 10)                   ' the list goes to the new order's row
+        AddOrder(lsTag & "C", piDays:=10)     ' the list goes to the new order's row
         lForm.fgList.Row = 1
         Assert.Equal(lsFirst, lForm.txtOrderNo.Text)
         Assert.Equal(lsTag & "A", lForm.txtCustName.Text)
@@ -120,28 +60,16 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub PickersKeypadsAndCopyButtonsFillTheHeader()
-        Dim lForm As fmAP601 = Reset()
+        Dim lForm As fmAP601 = ResetForm()
         lForm.cmdAddnew.PerformClick()
-        Answer(Of frmDate)(Sub(f)
-                               f.calDate.SetDate(New Date(2030, 1, 2))
-                               f.cmdOK.PerformClick()
-                           End Sub)
-        DblClick(lForm.txtShipDate)
-        Answer(Of frmCombo)(Sub(f)
-                                f.fgCode.Row = 2                ' OrderType 1, 2, MD
-                                f.cmdOK.PerformClick()
-                            End Sub)
-        DblClick(lForm.txtOrderType)
-        Answer(Of frmANumKey)(Sub(f)
-                                  f.txtValue.Text = "0912345678"
-                                  f.cmdOK.PerformClick()
-                              End Sub)
-        DblClick(lForm.txtTEL2)
-        Answer(Of frmNumKey)(Sub(f)
-                                 f.txtValue.Text = "100"
-                                 f.cmdOK.PerformClick()
-                             End Sub)
-        DblClick(lForm.txtPayedAmt)
+        PickDate(New Date(2030, 1, 2))
+        Raise(lForm.txtShipDate, "DoubleClick")
+        PickCode("2")                               ' OrderType 1, 2, MD
+        Raise(lForm.txtOrderType, "DoubleClick")
+        Key(Of frmANumKey)("0912345678")
+        Raise(lForm.txtTEL2, "DoubleClick")
+        Key(Of frmNumKey)("100")
+        Raise(lForm.txtPayedAmt, "DoubleClick")
         lForm.txtCustName.Text = "Copy"
         lForm.txtAddr.Text = "Road 9"
         lForm.cmdEdit2.PerformClick()
@@ -154,7 +82,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub WrongDatesAndUnknownCodesKeepTheFocusAndSaySo()
-        Dim lForm As fmAP601 = Reset()
+        Dim lForm As fmAP601 = ResetForm()
         Dim lsGot As New List(Of String)
         lForm.cmdAddnew.PerformClick()
         Dim lBoxes() As TextBox = {lForm.txtOrderDate, lForm.txtShipDate, lForm.txtOrderType, lForm.txtINVType}
@@ -171,9 +99,9 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ModifyRewritesHeaderAndLinesKeepsTheOldCopyAndRefreshesTheRow()
-        Dim lsTag As String = NewTag()
-        Dim lsNo As String = NewOrder(lsTag)
-        Dim lForm As fmAP601 = Find(lsTag)
+        Dim lsTag As String = Tag("W")
+        Dim lsNo As String = AddOrder(lsTag)
+        Dim lForm As fmAP601 = Query(lsTag)
         Dim ldStart As Date = Now.AddSeconds(-1)
         lForm.cmdUpdate.PerformClick()
         lForm.txtCustName.Text = lsTag & "M"
@@ -194,10 +122,10 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ShipDateLockRefusesToModifyOrSaveWithinItsDays()
-        Dim lsTag As String = NewTag()
-        NewOrder(lsTag & "F", 30)
-        NewOrder(lsTag & "N", 2)
-        Dim lForm As fmAP601 = Find(lsTag)          ' F, then N
+        Dim lsTag As String = Tag("W")
+        AddOrder(lsTag & "F")
+        AddOrder(lsTag & "N", piDays:=2)
+        Dim lForm As fmAP601 = Query(lsTag)          ' F, then N
         Dim lbBrowse, lbEditing As Boolean
         Messages.Clear()
         goFC.ExecuteParam("Insert Into Param (ParamName, ParamValue) Values ('POShipDateCheck', '3')")
@@ -222,9 +150,9 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub CancelDropsTheEditsOfAModifyAndOfAnAdd()
-        Dim lsTag As String = NewTag()
-        NewOrder(lsTag)
-        Dim lForm As fmAP601 = Find(lsTag)
+        Dim lsTag As String = Tag("W")
+        AddOrder(lsTag)
+        Dim lForm As fmAP601 = Query(lsTag)
         lForm.cmdUpdate.PerformClick()
         lForm.txtCustName.Text = "Changed"
         lForm.fgItem.Row = 1
@@ -242,14 +170,11 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub VoidZeroesTheOrderWithTheReasonPicked()
-        Dim lsTag As String = NewTag()
-        Dim lsNo As String = NewOrder(lsTag)
-        Dim lForm As fmAP601 = Find(lsTag)
+        Dim lsTag As String = Tag("W")
+        Dim lsNo As String = AddOrder(lsTag)
+        Dim lForm As fmAP601 = Query(lsTag)
         Click(Of frmSure)("cmdOK")
-        Answer(Of frmCombo)(Sub(f)
-                                f.fgCode.Row = 2                ' VOIDNOTE 1, 2
-                                f.cmdOK.PerformClick()
-                            End Sub)
+        PickCode("2")                               ' VOIDNOTE 1, 2
         lForm.cmdDelete.PerformClick()
         Dim lrs As FitsRS = goFC.ExecuteParam("Select Amt, PayedAmt, Status, Remark From PO_H Where OrderNo = ?", lsNo)
         Dim lrsI As FitsRS = goFC.ExecuteParam("Select Sum(Qty) as Qty, Sum(Amt) as Amt, Min(Remark) as R1, Max(Remark) as R2 From PO_I Where OrderNo = ?", lsNo)
@@ -261,16 +186,13 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub VoidWithoutReasonCodesTakesATypedReasonAndVoidingAgainSaysSo()
-        Dim lsTag As String = NewTag()
-        Dim lsNo As String = NewOrder(lsTag)
-        Dim lForm As fmAP601 = Find(lsTag)
+        Dim lsTag As String = Tag("W")
+        Dim lsNo As String = AddOrder(lsTag)
+        Dim lForm As fmAP601 = Query(lsTag)
         goFC.ExecuteParam("Update xxCode Set CodeType = 'VOIDNOTE-' Where CodeType = 'VOIDNOTE'")
         Try
             Click(Of frmSure)("cmdOK")
-            Answer(Of frmANumKey)(Sub(f)
-                                      f.txtValue.Text = "DUP"
-                                      f.cmdOK.PerformClick()
-                                  End Sub)
+            Key(Of frmANumKey)("DUP")
             lForm.cmdDelete.PerformClick()
         Finally
             goFC.ExecuteParam("Update xxCode Set CodeType = 'VOIDNOTE' Where CodeType = 'VOIDNOTE-'")
@@ -284,13 +206,10 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub CopyMakesANewOrderOnThePickedShipDateWithTheLines()
-        Dim lsTag As String = NewTag()
-        Dim lsNo As String = NewOrder(lsTag)
-        Dim lForm As fmAP601 = Find(lsTag)
-        Answer(Of frmDate)(Sub(f)
-                               f.calDate.SetDate(Today.AddDays(40))
-                               f.cmdOK.PerformClick()
-                           End Sub)
+        Dim lsTag As String = Tag("W")
+        Dim lsNo As String = AddOrder(lsTag)
+        Dim lForm As fmAP601 = Query(lsTag)
+        PickDate(Today.AddDays(40))
         lForm.cmdCopyPO.PerformClick()
         Dim lsNew As String = lForm.txtOrderNo.Text
         Dim lsListed As String = lForm.fgList(lForm.fgList.Row, 3)
@@ -308,8 +227,8 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub StlDataCheckRefusesEachMissingField()
-        Dim lsTag As String = NewTag()
-        Dim lForm As fmAP601 = Reset()
+        Dim lsTag As String = Tag("W")
+        Dim lForm As fmAP601 = ResetForm()
         Dim lsSteps() As String = {"txtAddr=mail", "txtAddr=a@b.c|txtUBNo=123", "txtUBNo=12345678", "txtOrderType=2", "txtTEL2=0912345678",
             "txtINVType=2", "txtCustName=" & lsTag, "txtShipTerm=宅配", "txtShipTime=1000", "txtShipCustName=" & lsTag}
         Messages.Clear()
@@ -331,9 +250,9 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub StlS2SwapFollowsIntoTheChildOrdersAndItsRefusals()
-        Dim lsTag As String = NewTag()
+        Dim lsTag As String = Tag("W")
         Dim lsChild As String = lsTag & "-1"
-        Dim lForm As fmAP601 = Reset()
+        Dim lForm As fmAP601 = ResetForm()
         ' A set order (S1 and two S2 sides) with a deposit short of its amount, and a split-delivery child order.
         goFC.ExecuteParam("Insert Into PO_H (SourceID, OrderType, OrderNo, OrderDate, CustName, Addr, TEL2, INVType, ShipDate, ShipTerm, " &
             "ShipCustName, ShipTEL2, PayedAmt, Amt, Status, StoreID) Values ('S001', '2', ?, ?, ?, 'a@b.c', '0912', '2', ?, '門市自取', ?, '0912', 100, 250, '已付訂', 'S001')",
@@ -344,16 +263,13 @@ Public Class MainWindowTests
             "(?, 1, 10001, '紅茶', 'S2', 'D001', 0, 1, 0)", lsTag, lsTag, lsTag, lsChild)
         Messages.Clear()
         AsBuild("STL", Sub()
-                           lForm = Find(lsTag)
+                           lForm = Query(lsTag)
                            lForm.fgList.Row = Enumerable.Range(1, lForm.fgList.Rows - 1).First(Function(i) lForm.fgList(i, 3) = lsTag)
                            lForm.cmdUpdate.PerformClick()
                            lForm.cmdUpdS2Item.Visible = True    ' as the STL start shows it
                            lForm.fgItem.Row = 1
                            lForm.cmdUpdS2Item.PerformClick()    ' not an S2 line
-                           Answer(Of frmNumKey)(Sub(f)
-                                                    f.txtValue.Text = "2"
-                                                    f.cmdOK.PerformClick()
-                                                End Sub)
+                           Key(Of frmNumKey)("2")
                            lForm.cmdDelItem.PerformClick()      ' 修改明細: not fewer than 2
                            lForm.fgItem.Row = 2
                            lForm.cmdDelItem.PerformClick()      ' 修改明細 of a side
@@ -374,12 +290,12 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub MilkRefusesToModifyAPickedUpOrder()
-        Dim lsTag As String = NewTag()
+        Dim lsTag As String = Tag("W")
         Dim lbBrowse As Boolean
-        goFC.ExecuteParam("Update PO_H Set Status = '已取貨' Where OrderNo = ?", NewOrder(lsTag))
+        goFC.ExecuteParam("Update PO_H Set Status = '已取貨' Where OrderNo = ?", AddOrder(lsTag))
         Messages.Clear()
         AsBuild("MILK", Sub()
-                            Dim lForm As fmAP601 = Find(lsTag)
+                            Dim lForm As fmAP601 = Query(lsTag)
                             lForm.cmdUpdate.PerformClick()
                             lbBrowse = lForm.cmdUpdate.Enabled
                         End Sub)
@@ -389,21 +305,21 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub FolderButtonKeepsThePickedSendFolder()
-        Dim lForm As fmAP601 = Reset()
-        Dim lsOld As String = GetSetting("AP7", "AP601", "txtSendDir", ""), lsOldShown As String = lForm.textSendDir.Text
-        Dim lsKept As String
+        Dim lForm As fmAP601 = ResetForm()
+        Dim lsOldShown As String = lForm.textSendDir.Text, lsKept As String = "", lsShown As String = "", liFiles As Integer
         ' Mono's folder browser: its Personal node, then OK.
         Answer(Of Form)(Sub(f)
                             Dim lTree As TreeView = f.Controls.OfType(Of TreeView).First()
                             lTree.SelectedNode = lTree.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Personal")
                             f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
                         End Sub)
-        lForm.TabPage.SelectedIndex = 2                 ' 傳送訂單
-        lForm.cmdSelectPODir.PerformClick()
-        lsKept = GetSetting("AP7", "AP601", "txtSendDir", "")
-        Dim lsShown As String = lForm.textSendDir.Text
-        Dim liFiles As Integer = lForm.fgFile.Rows - 1
-        If lsOld = "" Then DeleteSetting("AP7", "AP601", "txtSendDir") Else SaveSetting("AP7", "AP601", "txtSendDir", lsOld)
+        WithSetting("AP7", "AP601", "txtSendDir", Nothing, Sub()
+                                                               lForm.TabPage.SelectedIndex = 2     ' 傳送訂單
+                                                               lForm.cmdSelectPODir.PerformClick()
+                                                               lsKept = GetSetting("AP7", "AP601", "txtSendDir", "")
+                                                               lsShown = lForm.textSendDir.Text
+                                                               liFiles = lForm.fgFile.Rows - 1
+                                                           End Sub)
         lForm.textSendDir.Text = lsOldShown
         Dim lsHome As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
         Assert.Equal(lsHome, lsShown)
@@ -413,7 +329,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SettingsTickIsKeptForTheNextStartAndUsed()
-        Dim lForm As fmAP601 = Reset()
+        Dim lForm As fmAP601 = ResetForm()
         Dim lbKept, lbEditable As Boolean
         lForm.chkUnlockSourceID.Checked = True
         Try
@@ -433,17 +349,17 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub LogAndErrorFilesOpenOnDoubleClickAndTheClockRuns()
-        Dim lForm As fmAP601 = Reset()
+        Dim lForm As fmAP601 = ResetForm()
         Dim lsLogFile As String = gLOGFile
         File.AppendAllText(gERRFile, "")
-        DblClick(lForm.lblDate)
-        DblClick(lForm.lblMode)
+        Raise(lForm.lblDate, "DoubleClick")
+        Raise(lForm.lblMode, "DoubleClick")
         Dim lViewers As List(Of Form) = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = gLOGFile Or f.Text = gERRFile).ToList()
         Dim lsLog As String = lViewers.First(Function(f) f.Text = gLOGFile).Controls(0).Text
         lViewers.ForEach(Sub(f) f.Close())
         gLOGFile &= ".none"
         Try
-            DblClick(lForm.lblDate)
+            Raise(lForm.lblDate, "DoubleClick")
         Finally
             gLOGFile = lsLogFile
         End Try

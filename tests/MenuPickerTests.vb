@@ -9,6 +9,7 @@ Imports System.Windows.Forms
 ''' then the rules they rest on (discount arithmetic, the password, a set item's side rows, quantity 0).
 ''' </summary>
 Public Class MenuPickerTests
+    Inherits UITest
     Private msSubTotal As String
 
     ''' <summary>
@@ -43,24 +44,8 @@ Public Class MenuPickerTests
     ''' </summary>
     Private Sub TypeKeys(f As Form, psKeys As String)
         For Each lc As Char In psKeys
-            GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyPressEventArgs(lc)})
+            Raise(f, "KeyPress", New KeyPressEventArgs(lc))
         Next
-    End Sub
-
-    ''' <summary>Answers the next keypad (frmNumKey or frmANumKey) with psValue.</summary>
-    Private Sub Key(psValue As String)
-        Answer(Of frmNumKey)(Sub(k)
-                                 k.txtValue.Text = psValue
-                                 k.cmdOK.PerformClick()
-                             End Sub)
-    End Sub
-
-    ''' <summary>Answers the next pick list with the row of code psCode.</summary>
-    Private Sub PickCode(psCode As String)
-        Answer(Of frmCombo)(Sub(c)
-                                c.fgCode.Row = Enumerable.Range(1, c.fgCode.Rows - 1).First(Function(i) c.fgCode(i, 0) = psCode)
-                                c.cmdOK.PerformClick()
-                            End Sub)
     End Sub
 
     <Fact>
@@ -112,7 +97,7 @@ Public Class MenuPickerTests
         Messages.Clear()
         Dim lsLines = Pick(Sub(f)
                                Click(Of frmNumKey)("cmdCancel")
-                               Key("1200")
+                               Key(Of frmNumKey)("1200")
                                Tap(f, "蛋糕", "客製蛋糕", "客製蛋糕")
                                Tap(f, "麵包", "季節麵包")
                                TypeKeys(f, "X99" & vbCr)
@@ -162,7 +147,7 @@ Public Class MenuPickerTests
         Dim lsLines = Pick(Sub(f)
                                Tap(f, "蛋糕", "草莓蛋糕", "巧克力蛋糕")
                                f.fgTmp.Row = 1
-                               Key("3")
+                               Key(Of frmNumKey)("3")
                                f.cmdQty.PerformClick()
                                f.cmdQtyAdd.PerformClick()
                                f.cmdQtyMinus.PerformClick()
@@ -186,7 +171,7 @@ Public Class MenuPickerTests
                                Click(Of frmSure)("cmdOK")
                                f.cmdQtyAdd.PerformClick()
                                lsQtys = f.fgTmp(2, 3) & f.fgTmp(3, 3) & f.fgTmp(4, 3) & "/" & f.lblSubTotal.Text
-                               Key("0")
+                               Key(Of frmNumKey)("0")
                                f.cmdQty.PerformClick()
                            End Sub)
         Assert.Equal("222/950", lsQtys)
@@ -255,15 +240,15 @@ Public Class MenuPickerTests
     Public Sub DiscountAmountsArePercentRoundedPerPortionOrTyped()
         Dim lsLines = Pick(Sub(f)
                                Tap(f, "麵包", "菠蘿麵包")
-                               Key("3")
+                               Key(Of frmNumKey)("3")
                                f.cmdQty.PerformClick()
-                               Key("2")
+                               Key(Of frmNumKey)("2")
                                PickCode("90%")
                                f.cmdItemDO.PerformClick()
                                PickCode("90%")
                                f.cmdTotalDO.PerformClick()
                                PickCode("S")
-                               Key("9")
+                               Key(Of frmNumKey)("9")
                                f.cmdTotalDO.PerformClick()
                            End Sub)
         Assert.Equal({"菠蘿麵包|ND單價|3|105|", "菠蘿麵包-九折|ND|2|-6|", "總額折價-九折|ND|1|-10|", "總額折價-折價(輸入金額)|ND|1|-9|"}, lsLines)
@@ -279,9 +264,9 @@ Public Class MenuPickerTests
             Messages.Clear()
             Dim lsLines = Pick(Sub(f)
                                    Btn(f.pnlMenuItem, "草莓蛋糕").PerformClick()
-                                   Key("0000")
+                                   Key(Of frmNumKey)("0000")
                                    f.cmdTotalDO.PerformClick()
-                                   Key("1234")
+                                   Key(Of frmNumKey)("1234")
                                    PickCode("90%")
                                    f.cmdItemDO.PerformClick()
                                End Sub, lForm)
@@ -312,7 +297,7 @@ Public Class MenuPickerTests
     Public Sub UpAndDownMoveTheLine()
         Dim lsUp As String = ""
         Dim lsLines = Pick(Sub(f)
-                               Key("100")
+                               Key(Of frmNumKey)("100")
                                Tap(f, "蛋糕", "草莓蛋糕", "巧克力蛋糕", "客製蛋糕")
                                f.fgTmp.Row = 2
                                f.cmdItemUp.PerformClick()

@@ -11,10 +11,10 @@ Imports C1.Win.C1FlexGrid.Classic
 ''' against the local PostgreSQL database ap601 (db/setup.sh). Rows a test adds use a key of its own.
 ''' </summary>
 Public Class ModuleTests
+    Inherits UITest
     Implements IDisposable
 
-    Private Const PG As String = "DRIVER={PostgreSQL Unicode};SERVER=localhost;PORT=5432;DATABASE=ap601;UID=ap601;PWD=ap601"
-    Private ReadOnly msKey As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 12)
+    Private ReadOnly msKey As String = Tag("T", 12)
     Private ReadOnly msFile As String = Path.GetTempFileName()
 
     Public Sub New()

@@ -8,6 +8,7 @@ Imports System.IO
 ''' joins it. Head office is the local vsftpd that tests/run.sh starts (tests/vsftpd.conf).
 ''' </summary>
 Public Class OrderFileTests
+    Inherits UITest
 
     ''' <summary>The file of order psOrderNo in folder psDir.</summary>
     Private Shared Function OrderFile(psDir As String, psOrderNo As String) As String
@@ -16,8 +17,8 @@ Public Class OrderFileTests
 
     <Fact>
     Public Sub SavedOrderFileHoldsHeaderAndLinesAndIsBackedUp()
-        Dim lsName As String = "File" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim lsFile As String = OrderFile(MainForm().textSendDir.Text, StartTests.AddOrder(lsName))
+        Dim lsName As String = Tag("File")
+        Dim lsFile As String = OrderFile(MainForm().textSendDir.Text, AddOrder(lsName))
         Dim lsLines() As String = File.ReadAllLines(lsFile)
         Assert.Equal(5, lsLines.Length)
         Assert.Equal({"TABLECSV_PO_H", "TABLECSV_PO_I"}, {lsLines(0), lsLines(2)})
@@ -36,7 +37,7 @@ Public Class OrderFileTests
         Messages.Clear()
         lForm.chkAutoSendPO.Checked = True
         Try
-            lsOrderNo = StartTests.AddOrder("Send" & Guid.NewGuid().ToString("N").Substring(0, 8))
+            lsOrderNo = AddOrder(Tag("Send"))
         Finally
             lForm.chkAutoSendPO.Checked = False
         End Try

@@ -11,11 +11,12 @@ Imports System.Windows.Forms
 ''' stand-in received is read from the preview (vsp.DocumentText) or from the files PrintDoc wrote.
 ''' </summary>
 Public Class PrintTests
+    Inherits UITest
 
     ''' <summary>Saves an order of two lines, 草莓蛋糕 450 x1 and 巧克力蛋糕 480 x piQty, deposit 300; returns its number.</summary>
     Private Function SaveOrder(psCustName As String, Optional piQty As Integer = 2, Optional psStatus As String = "",
                                Optional psShipTerm As String = "", Optional psParent As String = "") As String
-        Dim lsNo As String = "P" & Guid.NewGuid().ToString("N").Substring(0, 10)
+        Dim lsNo As String = Tag("P", 10)
         MainForm()
         Assert.True(New PO_H With {.OrderNo = lsNo, .OrderType = If(psParent = "", "1", "MD"), .OrderDate = "2026/01/02", .ShipDate = "2026/02/03",
                     .ShipTime = "10:00", .ShipTerm = psShipTerm, .CustName = psCustName, .TEL1 = "0223456789", .TEL2 = "0912345678",
@@ -26,18 +27,6 @@ Public Class PrintTests
                         .PriceCap = "6吋", .Qty = CDec(ls(4)), .Amt = CDec(ls(3)) * CDec(ls(4)), .ItemType = "NT", .StoreID = gStoreID}.AddNew(goFC))
         Next
         Return lsNo
-    End Function
-
-    ''' <summary>查詢 the orders whose customer name holds psCustName into the list; the first one is shown.</summary>
-    Private Function Query(psCustName As String) As fmAP601
-        Dim lForm As fmAP601 = MainForm()
-        Answer(Of fmQuery)(Sub(f)
-                               f.cmdClear.PerformClick()
-                               f.txtCustName.Text = psCustName
-                               f.cmdOK.PerformClick()
-                           End Sub)
-        lForm.cmdQuery.PerformClick()
-        Return lForm
     End Function
 
     ''' <summary>Clicks pButton and returns the text of the preview it shows.</summary>
@@ -55,24 +44,17 @@ Public Class PrintTests
     Private Function PrintByTM(pForm As fmAP601, psPrinter As String, pbOneCopy As Boolean) As String()
         Dim lsDir As String = Path.Combine(Path.GetTempPath(), "ap601print_" & Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("AP601_PRINT_DIR", lsDir)
-        SaveSetting("AP7", "KP", "CPrinter", psPrinter)
         pForm.chkT88OrderNoCopy.Checked = pbOneCopy
         pForm.chkPrintByTM.Checked = True
-        pForm.cmdPrintOrder.PerformClick()
+        WithSetting("AP7", "KP", "CPrinter", psPrinter, AddressOf pForm.cmdPrintOrder.PerformClick)
         pForm.chkPrintByTM.Checked = False
         pForm.chkT88OrderNoCopy.Checked = False
-        DeleteSetting("AP7", "KP", "CPrinter")
         Return Directory.GetFiles(lsDir).OrderBy(Function(s) s, StringComparer.Ordinal).ToArray()
     End Function
 
-    ''' <summary>Raises the Click of a hidden button (PerformClick passes over a button that can't be selected).</summary>
-    Private Sub ClickHidden(pButton As Button)
-        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(pButton, {EventArgs.Empty})
-    End Sub
-
     <Fact>
     Public Sub PrintOrderPreviewHoldsAccountingAndCustomerCopiesOrOneCopy()
-        Dim lsName As String = "Prn" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim lsName As String = Tag("Prn")
         Dim lsNo As String = SaveOrder(lsName)
         Dim lForm As fmAP601 = Query(lsName)
         lForm.chkPrintSign.Checked = False
@@ -94,15 +76,13 @@ Public Class PrintTests
 
     <Fact>
     Public Sub PrintOrderSTLContractFromTheDatabaseHasAPagePerChildOrder()
-        Dim lsName As String = "Stl" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim lsName As String = Tag("Stl")
         Dim lsNo As String = SaveOrder(lsName, psShipTerm:="分批交貨")
         Dim lsChild As String = SaveOrder(Mid(lsName, 4), 1, psParent:=lsNo)
         SaveOrder(Mid(lsName, 4), 1, "已作廢", psParent:=lsNo)
         Dim lForm As fmAP601 = Query(lsName)
-        Dim lsApp As String = gvCustApp
-        gvCustApp = "STL"
-        Dim lsPages() As String = Split(Preview(lForm.cmdPrintOrder), vbFormFeed)
-        gvCustApp = lsApp
+        Dim lsPages() As String = {}
+        AsBuild("STL", Sub() lsPages = Split(Preview(lForm.cmdPrintOrder), vbFormFeed))
         Assert.Equal(2, lsPages.Length)
         Assert.Contains("訂 購 合 約 單" & vbCrLf & "訂單編號:" & lsNo, lsPages(0))
         Assert.Contains("2 | C002 | 巧克力蛋糕 | 480 | 2 |  | " & lsNo, lsPages(0))
@@ -114,7 +94,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub PrintOrderByTM88SendsBothSlipsToTheRegistryPrinter()
-        Dim lsName As String = "Tm" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim lsName As String = Tag("Tm")
         Dim lsNo As String = SaveOrder(lsName)
         Dim lForm As fmAP601 = Query(lsName)
         Dim lsFiles() As String = PrintByTM(lForm, "TM88", False)
@@ -131,7 +111,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub PrintOrderOnNIPPrintsOneThreeColumnSlip()
-        Dim lsName As String = "Nip" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim lsName As String = Tag("Nip")
         Dim lsNo As String = SaveOrder(lsName)
         Dim lsFiles() As String = PrintByTM(Query(lsName), "NIP", True)
         Assert.Single(lsFiles)
@@ -143,7 +123,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub PrintOrderDoesNothingInAddOrModifyMode()
-        Dim lsName As String = "Mode" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim lsName As String = Tag("Mode")
         SaveOrder(lsName)
         Dim lForm As fmAP601 = Query(lsName)
         Messages.Clear()
@@ -159,7 +139,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub OrderListPrintsEveryListedOrderAndTheTotal()
-        Dim lsName As String = "Lst" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim lsName As String = Tag("Lst")
         Dim lsNo1 As String = SaveOrder(lsName & "A")
         Dim lsNo2 As String = SaveOrder(lsName & "B", 1)
         Dim lsDoc As String = Preview(Query(lsName).cmdPrintOrderList)
@@ -171,7 +151,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub OrderStatisticsPrintsStoreStatusTotalsAndSummaryLines()
-        Dim lsName As String = "Sta" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim lsName As String = Tag("Sta")
         Dim lsNo1 As String = SaveOrder(lsName & "A")
         Dim lsNo2 As String = SaveOrder(lsName & "B", 1, "已取貨")
         Dim lsDoc As String = Preview(Query(lsName).cmdPrintOrderList2)
@@ -183,16 +163,13 @@ Public Class PrintTests
 
     <Fact>
     Public Sub HiddenTM88ListMarksSelectedOrdersShippedUnlessPickedUp()
-        Dim lsName As String = "Shp" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim lsName As String = Tag("Shp")
         Dim lsNo1 As String = SaveOrder(lsName & "A")
         Dim lsNo2 As String = SaveOrder(lsName & "B", 1, "已取貨")
         Dim lForm As fmAP601 = Query(lsName)
-        Dim lsApp As String = gvCustApp
-        gvCustApp = "SP"
         lForm.fgList.Row = 1
         lForm.fgList.RowSel = 2
-        ClickHidden(lForm.cmdTM88List)
-        gvCustApp = lsApp
+        AsBuild("SP", Sub() Raise(lForm.cmdTM88List, "Click"))
         Dim lrs As FitsRS = goFC.ExecuteParam("Select Status, (Select Count(*) From APLog Where Action = '印出貨單' And Detail = OrderNo) As Logs From PO_H Where OrderNo In (?, ?) Order By CustName", lsNo1, lsNo2)
         Assert.Equal("已出貨", lrs("Status"))
         Assert.Equal("1", lrs("Logs"))
@@ -204,7 +181,7 @@ Public Class PrintTests
     <Fact>
     Public Sub HiddenTestButtonPrintsThroughPrintPO()
         Messages.Clear()
-        ClickHidden(MainForm().cmdTest)
+        Raise(MainForm().cmdTest, "Click")
         Application.DoEvents()
         Assert.Contains(Messages, Function(s) s.Contains("xxxxxx"))
     End Sub

@@ -9,7 +9,6 @@ Option Explicit On
 Public Class RecordTests
     Implements IDisposable
 
-    Private Const PG As String = "DRIVER={PostgreSQL Unicode};SERVER=localhost;PORT=5432;DATABASE=ap601;UID=ap601;PWD=ap601"
     ' fmAP601.3.vb DataDisp (the order list) and DataDispItem (the order's lines), by OrderNo.
     Private Const LIST_SQL As String = "Select RNo , SourceID , OrderType ,  OrderNo , OrderDate , ShipDate , ShipTime  , CustName , VIPNo , Addr ," &
         " TEL1 , TEL2 , INVCustName , INVType , PayType  ,  AreaCode , UBNo ,  ShipCustName , ShipAddr , ShipTerm ,  ShipTEL1 ,ShipTEL2 , Discount ," &
@@ -20,7 +19,7 @@ Public Class RecordTests
         "ItemType , ItemCode , DelMark , Remark , POSID ,UserID , UpdUserID , StoreID , FileDate , UpdDate  From PO_I" &
         " Where OrderNo = ? Order by Rno  "
     Private ReadOnly mFC As New FitsConnection(PG)
-    Private ReadOnly msOrderNo As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 12)
+    Private ReadOnly msOrderNo As String = Tag("T", 12)
 
     Public Sub Dispose() Implements IDisposable.Dispose
         mFC.ExecuteParam("Delete From PO_I Where OrderNo = ?", msOrderNo)

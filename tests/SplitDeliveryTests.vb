@@ -12,39 +12,13 @@ Imports C1.Win.C1FlexGrid.Classic
 ''' main window runs for IXLATO) and head-office mode with a server that does not let it in.
 ''' </summary>
 Public Class SplitDeliveryTests
+    Inherits UITest
 
     ''' <summary>An order added in the main window, ship term psShipTerm, shipped in a week: 3 草莓蛋糕, 1 巧克力蛋糕, and with pbSet 下午茶套餐 with 紅茶 and 司康.</summary>
-    Private Function AddOrder(Optional psShipTerm As String = "分批交貨", Optional pbSet As Boolean = False) As String
-        Dim lForm As fmAP601 = MainForm()
-        lForm.cmdAddnew.PerformClick()
-        lForm.txtShipTerm.Text = psShipTerm
-        lForm.txtShipDate.Text = Format(Today.AddDays(7), "yyyy/MM/dd")
-        lForm.txtCustName.Text = "MD" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        lForm.txtTEL1.Text = "0912345678"
-        Answer(Of fmSelectItem)(Sub(f)
-                                    Btn(f, "草莓蛋糕").PerformClick()
-                                    Btn(f, "+1").PerformClick() : Btn(f, "+1").PerformClick()
-                                    Btn(f, "巧克力蛋糕").PerformClick()
-                                    If pbSet Then Btn(f, "套餐").PerformClick() : Btn(f, "下午茶套餐").PerformClick()
-                                    f.cmdOK.PerformClick()
-                                End Sub)
-        If pbSet Then Answer(Of fmSetAuto)(Sub(f) Btn(f, "紅茶").PerformClick()) : Answer(Of fmSetAuto)(Sub(f) Btn(f, "司康").PerformClick())
-        lForm.cmdAddItem.PerformClick()
-        lForm.cmdExec.PerformClick()
-        Return lForm.txtOrderNo.Text
+    Private Function AddMD(Optional psShipTerm As String = "分批交貨", Optional pbSet As Boolean = False) As String
+        Return AddOrder(Tag("MD"), If(pbSet, {"草莓蛋糕", "+1", "+1", "巧克力蛋糕", "套餐", "下午茶套餐"}, {"草莓蛋糕", "+1", "+1", "巧克力蛋糕"}),
+                        Sub(f) f.txtShipTerm.Text = psShipTerm, 7, If(pbSet, {"紅茶", "司康"}, Nothing))
     End Function
-
-    ''' <summary>分批交貨訂單作業 on psOrderNo's row of the main window's list; pAction is done on the screen it opens, which is then left.</summary>
-    Private Sub OpenMD(psOrderNo As String, Optional pAction As Action(Of fmMDOrder) = Nothing)
-        Dim lForm As fmAP601 = MainForm()
-        lForm.TabPage.SelectedIndex = 1
-        lForm.fgList.Row = Enumerable.Range(1, lForm.fgList.Rows - 1).First(Function(i) CStr(lForm.fgList(i, 3)) = psOrderNo)
-        If pAction IsNot Nothing Then Answer(Of fmMDOrder)(Sub(f)
-                                                               pAction(f)
-                                                               f.cmdExit.PerformClick()
-                                                           End Sub)
-        lForm.cmdMDOrder.PerformClick()
-    End Sub
 
     ''' <summary>子單瀏覽, 新增, piQty typed for the first line, ship date and term, 確認.</summary>
     Private Sub AddChild(f As fmMDOrder, piQty As Integer)
@@ -65,14 +39,9 @@ Public Class SplitDeliveryTests
         If Not lGrid.EndEdit() Then lGrid.CancelEdit()
     End Sub
 
-    ''' <summary>A user's click or double click (psEvent "Click" or "DoubleClick") on a control.</summary>
-    Private Sub Raise(pCtl As Control, psEvent As String)
-        GetType(Control).GetMethod("On" & psEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pCtl, {EventArgs.Empty})
-    End Sub
-
     <Fact>
     Public Sub NewChildIsSavedAsAnMDOrderOfItsParent()
-        Dim lsParent As String = AddOrder()
+        Dim lsParent As String = AddMD()
         Dim liChildren As Integer
         OpenMD(lsParent, Sub(f)
                              AddChild(f, 2)
@@ -88,7 +57,7 @@ Public Class SplitDeliveryTests
 
     <Fact>
     Public Sub OpeningAParentShowsWhatIsOrderedShippedAndLeft()
-        Dim lsParent As String = AddOrder()
+        Dim lsParent As String = AddMD()
         OpenMD(lsParent, Sub(f) AddChild(f, 2))
         Dim lsOrderNo As String = "", lsLeft As String = "", lsSum As String = ""
         OpenMD(lsParent, Sub(f)
@@ -106,25 +75,16 @@ Public Class SplitDeliveryTests
 
     <Fact>
     Public Sub PickersFillTheDeliveryFields()
-        Dim lsParent As String = AddOrder()
+        Dim lsParent As String = AddMD()
         Dim lsPicked As String = ""
         OpenMD(lsParent, Sub(f)
                              f.TabPage.SelectedIndex = 1
                              f.cmdAddnew.PerformClick()
-                             Answer(Of frmDate)(Sub(d)
-                                                    d.calDate.SetDate(#2030/1/15#)
-                                                    d.cmdOK.PerformClick()
-                                                End Sub)
+                             PickDate(#2030/1/15#)
                              Raise(f.txtShipDate, "DoubleClick")
-                             Answer(Of frmCombo)(Sub(c)
-                                                     c.fgCode.Row = 2
-                                                     c.cmdOK.PerformClick()
-                                                 End Sub)
+                             PickCode("2")
                              Raise(f.txtShipTerm, "DoubleClick")
-                             Answer(Of frmANumKey)(Sub(k)
-                                                       k.txtValue.Text = "1200"
-                                                       k.cmdOK.PerformClick()
-                                                   End Sub)
+                             Key(Of frmANumKey)("1200")
                              Raise(f.txtShipTime, "DoubleClick")
                              lsPicked = f.txtShipDate.Text & "|" & f.txtShipTerm.Text & "|" & f.txtShipTime.Text
                          End Sub)
@@ -133,7 +93,7 @@ Public Class SplitDeliveryTests
 
     <Fact>
     Public Sub EditedChildKeepsItsNumberAndTakesTheNewQuantity()
-        Dim lsParent As String = AddOrder()
+        Dim lsParent As String = AddMD()
         Dim lsLoaded As String = ""
         OpenMD(lsParent, Sub(f)
                              AddChild(f, 2)
@@ -152,7 +112,7 @@ Public Class SplitDeliveryTests
 
     <Fact>
     Public Sub CancelHidesTheChildPageAndLeaveReturnsToTheMainWindow()
-        Dim lsParent As String = AddOrder()
+        Dim lsParent As String = AddMD()
         Dim lbShown, lbHidden As Boolean, liTab As Integer
         OpenMD(lsParent, Sub(f)
                              f.TabPage.SelectedIndex = 1
@@ -171,7 +131,7 @@ Public Class SplitDeliveryTests
 
     <Fact>
     Public Sub S2QuantitiesFollowTheirSetItem()
-        Dim lsParent As String = AddOrder(, True)
+        Dim lsParent As String = AddMD(, True)
         Dim lsBefore As String = "", lsAfter As String = ""
         OpenMD(lsParent, Sub(f)
                              f.TabPage.SelectedIndex = 1
@@ -189,7 +149,7 @@ Public Class SplitDeliveryTests
 
     <Fact>
     Public Sub StatusBarKeepsTheTimeAndOpensTheLog()
-        Dim lsParent As String = AddOrder()
+        Dim lsParent As String = AddMD()
         Dim lsErr As String = gERRFile
         Dim lbClock, lbLog As Boolean, lsMsg As String = ""
         OpenMD(lsParent, Sub(f)
@@ -211,7 +171,7 @@ Public Class SplitDeliveryTests
 
     <Fact>
     Public Sub UpdateOfAnMDOrderOpensItsParent()
-        Dim lsParent As String = AddOrder()
+        Dim lsParent As String = AddMD()
         OpenMD(lsParent, Sub(f) AddChild(f, 1))
         Dim lsChild As String = goFC.ExecuteParam("Select OrderNo From PO_H Where INVCustName = ?", lsParent)(0)
         Dim lForm As fmAP601 = MainForm()
@@ -233,7 +193,7 @@ Public Class SplitDeliveryTests
 
     <Fact>
     Public Sub QuantityEntryTakesNoMoreThanIsLeftAndOnlyNumbers()
-        Dim lsParent As String = AddOrder()
+        Dim lsParent As String = AddMD()
         Dim lsMsgs As New List(Of String), lsCells As String = ""
         OpenMD(lsParent, Sub(f)
                              f.TabPage.SelectedIndex = 1
@@ -253,10 +213,10 @@ Public Class SplitDeliveryTests
 
     <Fact>
     Public Sub AnOrderNotSplitAndAChildSplitAgainAreRefused()
-        Dim lsPlain As String = AddOrder("外送")
+        Dim lsPlain As String = AddMD("外送")
         Messages.Clear()
         OpenMD(lsPlain)
-        Dim lsParent As String = AddOrder()
+        Dim lsParent As String = AddMD()
         OpenMD(lsParent, Sub(f)
                              f.TabPage.SelectedIndex = 1
                              f.cmdAddnew.PerformClick()
@@ -270,39 +230,35 @@ Public Class SplitDeliveryTests
 
     <Fact>
     Public Sub IXLATOParentCannotGoBelowWhatItsChildrenHold()
-        Dim lsParent As String = AddOrder()
+        Dim lsParent As String = AddMD()
         OpenMD(lsParent, Sub(f) AddChild(f, 2))
         Dim lForm As fmAP601 = MainForm()
-        Dim lsApp As String = gvCustApp, lsRefused As String() = {}
-        gvCustApp = "IXLATO"
-        Try
-            Messages.Clear()
-            lForm.cmdUpdate.PerformClick()
-            lForm.fgItem(1, 16) = 1
-            lForm.cmdExec.PerformClick()
-            lsRefused = Messages.ToArray()
-            lForm.fgItem(1, 16) = 2
-            lForm.cmdExec.PerformClick()
-        Finally
-            gvCustApp = lsApp
-        End Try
+        Dim lsRefused As String() = {}
+        AsBuild("IXLATO", Sub()
+                              Messages.Clear()
+                              lForm.cmdUpdate.PerformClick()
+                              lForm.fgItem(1, 16) = 1
+                              lForm.cmdExec.PerformClick()
+                              lsRefused = Messages.ToArray()
+                              lForm.fgItem(1, 16) = 2
+                              lForm.cmdExec.PerformClick()
+                          End Sub)
         Assert.Equal({"草莓蛋糕已出數量:2" & vbNewLine & "超過修改數量:1"}, lsRefused)
         Assert.Equal("2", goFC.ExecuteParam("Select Qty From PO_I Where OrderNo = ? And ListNo = 1", lsParent)(0))
     End Sub
 
     <Fact>
     Public Sub HeadOfficeThatDoesNotLetItInOpensNothing()
-        Dim lsParent As String = AddOrder()
-        Dim lsHost As String = GetSetting("BKSendBHQ", "FTP", "FtpHostIP")
-        SaveSetting("BKSendBHQ", "FTP", "FtpHostIP", "127.0.0.1")
+        Dim lsParent As String = AddMD()
         goFC.ExecuteParam("Insert Into Param (ParamName, ParamValue) Values ('POHead', 't01')")
         Dim lbChecked As Boolean = True, liLog As Integer = IO.File.ReadAllLines(gLOGFile).Length
         Try
-            Messages.Clear()
-            OpenMD(lsParent)
-            lbChecked = AP601.My.MyProject.Forms.fmMDOrder.CheckShipQty(lsParent, MainForm().fgItem)
+            WithSetting("BKSendBHQ", "FTP", "FtpHostIP", "127.0.0.1", Sub()
+                                                                         Messages.Clear()
+                                                                         OpenMD(lsParent)
+                                                                         lbChecked = AP601.My.MyProject.Forms.fmMDOrder.CheckShipQty(lsParent, MainForm().fgItem)
+                                                                     End Sub)
         Finally
-            SaveSetting("BKSendBHQ", "FTP", "FtpHostIP", lsHost)
             goFC.ExecuteParam("Delete From Param Where ParamName = 'POHead'")
         End Try
         Assert.False(AP601.My.MyProject.Forms.fmMDOrder.Visible)

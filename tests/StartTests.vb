@@ -9,28 +9,11 @@ Imports System.Windows.Forms
 ''' an order added with two menu lines, and found again with 查詢.
 ''' </summary>
 Public Class StartTests
-
-    ''' <summary>新增, the header, two lines from the menu picker, 確認.</summary>
-    Friend Shared Function AddOrder(psCustName As String) As String
-        Dim lForm As fmAP601 = MainForm()
-        lForm.cmdAddnew.PerformClick()
-        lForm.txtShipDate.Text = Format(Today.AddDays(30), "yyyy/MM/dd")
-        lForm.txtCustName.Text = psCustName
-        lForm.txtTEL1.Text = "0912345678"
-        Answer(Of fmSelectItem)(Sub(f)
-                                    For Each lsItem As String In {"草莓蛋糕", "巧克力蛋糕"}
-                                        Btn(f, lsItem).PerformClick()
-                                    Next
-                                    f.cmdOK.PerformClick()
-                                End Sub)
-        lForm.cmdAddItem.PerformClick()
-        lForm.cmdExec.PerformClick()
-        Return lForm.txtOrderNo.Text
-    End Function
+    Inherits UITest
 
     <Fact>
     Public Sub AddedOrderIsSavedWithItsLinesAndListed()
-        Dim lsName As String = "Add" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim lsName As String = Tag("Add")
         Dim lsOrderNo As String = AddOrder(lsName)
         Dim lrs As FitsRS = goFC.ExecuteParam("Select Amt, (Select Sum(Amt) From PO_I Where PO_I.OrderNo = PO_H.OrderNo) as ItemAmt, (Select Count(*) From PO_I Where PO_I.OrderNo = PO_H.OrderNo) as Items From PO_H Where CustName = ?", lsName)
         Assert.False(lrs.EOF)
@@ -43,7 +26,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub QueryBringsTheMatchingOrderIntoListAndDetails()
-        Dim lsName As String = "Qry" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim lsName As String = Tag("Qry")
         Dim lsOrderNo As String = AddOrder(lsName)
         Dim lForm As fmAP601 = MainForm()
         Dim lsCleared As String = Nothing

@@ -1,8 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Linq
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -11,43 +9,22 @@ Imports System.Windows.Forms
 ''' boxes, in fmAP601 and fmMDOrder; and fmMDOrder without Zip3.mdb.
 ''' </summary>
 Public Class ZipTests
+    Inherits UITest
     Private ReadOnly msZip3 As String = System.IO.Path.Combine(App.Path, "Zip3.mdb")
-    Private Shared msListed As String   ' the description the last pick list showed beside the code picked
 
     ''' <summary>Double-clicks pBox, as the user does, and picks the row whose code is psCode in the frmCombo it opens.</summary>
     Private Shared Sub PickIn(pBox As Control, psCode As String)
-        Answer(Of frmCombo)(Sub(f)
-                                f.fgCode.Row = Enumerable.Range(1, f.fgCode.Rows - 1).First(Function(i) CStr(f.fgCode(i, 0)) = psCode)
-                                msListed = f.fgCode(f.fgCode.Row, 1)
-                                f.cmdOK.PerformClick()
-                            End Sub)
-        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pBox, {EventArgs.Empty})
+        PickCode(psCode)
+        Raise(pBox, "DoubleClick")
     End Sub
-
-    ''' <summary>新增, the header with pAddress filling the address boxes, one line from the menu picker, 確認.</summary>
-    Private Function AddOrder(psCustName As String, pAddress As Action(Of fmAP601)) As String
-        Dim lForm As fmAP601 = MainForm()
-        lForm.cmdAddnew.PerformClick()
-        lForm.txtShipDate.Text = Format(Today.AddDays(30), "yyyy/MM/dd")
-        lForm.txtCustName.Text = psCustName
-        lForm.txtTEL1.Text = "0912345678"
-        pAddress(lForm)
-        Answer(Of fmSelectItem)(Sub(f)
-                                    Btn(f, "草莓蛋糕").PerformClick()
-                                    f.cmdOK.PerformClick()
-                                End Sub)
-        lForm.cmdAddItem.PerformClick()
-        lForm.cmdExec.PerformClick()
-        Return lForm.txtOrderNo.Text
-    End Function
 
     ''' <summary>A split-delivery order (分批交貨) whose customer lives at 407-台中市西屯區 台灣大道3號.</summary>
     Private Function AddParentOrder() As String
-        Return AddOrder("MD" & Guid.NewGuid().ToString("N").Substring(0, 8), Sub(f)
-                                                                               f.txtShipTerm.Text = "分批交貨"
-                                                                               f.txtZIP.Text = "407" : f.txtAddr1.Text = "台中市" : f.txtAddr2.Text = "西屯區"
-                                                                               f.txtAddr.Text = "台灣大道3號"
-                                                                           End Sub)
+        Return AddOrder(Tag("MD"), {"草莓蛋糕"}, Sub(f)
+                                                   f.txtShipTerm.Text = "分批交貨"
+                                                   f.txtZIP.Text = "407" : f.txtAddr1.Text = "台中市" : f.txtAddr2.Text = "西屯區"
+                                                   f.txtAddr.Text = "台灣大道3號"
+                                               End Sub)
     End Function
 
     <Fact>
@@ -56,7 +33,7 @@ Public Class ZipTests
         lForm.cmdAddnew.PerformClick()
         PickIn(lForm.txtZIP, "106")
         PickIn(lForm.txtShipZIP, "234")
-        Dim lsListed As String = msListed
+        Dim lsListed As String = Listed
         Dim lsGot As String = String.Join("|", lForm.txtZIP.Text, lForm.txtAddr1.Text, lForm.txtAddr2.Text, lForm.txtShipZIP.Text, lForm.txtShipAddr1.Text, lForm.txtShipAddr2.Text)
         lForm.cmdCancel.PerformClick()
         Assert.Equal("新北市永和區", lsListed)
@@ -87,21 +64,15 @@ Public Class ZipTests
         Dim lCn As New FitsConnection("Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & msZip3)
         lCn.ExecuteParam("Insert Into ZIP (zip, city, area) Values (?, ?, ?)", "100", "台北市", "城中區")
         Try
-            Dim lsName As String = "Zip" & Guid.NewGuid().ToString("N").Substring(0, 8)
-            AddOrder(lsName, Sub(f)
-                                 PickIn(f.txtAddr1, "台北市")
-                                 PickIn(f.txtAddr2, "城中區")
-                                 f.txtAddr.Text = "中華路一段1號"
-                                 f.txtShipZIP.Text = "100" : f.txtShipAddr1.Text = "台北市" : f.txtShipAddr2.Text = "中正區"
-                                 f.txtShipAddr.Text = "重慶南路一段2號"
-                             End Sub)
-            Dim lForm As fmAP601 = MainForm()
-            Answer(Of fmQuery)(Sub(f)
-                                   f.cmdClear.PerformClick()
-                                   f.txtCustName.Text = lsName
-                                   f.cmdOK.PerformClick()
-                               End Sub)
-            lForm.cmdQuery.PerformClick()
+            Dim lsName As String = Tag("Zip")
+            AddOrder(lsName, {"草莓蛋糕"}, Sub(f)
+                                               PickIn(f.txtAddr1, "台北市")
+                                               PickIn(f.txtAddr2, "城中區")
+                                               f.txtAddr.Text = "中華路一段1號"
+                                               f.txtShipZIP.Text = "100" : f.txtShipAddr1.Text = "台北市" : f.txtShipAddr2.Text = "中正區"
+                                               f.txtShipAddr.Text = "重慶南路一段2號"
+                                           End Sub)
+            Dim lForm As fmAP601 = Query(lsName)
             Dim lrs As FitsRS = goFC.ExecuteParam("Select Addr, ShipAddr From PO_H Where CustName = ?", lsName)
             Assert.Equal("100-台北市城中區 中華路一段1號|100-台北市中正區 重慶南路一段2號", lrs("Addr") & "|" & lrs("ShipAddr"))
             Assert.Equal("100|台北市|城中區|中華路一段1號", String.Join("|", lForm.txtZIP.Text, lForm.txtAddr1.Text, lForm.txtAddr2.Text, lForm.txtAddr.Text))
@@ -114,31 +85,23 @@ Public Class ZipTests
 
     <Fact>
     Public Sub SplitDeliveryScreenSplitsTheParentAddress()
-        AddParentOrder()
         Dim lsGot As String = Nothing
-        Answer(Of fmMDOrder)(Sub(f)
-                                 lsGot = String.Join("|", f.txtZIP.Text, f.txtAddr1.Text, f.txtAddr2.Text, f.txtAddr.Text)
-                                 f.cmdExit.PerformClick()
-                             End Sub)
-        MainForm().cmdMDOrder.PerformClick()
+        OpenMD(AddParentOrder(), Sub(f) lsGot = String.Join("|", f.txtZIP.Text, f.txtAddr1.Text, f.txtAddr2.Text, f.txtAddr.Text))
         Assert.Equal("407|台中市|西屯區|台灣大道3號", lsGot)
     End Sub
 
     <Fact>
     Public Sub DeliveryPagePickersFillZipCityAndArea()
-        AddParentOrder()
         Dim lsByZip As String = Nothing, lsByArea As String = Nothing
-        Answer(Of fmMDOrder)(Sub(f)
-                                 f.cmdAddnew.PerformClick()
-                                 PickIn(f.txtShipZIP, "231")
-                                 lsByZip = String.Join("|", f.txtShipZIP.Text, f.txtShipAddr1.Text, f.txtShipAddr2.Text)
-                                 PickIn(f.txtShipAddr1, "高雄市")
-                                 PickIn(f.txtShipAddr2, "新興區")
-                                 lsByArea = String.Join("|", f.txtShipZIP.Text, f.txtShipAddr1.Text, f.txtShipAddr2.Text)
-                                 f.cmdCancel.PerformClick()
-                                 f.cmdExit.PerformClick()
-                             End Sub)
-        MainForm().cmdMDOrder.PerformClick()
+        OpenMD(AddParentOrder(), Sub(f)
+                                     f.cmdAddnew.PerformClick()
+                                     PickIn(f.txtShipZIP, "231")
+                                     lsByZip = String.Join("|", f.txtShipZIP.Text, f.txtShipAddr1.Text, f.txtShipAddr2.Text)
+                                     PickIn(f.txtShipAddr1, "高雄市")
+                                     PickIn(f.txtShipAddr2, "新興區")
+                                     lsByArea = String.Join("|", f.txtShipZIP.Text, f.txtShipAddr1.Text, f.txtShipAddr2.Text)
+                                     f.cmdCancel.PerformClick()
+                                 End Sub)
         Assert.Equal("231|新北市|新店區", lsByZip)
         Assert.Equal("800|高雄市|新興區", lsByArea)
     End Sub

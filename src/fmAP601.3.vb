@@ -319,33 +319,30 @@ err_Renamed:
                 txtAddr.Text = Mid(vAddr, InStr(vAddr, "-") + 1)
 
                 ' The zip table can return several city/area rows. The row whose City & Area
-                ' equals the text before the first space is kept. If none matches, the last row's
-                ' values stay. If no row comes back, the previous fields are left unchanged.
+                ' equals the text before the first space is shown and that prefix is cut off
+                ' (leaving "Road 5"). If none matches, city and area stay empty and the address
+                ' is kept whole.
+                txtAddr1.Text = "" : txtAddr2.Text = ""
                 If mbUseZIP = True And InStr(txtAddr.Text, " ") > 0 Then
 
                     vSQL = "select city , area from zip "
                     vSQL = vSQL & "where zip =  " & QuotStr(txtZIP.Text, False)
 
                     rsA = mCntZIP.Execute(vSQL, 0)
+                    vInStr = LeftFS(txtAddr.Text, InStr(txtAddr.Text, " ") - 1)
                     While rsA.EOF = False
-                        txtAddr1.Text = rsA("City")
-                        txtAddr2.Text = rsA("Area")
-
-                        vInStr = LeftFS(txtAddr.Text, InStr(txtAddr.Text, " ") - 1)
-
-                        If vInStr = txtAddr1.Text & txtAddr2.Text Then
+                        If vInStr = rsA("City") & rsA("Area") Then
+                            txtAddr1.Text = rsA("City")
+                            txtAddr2.Text = rsA("Area")
+                            txtAddr.Text = Mid(txtAddr.Text, InStr(txtAddr.Text, " ") + 1)
                             Exit While
                         End If
                         rsA.MoveNext()
                     End While
-                    ' The city/area prefix is cut off whether or not a zip row matched. In the
-                    ' example this leaves "Road 5".
-                    txtAddr.Text = Mid(txtAddr.Text, InStr(txtAddr.Text, " ") + 1)
                 End If
             Else
                 ' With no "-" the whole value is taken as the address and the zip fields are
-                ' cleared. In the "-" branch without a lookup, txtAddr1 and txtAddr2 keep their
-                ' earlier values.
+                ' cleared.
                 txtAddr.Text = vAddr
                 txtZIP.Text = ""
                 txtAddr1.Text = ""
@@ -378,25 +375,23 @@ err_Renamed:
 
                 txtShipZIP.Text = LeftFS(vAddr, InStr(vAddr, "-") - 1)
                 txtShipAddr.Text = Mid(vAddr, InStr(vAddr, "-") + 1)
-
+                txtShipAddr1.Text = "" : txtShipAddr2.Text = ""
                 If mbUseZIP = True And InStr(txtShipAddr.Text, " ") > 0 Then
 
                     vSQL = "select city , area from zip "
                     vSQL = vSQL & "where zip =  " & QuotStr(txtShipZIP.Text, False)
 
                     rsA = mCntZIP.Execute(vSQL, 0)
+                    vInStr = LeftFS(txtShipAddr.Text, InStr(txtShipAddr.Text, " ") - 1)
                     While rsA.EOF = False
-                        txtShipAddr1.Text = rsA("City")
-                        txtShipAddr2.Text = rsA("Area")
-
-                        vInStr = LeftFS(txtShipAddr.Text, InStr(txtShipAddr.Text, " ") - 1)
-
-                        If vInStr = txtShipAddr1.Text & txtShipAddr2.Text Then
+                        If vInStr = rsA("City") & rsA("Area") Then
+                            txtShipAddr1.Text = rsA("City")
+                            txtShipAddr2.Text = rsA("Area")
+                            txtShipAddr.Text = Mid(txtShipAddr.Text, InStr(txtShipAddr.Text, " ") + 1)
                             Exit While
                         End If
                         rsA.MoveNext()
                     End While
-                    txtShipAddr.Text = Mid(txtShipAddr.Text, InStr(txtShipAddr.Text, " ") + 1)
                 End If
 
             Else

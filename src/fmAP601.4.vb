@@ -537,7 +537,7 @@ err_Renamed:
 
     Private Function MoveData(ByRef puRec As PO_H) As Boolean
         On Error GoTo err_Renamed
-        Dim ichar As Integer
+        Dim lsAddr As String
         Dim lvMsg, lvModelInfo As String
         MoveData = False
         lvMsg = "" : lvModelInfo = ""
@@ -555,22 +555,17 @@ err_Renamed:
         puRec.INVType = txtINVType.Text
         puRec.UBNo = txtUBNo.Text
         puRec.INVCustName = txtINVCustName.Text
-        ' The position of the first space splits the old address. Everything before it is replaced
-        ' by Addr1 & Addr2, and the rest is kept. For example, Addr1 "A", Addr2 "B" and Addr "X Y"
-        ' give "AB Y", and ZIP "100" then makes it "100-AB Y".
-        ichar = InStr(txtAddr.Text, " ")
+        ' The address is stored as ZIP-CityArea street: Addr1 & Addr2 and a space go before the
+        ' street box as typed. For example, Addr1 "A", Addr2 "B" and Addr "X Y" give "AB X Y", and
+        ' ZIP "100" then makes it "100-AB X Y". The boxes themselves are left as they are.
+        lsAddr = txtAddr.Text
         If txtAddr1.Text <> "" Or txtAddr2.Text <> "" Then
-            If ichar > 0 Then
-                ' This writes back into the form's text boxes, not only into the record.
-                txtAddr.Text = txtAddr1.Text & txtAddr2.Text & " " & Mid(txtAddr.Text, ichar + 1)
-            Else
-                txtAddr.Text = txtAddr1.Text & txtAddr2.Text & " " & txtAddr.Text
-            End If
+            lsAddr = txtAddr1.Text & txtAddr2.Text & " " & lsAddr
         End If
         If txtZIP.Text <> "" Then
-            txtAddr.Text = txtZIP.Text & "-" & txtAddr.Text
+            lsAddr = txtZIP.Text & "-" & lsAddr
         End If
-        puRec.Addr = TrimCRLF(txtAddr.Text)
+        puRec.Addr = TrimCRLF(lsAddr)
         puRec.PayedAmt = ValFS(txtPayedAmt.Text)
         puRec.Amt = ValFS(txtAmt.Text)
         puRec.PayType = txtPayType.Text
@@ -579,18 +574,14 @@ err_Renamed:
         puRec.ShipTEL1 = txtShipTEL1.Text
         puRec.ShipTEL2 = txtShipTEL2.Text
         puRec.SourceID = txtSourceID.Text
-        ichar = InStr(txtShipAddr.Text, " ")
+        lsAddr = txtShipAddr.Text
         If txtShipAddr1.Text <> "" Or txtShipAddr2.Text <> "" Then
-            If ichar > 0 Then
-                txtShipAddr.Text = txtShipAddr1.Text & txtShipAddr2.Text & " " & Mid(txtShipAddr.Text, ichar + 1)
-            Else
-                txtShipAddr.Text = txtShipAddr1.Text & txtShipAddr2.Text & " " & txtShipAddr.Text
-            End If
+            lsAddr = txtShipAddr1.Text & txtShipAddr2.Text & " " & lsAddr
         End If
         If txtShipZIP.Text <> "" Then
-            txtShipAddr.Text = txtShipZIP.Text & "-" & txtShipAddr.Text
+            lsAddr = txtShipZIP.Text & "-" & lsAddr
         End If
-        puRec.ShipAddr = TrimCRLF(txtShipAddr.Text)
+        puRec.ShipAddr = TrimCRLF(lsAddr)
         puRec.UserID = txtUserID.Text
         puRec.Remark = txtRemark.Text
         puRec.UpdUserID = txtUpdUserID.Text

@@ -174,21 +174,21 @@ L1:
             txtAddr.Text = Mid(lsAddr, InStr(lsAddr, "-") + 1)
             ' When the text before the first space is city plus area, it is matched against the
             ' zip table. On a match it is moved into txtAddr1/txtAddr2 and cut from txtAddr. If no
-            ' row matches, the last row read is left in those boxes.
+            ' row matches, those boxes stay empty and txtAddr keeps the whole text.
+            txtAddr1.Text = "" : txtAddr2.Text = ""
             If mbUseZIP = True And InStr(txtAddr.Text, " ") > 0 Then
                 vSQL = "select city , area from zip where zip =  " & QuotStr(txtZIP.Text, False)
                 lrsZIP = mCntZIP.Execute(vSQL)
+                lsZIP = LeftFS(txtAddr.Text, InStr(txtAddr.Text, " ") - 1)
                 While Not lrsZIP.EOF
-                    txtAddr1.Text = lrsZIP("City") : txtAddr2.Text = lrsZIP("Area")
-                    lsZIP = LeftFS(txtAddr.Text, InStr(txtAddr.Text, " ") - 1)
-                    If lsZIP = txtAddr1.Text & txtAddr2.Text Then
+                    If lsZIP = lrsZIP("City") & lrsZIP("Area") Then
+                        txtAddr1.Text = lrsZIP("City") : txtAddr2.Text = lrsZIP("Area")
+                        txtAddr.Text = Mid(txtAddr.Text, InStr(txtAddr.Text, " ") + 1)
                         Exit While
                     Else
                         lrsZIP.MoveNext()
                     End If
                 End While
-                ' The prefix before the first space is always cut, even when no zip row matched.
-                txtAddr.Text = Mid(txtAddr.Text, InStr(txtAddr.Text, " ") + 1)
             End If
         Else
             txtAddr.Text = lsAddr

@@ -170,30 +170,21 @@ Error_Renamed:
         puRec.TEL2 = txtTEL2.Text
         puRec.INVType = txtINVType.Text
 
-        ' The text before the first space of txtAddr is taken as the earlier ZIP, city and area
-        ' prefix and is replaced, so saving twice does not repeat it. For example, ZIP "100",
-        ' Addr1 "A", Addr2 "B" and Addr "100-AB Main St" give b = 7 and rebuild the same "100-AB
-        ' Main St".
-        b = InStr(txtAddr.Text, " ")
+        ' The address is stored as ZIP-CityArea street: city and area and a space go before the
+        ' street box as typed. For example, ZIP "100", Addr1 "A", Addr2 "B" and Addr "Main St" give
+        ' "100-AB Main St". The boxes themselves are left as they are.
+        sTemp = txtAddr.Text
 
         If txtAddr1.Text <> "" Or txtAddr2.Text <> "" Then
-            If b > 0 Then
-                ' The rebuilt address is written back into the text box, so the screen shows the
-                ' stored value and the next call starts from it.
-                txtAddr.Text = txtAddr1.Text & txtAddr2.Text & " " & Mid(txtAddr.Text, b + 1)
-            Else
-                ' When there is no space, the whole old text is kept after the new city and area.
-                ' This adds the space that the next call will split on.
-                txtAddr.Text = txtAddr1.Text & txtAddr2.Text & " " & txtAddr.Text
-            End If
+            sTemp = txtAddr1.Text & txtAddr2.Text & " " & sTemp
         End If
 
         ' The ZIP prefix with a dash is added only when a ZIP is present.
         If txtZIP.Text <> "" Then
-            txtAddr.Text = txtZIP.Text & "-" & txtAddr.Text
+            sTemp = txtZIP.Text & "-" & sTemp
         End If
 
-        puRec.Addr = TrimCRLF(txtAddr.Text)
+        puRec.Addr = TrimCRLF(sTemp)
 
 
         puRec.PayType = txtPayType.Text
@@ -205,23 +196,18 @@ Error_Renamed:
 
         puRec.SourceID = txtSourceID.Text
 
-        ' Delivery address uses the same rule as the billing address above: the part before the
-        ' first space is replaced.
-        c = InStr(txtShipAddr.Text, " ")
+        ' Delivery address uses the same rule as the billing address above.
+        sTemp = txtShipAddr.Text
 
         If txtShipAddr1.Text <> "" Or txtShipAddr2.Text <> "" Then
-            If c > 0 Then
-                txtShipAddr.Text = txtShipAddr1.Text & txtShipAddr2.Text & " " & Mid(txtShipAddr.Text, c + 1)
-            Else
-                txtShipAddr.Text = txtShipAddr1.Text & txtShipAddr2.Text & " " & txtShipAddr.Text
-            End If
+            sTemp = txtShipAddr1.Text & txtShipAddr2.Text & " " & sTemp
         End If
 
         If txtShipZIP.Text <> "" Then
-            txtShipAddr.Text = txtShipZIP.Text & "-" & txtShipAddr.Text
+            sTemp = txtShipZIP.Text & "-" & sTemp
         End If
 
-        puRec.ShipAddr = TrimCRLF(txtShipAddr.Text)
+        puRec.ShipAddr = TrimCRLF(sTemp)
 
 
         puRec.UserID = gUserID

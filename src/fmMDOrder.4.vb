@@ -259,26 +259,25 @@ ErrorHandler:
         If InStr(sAddr, "-") > 0 Then
             txtShipZIP.Text = LeftFS(sAddr, InStr(sAddr, "-") - 1)
             txtShipAddr.Text = Mid(sAddr, InStr(sAddr, "-") + 1)
+            txtShipAddr1.Text = "" : txtShipAddr2.Text = ""
             If mbUseZIP And InStr(txtShipAddr.Text, " ") > 0 Then
                 '讀取zip資料
                 vSQL = "select city , area from zip where zip =  " & QuotStr(txtShipZIP.Text, False)
                 oRs = mCntZIP.Execute(vSQL, 0)
 
-                ' Finds the zip row whose City & Area equals the text before the first space. If
-                ' no row matches, the last row read is kept. If the zip has no rows, city and area
-                ' are left as they were. In every case, the prefix up to the first space is
-                ' stripped.
+                ' Finds the zip row whose City & Area equals the text before the first space and
+                ' strips that prefix. If no row matches, city and area stay empty and the address
+                ' is kept whole.
+                sZipAddr = LeftFS(txtShipAddr.Text, InStr(txtShipAddr.Text, " ") - 1)
                 Do Until oRs.EOF
-                    txtShipAddr1.Text = oRs("City")
-                    txtShipAddr2.Text = oRs("Area")
-                    sZipAddr = LeftFS(txtShipAddr.Text, InStr(txtShipAddr.Text, " ") - 1)
-                    If sZipAddr = (txtShipAddr1.Text & txtShipAddr2.Text) Then
+                    If sZipAddr = (oRs("City") & oRs("Area")) Then
+                        txtShipAddr1.Text = oRs("City")
+                        txtShipAddr2.Text = oRs("Area")
+                        txtShipAddr.Text = Mid(txtShipAddr.Text, InStr(txtShipAddr.Text, " ") + 1)
                         Exit Do
                     End If
                     oRs.MoveNext()
                 Loop
-
-                txtShipAddr.Text = Mid(txtShipAddr.Text, InStr(txtShipAddr.Text, " ") + 1)
             End If
         Else
             txtShipAddr.Text = sAddr

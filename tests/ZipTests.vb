@@ -83,6 +83,62 @@ Public Class ZipTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A customer address of several words on a picked ZIP and a receiver address on a typed ZIP alone are
+    ''' stored as typed and stay so through 修正 + 確認 at once and after the order is shown again; the next
+    ''' order, on a ZIP with no row, shows no city or area of the order before it and keeps its street whole.
+    ''' </summary>
+    <Fact>
+    Public Sub AddressesStayAsTypedThroughUnchangedSaves()
+        Dim lsTag As String = Tag("Zip")
+        AddOrder(lsTag & "A", {"草莓蛋糕"}, Sub(f)
+                                                 PickIn(f.txtZIP, "106")
+                                                 f.txtAddr.Text = "No 1 Zhongshan Rd"
+                                                 f.txtShipZIP.Text = "234" : f.txtShipAddr.Text = "YonghePark7"
+                                             End Sub)
+        Dim lForm As fmAP601 = MainForm()
+        lForm.cmdUpdate.PerformClick() : lForm.cmdExec.PerformClick()
+        AddOrder(lsTag & "B", {"草莓蛋糕"}, Sub(f)
+                                                 f.txtZIP.Text = "999"       ' no row in the ZIP table
+                                                 f.txtAddr.Text = "Lane 3 No 8"
+                                             End Sub, 20)
+        lForm = Query(lsTag)                        ' A, then B
+        lForm.cmdUpdate.PerformClick() : lForm.cmdExec.PerformClick()
+        Dim lsShownA As String = String.Join("|", lForm.txtZIP.Text, lForm.txtAddr1.Text, lForm.txtAddr2.Text, lForm.txtAddr.Text)
+        lForm.cmdNext.PerformClick()
+        Dim lsShownB As String = String.Join("|", lForm.txtZIP.Text, lForm.txtAddr1.Text, lForm.txtAddr2.Text, lForm.txtAddr.Text)
+        lForm.cmdUpdate.PerformClick() : lForm.cmdExec.PerformClick()
+        Dim lrs As FitsRS = goFC.ExecuteParam("Select Addr, ShipAddr From PO_H Where CustName Like ? Order By CustName", lsTag & "%")
+        Assert.Equal("106-台北市大安區 No 1 Zhongshan Rd|234-YonghePark7", lrs("Addr") & "|" & lrs("ShipAddr"))
+        lrs.MoveNext()
+        Assert.Equal("999-Lane 3 No 8", lrs("Addr"))
+        Assert.Equal("106|台北市|大安區|No 1 Zhongshan Rd", lsShownA)
+        Assert.Equal("999|||Lane 3 No 8", lsShownB)
+    End Sub
+
+    ''' <summary>A child's address and delivery address, taken from a parent's of several words, stay whole when the child is saved and saved again unchanged.</summary>
+    <Fact>
+    Public Sub ChildAddressesStayAsTypedThroughUnchangedSaves()
+        Dim lsParent As String = AddOrder(Tag("MD"), {"草莓蛋糕"}, Sub(f)
+                                                                   f.txtShipTerm.Text = "分批交貨"
+                                                                   PickIn(f.txtZIP, "106")
+                                                                   f.txtAddr.Text = "Lane 3 No 8"
+                                                               End Sub)
+        OpenMD(lsParent, Sub(f)
+                             f.TabPage.SelectedIndex = 1
+                             f.cmdAddnew.PerformClick()
+                             f.fgItem(1, 18) = 1
+                             f.txtShipDate.Text = Format(Today.AddDays(7), "yyyy/MM/dd")
+                             f.txtShipTerm.Text = "外送"
+                             f.cmdExec.PerformClick()
+                             f.fgList.Row = 1
+                             f.cmdUpdate.PerformClick()
+                             f.cmdExec.PerformClick()
+                         End Sub)
+        Dim lrs As FitsRS = goFC.ExecuteParam("Select Addr, ShipAddr From PO_H Where INVCustName = ?", lsParent)
+        Assert.Equal("106-台北市大安區 Lane 3 No 8|106-台北市大安區 Lane 3 No 8", lrs("Addr") & "|" & lrs("ShipAddr"))
+    End Sub
+
     <Fact>
     Public Sub SplitDeliveryScreenSplitsTheParentAddress()
         Dim lsGot As String = Nothing

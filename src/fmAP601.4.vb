@@ -136,7 +136,7 @@ err_Renamed:
         If fgList.Rows <= 1 Then Exit Sub
         ' Unlike First, Last reports when the cursor is already at the end.
         If fgList.Row = (fgList.Rows - 1) Then
-            lblMsg.Text = _T("RecEOF", "")
+            lblMsg.Text = _T("已是最後一筆資料", "")
             Exit Sub
         End If
         fgList.Row = (fgList.Rows - 1)

@@ -655,8 +655,9 @@ ErrHandler:
         Dim lsProcName As String = ""
         Dim lsSQL As String = ""
 
-        ' All sending work is done in SendOrderProc. Any fault it raises is reported by the
-        ' handler below.
+        ' The folder is listed first, as the auto-send paths do, then SendOrderProc does all the
+        ' sending. Any fault it raises is reported by the handler below.
+        ListDirPOfiles(textSendDir.Text, fgFile)
         Call SendOrderProc()
 
         On Error Resume Next

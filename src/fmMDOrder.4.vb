@@ -393,6 +393,7 @@ CloseServer:
             fgItem.Item(i, 31) = ""
             fgItem.Item(i, 18) = ""
             fgItem.Item(i, 19) = ""
+            fgItem.Item(i, 24) = ""
             ' Column 32 is "0" because a new sub-order has no saved quantity to add back in the
             ' availability check.
             fgItem.Item(i, 32) = "0"

@@ -173,6 +173,7 @@ ErrProc:
                         If fmItemNote.ShowForm(.TypeNo, lstmp, lsTmp2, "") Then
                             .ItemNote = lstmp
                             .Price = .Price + ValFS(lsTmp2)
+                            .Amt = .Qty * .Price
                         End If
                     End If
                 Case "TO", _T("外帶", "")

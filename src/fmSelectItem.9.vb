@@ -175,6 +175,7 @@ SELECT_ItemNote:
                     fgTmp(fgTmp.Row, 5) = lcPurPrice
                     fgTmp(fgTmp.Row, 4) = lcCurrQty * lcPurPrice
                     WriteLog("cmdItemNote_click:" & _T("清除加價", ""))
+                    CalcTotal()
                 End If
             ElseIf lsItemNote = "" Then
                 lsItemNote = lsKeyInHer

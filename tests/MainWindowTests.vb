@@ -37,7 +37,7 @@ Public Class MainWindowTests
         Raise(lForm.fgList, "DoubleClick")
         Dim liTab As Integer = lForm.TabPage.SelectedIndex
         lForm.cmdBrowse.PerformClick()
-        Assert.Equal({lsNo(2) & " 第3/3筆資料", lsNo(2) & " RecEOF", lsNo(1) & " 第2/3筆資料", lsNo(0) & " 第1/3筆資料", lsNo(1) & " 第2/3筆資料"}, lsSeen)
+        Assert.Equal({lsNo(2) & " 第3/3筆資料", lsNo(2) & " 已是最後一筆資料", lsNo(1) & " 第2/3筆資料", lsNo(0) & " 第1/3筆資料", lsNo(1) & " 第2/3筆資料"}, lsSeen)
         Assert.Equal(3, liItems)
         Assert.Equal(lsTag & "C", lsClicked)
         Assert.Equal(0, liTab)
@@ -174,11 +174,11 @@ Public Class MainWindowTests
         Dim lsNo As String = AddOrder(lsTag)
         Dim lForm As fmAP601 = Query(lsTag)
         Click(Of frmSure)("cmdOK")
-        PickCode("2")                               ' VOIDNOTE 1, 2
+        PickCode("輸入錯誤")                        ' VOIDNOTE 客戶取消, 輸入錯誤
         lForm.cmdDelete.PerformClick()
         Dim lrs As FitsRS = goFC.ExecuteParam("Select Amt, PayedAmt, Status, Remark From PO_H Where OrderNo = ?", lsNo)
         Dim lrsI As FitsRS = goFC.ExecuteParam("Select Sum(Qty) as Qty, Sum(Amt) as Amt, Min(Remark) as R1, Max(Remark) as R2 From PO_I Where OrderNo = ?", lsNo)
-        Assert.Equal("0|0|已作廢|2>", String.Join("|", lrs("Amt"), lrs("PayedAmt"), lrs("Status"), lrs("Remark")))
+        Assert.Equal("0|0|已作廢|輸入錯誤>", String.Join("|", lrs("Amt"), lrs("PayedAmt"), lrs("Status"), lrs("Remark")))
         Assert.Equal("0|0|1/450/|1/480/", String.Join("|", lrsI("Qty"), lrsI("Amt"), lrsI("R1"), lrsI("R2")))
         Assert.Equal("已作廢", lForm.fgList(lForm.fgList.Row, 28))
         Assert.Equal("0", lForm.txtAmt.Text)

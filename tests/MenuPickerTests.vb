@@ -189,16 +189,34 @@ Public Class MenuPickerTests
         Assert.Equal("650", msSubTotal)
     End Sub
 
+    ''' <summary>
+    ''' A note and a quick note with its surcharge go on the line, 清除 takes both off again; an item of
+    ''' 自帶口味 (Remark AN) asks its note as it is added and takes the surcharge into price and amount.
+    ''' </summary>
     <Fact>
     Public Sub NotesPutTheNoteAndItsSurchargeOnTheLine()
-        Dim lsLines = Pick(Sub(f)
-                               Tap(f, "蛋糕", "草莓蛋糕")
-                               Click(Of fmItemNote)("cmdItem0")
-                               f.cmdItemNote.PerformClick()
-                               Btn(f.pnlMenuNote, "加鮮奶油").PerformClick()
-                           End Sub)
-        Assert.Equal({"草莓蛋糕|6吋|1|480|少糖.加鮮奶油"}, lsLines)
-        Assert.Equal("480", msSubTotal)
+        Dim lsNoted As String = "", lsCleared As String = "", lsLines As List(Of String)
+        goFC.ExecuteParam("Update MENUITEM Set Remark = 'AN' Where ItemName = '巧克力蛋糕'")
+        Try
+            lsLines = Pick(Sub(f)
+                                   Tap(f, "蛋糕", "草莓蛋糕")
+                                   Click(Of fmItemNote)("cmdItem0")
+                                   f.cmdItemNote.PerformClick()
+                                   Btn(f.pnlMenuNote, "加鮮奶油").PerformClick()
+                                   lsNoted = String.Join("|", f.fgTmp(1, 4), f.fgTmp(1, 10), f.lblSubTotal.Text)
+                                   Click(Of fmItemNote)("cmdItem4")                     ' 清除
+                                   f.cmdItemNote.PerformClick()
+                                   lsCleared = String.Join("|", f.fgTmp(1, 4), f.fgTmp(1, 10), f.lblSubTotal.Text)
+                                   Click(Of fmItemNote)("cmdItem3")                     ' 加鮮奶油 +30
+                                   Tap(f, "蛋糕", "巧克力蛋糕")
+                               End Sub)
+        Finally
+            goFC.ExecuteParam("Update MENUITEM Set Remark = '' Where ItemName = '巧克力蛋糕'")
+        End Try
+        Assert.Equal("480|少糖.加鮮奶油|480", lsNoted)
+        Assert.Equal("450||450", lsCleared)
+        Assert.Equal({"草莓蛋糕|6吋|1|450|", "巧克力蛋糕|6吋|1|510|加鮮奶油"}, lsLines)
+        Assert.Equal("960", msSubTotal)
     End Sub
 
     <Fact>

@@ -46,12 +46,25 @@ Public Class OrderFileTests
         Assert.Equal(File.ReadAllText(OrderFile("/tmp/ap601ftp/in", lsOrderNo)), File.ReadAllText(OrderFile(lForm.textSendDir.Text & "\..\LOG", lsOrderNo)))
     End Sub
 
+    ''' <summary>
+    ''' With 自動傳送訂單 off, 傳送 sends what is in the send folder when it is pressed (an order saved since the
+    ''' folder was listed among it) and a second 傳送 has nothing left to fail on; with no host set it is refused.
+    ''' </summary>
     <Fact>
-    Public Sub SendWithNoHostSetIsRefused()
+    Public Sub SendSendsTheFolderAsItIsAndWithNoHostSetIsRefused()
         Dim lForm As fmAP601 = MainForm()
-        SaveSetting("BKSENDBHQ", "FTP", "FtpHostIP", "")
+        Dim lsOrderNo As String = AddOrder(Tag("Send"))
+        SaveSetting("BKSENDBHQ", "FTP", "FtpHostIP", "127.0.0.1:2121")
+        SaveSetting("BKSENDBHQ", "FTP", "FtpUserName", "anonymous")
+        SaveSetting("BKSENDBHQ", "FTP", "SendDir", "in")
         Messages.Clear()
         lForm.TabPage.SelectedTab = lForm.pag3
+        lForm.cmdSendOrder.PerformClick()
+        lForm.cmdSendOrder.PerformClick()
+        Assert.True(File.Exists(OrderFile("/tmp/ap601ftp/in", lsOrderNo)))
+        Assert.Equal({"PO檔傳送完成", "PO檔傳送完成"}, Messages)
+        SaveSetting("BKSENDBHQ", "FTP", "FtpHostIP", "")
+        Messages.Clear()
         lForm.cmdSendOrder.PerformClick()
         Assert.Equal({"沒有設定訂單上傳主機"}, Messages)
     End Sub

@@ -20,11 +20,12 @@ Public Class SplitDeliveryTests
                         Sub(f) f.txtShipTerm.Text = psShipTerm, 7, If(pbSet, {"紅茶", "司康"}, Nothing))
     End Function
 
-    ''' <summary>子單瀏覽, 新增, piQty typed for the first line, ship date and term, 確認.</summary>
-    Private Sub AddChild(f As fmMDOrder, piQty As Integer)
+    ''' <summary>子單瀏覽, 新增, piQty typed for the first line (and its remark psRemark), ship date and term, 確認.</summary>
+    Private Sub AddChild(f As fmMDOrder, piQty As Integer, Optional psRemark As String = "")
         f.TabPage.SelectedIndex = 1
         f.cmdAddnew.PerformClick()
         TypeIn(f.fgItem, 1, 18, piQty)
+        If psRemark <> "" Then TypeIn(f.fgItem, 1, 24, psRemark)
         f.txtShipDate.Text = Format(Today.AddDays(7), "yyyy/MM/dd")
         f.txtShipTerm.Text = "外送"
         f.cmdExec.PerformClick()
@@ -42,13 +43,18 @@ Public Class SplitDeliveryTests
     <Fact>
     Public Sub NewChildIsSavedAsAnMDOrderOfItsParent()
         Dim lsParent As String = AddMD()
-        Dim liChildren As Integer
+        Dim liChildren As Integer, lsNextRemark As String = Nothing
         OpenMD(lsParent, Sub(f)
-                             AddChild(f, 2)
+                             AddChild(f, 2, "NoNuts")
                              liChildren = f.fgList.Rows - 1
+                             f.cmdAddnew.PerformClick()
+                             lsNextRemark = f.fgItem(1, 24)
+                             f.cmdCancel.PerformClick()
                          End Sub)
-        Dim lrs As FitsRS = goFC.ExecuteParam("Select h.OrderType, h.ShipTerm, h.Amt, i.Qty From PO_H h Join PO_I i On i.OrderNo = h.OrderNo And i.ListNo = 1 Where h.INVCustName = ?", lsParent)
+        Dim lrs As FitsRS = goFC.ExecuteParam("Select h.OrderType, h.ShipTerm, h.Amt, i.Qty, i.Remark From PO_H h Join PO_I i On i.OrderNo = h.OrderNo And i.ListNo = 1 Where h.INVCustName = ?", lsParent)
         Assert.Equal(1, liChildren)
+        Assert.Equal("NoNuts", lrs("Remark"))
+        Assert.Equal("", lsNextRemark)
         Assert.Equal("MD", lrs("OrderType"))
         Assert.Equal("外送", lrs("ShipTerm"))
         Assert.Equal("900", lrs("Amt"))

@@ -9,7 +9,7 @@ Imports C1.Win.C1FlexGrid.Classic
 ''' 分批交貨訂單作業 (fmMDOrder) reached from the main window as the start joins them: a split-delivery
 ''' parent added with 新增, its child orders added, browsed, edited and saved; then the rules they
 ''' rest on (no more than what is left, the not-a-parent message, the shipped-quantity check the
-''' main window runs for IXLATO) and head-office mode with a server that does not let it in.
+''' main window runs for IXLATO), and head-office mode on the head office stand-in and with a server that does not let it in.
 ''' </summary>
 Public Class SplitDeliveryTests
     Inherits UITest
@@ -253,13 +253,48 @@ Public Class SplitDeliveryTests
         Assert.Equal("2", goFC.ExecuteParam("Select Qty From PO_I Where OrderNo = ? And ListNo = 1", lsParent)(0))
     End Sub
 
+    ''' <summary>
+    ''' Head-office mode (FtpHostIP this machine, POHead set) on the head office stand-in: the parent, imported
+    ''' into BHQ by db/import-bhq.sh, opens from there, and a new child is saved in BHQ and in the store database.
+    ''' </summary>
+    <Fact>
+    Public Sub HeadOfficeModeOpensTheParentFromBHQAndSavesTheChildInBoth()
+        Dim lsParent As String = AddMD()
+        Dim lImport As Process = Process.Start("bash", IO.Path.Combine(App.Path, "..", "..", "..", "..", "db", "import-bhq.sh") & " " & lsParent)
+        lImport.WaitForExit()
+        goFC.ExecuteParam("Insert Into Param (ParamName, ParamValue) Values ('POHead', 't01')")
+        Dim lsOpened As String = "", lsLeft As String = ""
+        Try
+            WithSetting("BKSendBHQ", "FTP", "FtpHostIP", "127.0.0.1", Sub()
+                                                                         OpenMD(lsParent, Sub(f)
+                                                                                              lsOpened = f.txtOrderNo.Text & "|" & f.fgItem(1, 16)
+                                                                                              AddChild(f, 2)
+                                                                                          End Sub)
+                                                                         OpenMD(lsParent, Sub(f) lsLeft = f.fgItem(1, 16) & "/" & f.fgItem(1, 17))
+                                                                     End Sub)
+        Finally
+            goFC.ExecuteParam("Delete From Param Where ParamName = 'POHead'")
+        End Try
+        Dim lBHQ As New FitsConnection("DRIVER={PostgreSQL Unicode};SERVER=localhost;PORT=5432;DATABASE=BHQ;UID=<user>;PWD=<password>")
+        Dim lsQuery As String = "Select h.OrderNo, h.OrderType, i.Qty From PO_H h Join PO_I i On i.OrderNo = h.OrderNo And i.ListNo = 1 Where h.INVCustName = ?"
+        Dim lrsBHQ As FitsRS = lBHQ.ExecuteParam(lsQuery, lsParent), lrsStore As FitsRS = goFC.ExecuteParam(lsQuery, lsParent)
+        lBHQ.Close()
+        Assert.Equal(0, lImport.ExitCode)
+        Assert.Equal(lsParent & "|3", lsOpened)
+        Assert.Equal("3/1", lsLeft)
+        Assert.StartsWith("T01-", lrsBHQ("OrderNo"))
+        Assert.Equal(lrsBHQ("OrderNo") & "|MD|2", String.Join("|", lrsStore("OrderNo"), lrsStore("OrderType"), lrsStore("Qty")))
+        Assert.Equal("MD|2", lrsBHQ("OrderType") & "|" & lrsBHQ("Qty"))
+    End Sub
+
+    ''' <summary>A head office that can't be reached (nothing listens on 127.0.0.2) opens nothing, and the IXLATO check says so.</summary>
     <Fact>
     Public Sub HeadOfficeThatDoesNotLetItInOpensNothing()
         Dim lsParent As String = AddMD()
         goFC.ExecuteParam("Insert Into Param (ParamName, ParamValue) Values ('POHead', 't01')")
         Dim lbChecked As Boolean = True, liLog As Integer = IO.File.ReadAllLines(gLOGFile).Length
         Try
-            WithSetting("BKSendBHQ", "FTP", "FtpHostIP", "127.0.0.1", Sub()
+            WithSetting("BKSendBHQ", "FTP", "FtpHostIP", "127.0.0.2", Sub()
                                                                          Messages.Clear()
                                                                          OpenMD(lsParent)
                                                                          lbChecked = AP601.My.MyProject.Forms.fmMDOrder.CheckShipQty(lsParent, MainForm().fgItem)
@@ -268,7 +303,7 @@ Public Class SplitDeliveryTests
             goFC.ExecuteParam("Delete From Param Where ParamName = 'POHead'")
         End Try
         Assert.False(AP601.My.MyProject.Forms.fmMDOrder.Visible)
-        Assert.Contains(IO.File.ReadAllLines(gLOGFile).Skip(liLog), Function(l) l.EndsWith("總部連線失敗:127.0.0.1"))
+        Assert.Contains(IO.File.ReadAllLines(gLOGFile).Skip(liLog), Function(l) l.EndsWith("總部連線失敗:127.0.0.2"))
         Assert.False(lbChecked)
         Assert.Equal({"PO主機連線失敗!"}, Messages)
     End Sub

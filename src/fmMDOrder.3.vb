@@ -152,8 +152,6 @@ Error_Renamed:
     End Function
     Private Function MoveData(ByRef puRec As PO_H) As Boolean
         On Error GoTo Error_Renamed
-        Dim b As Integer
-        Dim c As Integer
         Dim sTemp As String = ""
         Dim sRemark As String = ""
         MoveData = False

@@ -201,7 +201,7 @@ L1:
         End If
         If Trim(txtShipTimeE.Text) <> "" Then
             If txtShipDateE.Text <> "" Then
-                vWhere = vWhere & " And ( ShipDate = " & QuotStr(txtShipDateE.Text & " 23:59:59", False)
+                vWhere = vWhere & " And ( ShipDate = " & QuotStr(txtShipDateE.Text, False)
                 vWhere = vWhere & "       And ShipTime = " & QuotStr(txtShipTimeE.Text, False) & " ) "
             Else
                 vWhere = vWhere & " And  ShipTime = " & QuotStr(txtShipTimeE.Text, False)
@@ -247,7 +247,7 @@ L1:
         Exit Sub
 L0:
         ErrorProc("cmdOK_Click")
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click

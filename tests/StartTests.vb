@@ -46,6 +46,24 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub QueryByTheEndShipDateAndTimeFindsTheOrderDueThen()
+        Dim lsName As String = Tag("Qry")
+        Dim lsOrderNo As String = AddOrder(lsName, pHeader:=Sub(f) f.txtShipTime.Text = "10:00", piDays:=40)
+        Dim lForm As fmAP601 = ResetForm()
+        Answer(Of fmQuery)(Sub(f)
+                               f.cmdClear.PerformClick()
+                               f.txtCustName.Text = lsName
+                               f.txtShipDateE.Text = Format(Today.AddDays(40), "yyyy/MM/dd")
+                               f.txtShipTimeE.Text = "10:00"
+                               f.cmdOK.PerformClick()
+                           End Sub)
+        Messages.Clear()
+        lForm.cmdQuery.PerformClick()
+        Assert.DoesNotContain("找不到資料", Messages)
+        Assert.Equal(lsOrderNo, lForm.txtOrderNo.Text)
+    End Sub
+
+    <Fact>
     Public Sub QueryMatchingNothingSaysSoAndStaysOpen()
         Dim lForm As fmAP601 = MainForm()
         Dim lbStillOpen As Boolean

@@ -378,6 +378,7 @@ ErrorHandler:
             End If
             bTmp = mTypeButtonList.Item(lRow)
             bTmp.Visible = True
+            bTmp.BackColor = System.Drawing.Color.Yellow
             ' When there are more categories than buttons, the last button becomes the next-page
             ' button. Its Tag is the TypeNo of the category it would have shown, so the next page
             ' starts at that category because the filter is ">=". For example, with 10 buttons and
@@ -394,7 +395,7 @@ ErrorHandler:
             bTmp.Text = oRS.Item("TypeName")
             varTmp = oRS.Item("Remark")
             ' Only a remark starting with "&H" changes the colour, with Cyan as the fallback.
-            ' Other buttons keep whatever BackColor they already had.
+            ' Other buttons get the yellow AddButtonToPanel gave them.
             If bmBase.LeftFS(varTmp, 2) = "&H" Then
                 bTmp.BackColor = bmBase.TranlateColor(varTmp, System.Drawing.Color.Cyan, True)
             End If

@@ -160,7 +160,8 @@ ErrorHandler:
                 i = i + 1
                 If (i >= (liBtnCount - 1)) Then
                     mNoteButtonList(i).Text = "下一頁"
-                    mNoteButtonList(i).Tag = RS("ListNo")
+                    mNoteButtonList(i).Tag = Val(RS("ListNo")) + 1
+                    mNoteButtonList(i).Visible = True
                     Exit While
                 End If
 

@@ -99,11 +99,12 @@ ErrProc:
                 ' Discount is the percentage of the price kept, rounded to the nearest whole unit.
                 ' For example, 85 on a price of 99 gives Int(84.15 + 0.5) = 84. Values outside 1
                 ' to 99 leave the prices unchanged.
-                .Price1 = Int(.Price1 * (liDis / 100) + 0.5)
+                If .Price1 <> 0.01D Then .Price1 = Int(.Price1 * (liDis / 100) + 0.5)
                 ' Prices of exactly 0.01 are left untouched here so the check below still passes
                 ' over them.
                 If .Price2 <> 0.01D Then .Price2 = Int(.Price2 * (liDis / 100) + 0.5)
                 If .Price3 <> 0.01D Then .Price3 = Int(.Price3 * (liDis / 100) + 0.5)
+                .Price = .Price1
             End If
 
             ' Price 1 stays the default unless it is 0.01. Then Price 2 is used, or else Price 3.
@@ -121,6 +122,7 @@ ErrProc:
                     End If
                 End If
             End If
+            .Amt = .Price
 
             If lsOpenCode = "Y" Then
                 If .Price < 0 Then
@@ -202,7 +204,7 @@ ErrProc:
                             ' Insertion shifts later rows, so column 0 is renumbered from the
                             ' inserted row down.
                             For jj = i + 1 To fgTmp.Rows - 1
-                                fgTmp(jj, 0) = jj
+                                fgTmp(jj, 0) = jj - ValFS(fgTmp.Tag)
                             Next
                             fgTmp.Row = i + 1
                             fgTmp.Cell(CellPropertySettings.flexcpAlignment, fgTmp.Row, 1) = AlignmentSettings.flexAlignRightCenter

@@ -136,11 +136,9 @@ Partial Public Class fmSelectItem
                 End If
 
                 ' On a partial swap the old row keeps the rest, and its amount is recomputed from
-                ' its unit price: 3 ordered with 2 swapped leaves 1 at 1 x price. The new line is
-                ' then inserted above it instead of replacing it.
+                ' its unit price: 3 ordered with 2 swapped leaves 1 at 1 x price, and the new line is
+                ' inserted above it instead of replacing it, both below once the swap is allowed.
                 If ldQty < lvQty Then
-                    fgTmp.Item(fgTmp.Row, 3) = lvQty - ldQty
-                    fgTmp.Item(fgTmp.Row, 4) = ldDiscount * (lvQty - ldQty)
                     lbNewLine = False
                 End If
             End If
@@ -259,11 +257,13 @@ Partial Public Class fmSelectItem
                     fgTmp.Row = fgTmp.Rows - 1
                 End If
             Else
+                fgTmp.Item(fgTmp.Row, 3) = lvQty - ldQty
+                fgTmp.Item(fgTmp.Row, 4) = ldDiscount * (lvQty - ldQty)
                 AddFgTmp(loNewItem, liRow)
                 ' The insert shifted every later row down by one, so column 0 is rewritten to the
-                ' row index.
+                ' row index less the Tag offset.
                 For liR = liRow + 1 To fgTmp.Rows - 1
-                    fgTmp(liR, 0) = liR
+                    fgTmp(liR, 0) = liR - ValFS(fgTmp.Tag)
                 Next liR
                 fgTmp.Row = liRow
             End If
@@ -331,14 +331,14 @@ ErrProc:
 
         Dim vOrderItem As String, liOrderNo As Integer
 
-        ' fgTmp.Tag is an offset subtracted from the row count to give the displayed line number,
-        ' so 5 rows with Tag 2 shows 3. Sent lines (RNo > 0) get no number.
+        ' fgTmp.Tag is an offset subtracted from the row count (from piRow for an inserted line) to give
+        ' the displayed line number, so 5 rows with Tag 2 shows 3. Sent lines (RNo > 0) get no number.
         liOrderNo = Convert.ToInt32(ValFS(fgTmp.Tag))
 
         If puOrderItem.RNo > 0 Then
             vOrderItem = ""
         Else
-            vOrderItem = fgTmp.Rows - liOrderNo
+            vOrderItem = If(piRow > 0, piRow, fgTmp.Rows) - liOrderNo
         End If
 
         vOrderItem = vOrderItem & vbTab & puOrderItem.ItemName

@@ -130,7 +130,7 @@ ErrHand:
 
     Private Sub cmdItemDiscount_Click(sender As Object, e As EventArgs) Handles cmdItemDiscount.Click
         On Error GoTo ErrHand
-        Dim liRow As Integer, lsKey As String, liCode As Integer, ldDisPrice2 As Decimal, ldQty As Integer
+        Dim liRow As Integer, lsKey As String, liCode As Decimal, ldDisPrice2 As Decimal, ldQty As Integer
         Dim ldPrice As Decimal, ldYuan As Decimal, lsProdNo As String, lsDiscntType As String
         Dim lsMsg As String = "", lsPass As String, lsName As String, lsCode As String
         lsPass = ""

@@ -48,7 +48,7 @@ Partial Public Class fmSelectItem
                                 '都設定為0可直接將附餐移除
                                 Do While lnRow <= fgTmp.Rows - 1
                                     Select Case fgTmp(lnRow, 7)
-                                        Case "S2", "SX", "S3", "A1"
+                                        Case "S2", "SX", "S3", "A1", "IA"
                                             ' Removing a row shifts the next row up into lnRow, so
                                             ' the index is not advanced.
                                             fgTmp.RemoveItem(lnRow)
@@ -63,7 +63,7 @@ Partial Public Class fmSelectItem
                                     lcDebug = lcDebug & fgTmp.RowData(loRow) & "*"
                                     Console.WriteLine(lcDebug)
                                     Select Case fgTmp(loRow, 7)
-                                        Case "S2", "SX", "S3", "A1"
+                                        Case "S2", "SX", "S3", "A1", "IA"
                                             ' RowData above 1 is a per-unit multiplier. For
                                             ' example, main quantity 3, RowData 2 and price 50
                                             ' give quantity 6 and amount 300.
@@ -170,6 +170,7 @@ ErrProc:
         ' Row 0 is never moved.
         If fgTmp.Row >= 1 Then
             loRow = fgTmp.Row
+            If bmBase.ValFS(fgTmp.Tag) >= loRow Then Exit Sub   '確認鎖定位置
 
             ' The last row has nothing below it to swap with.
             If loRow < fgTmp.Rows - 1 Then

@@ -348,6 +348,7 @@ CheckND_OK2:
 
         ' 若收銀人員輸入的不是百分比數字，有可能是選S或Y時，這裡要小心，因為option改了選項以後還是要能動作，可能L117 option D，只能判斷"%"或"S"
         If lsDiscCode = "S" Then
+            lsKeyInHer = ""
             If frmNumKey.ShowInput(lsKeyInHer, _T("輸入要折價的金額(每份)", ""), "") = False Then
                 GoTo EXIT_cmdItemDO_Click
             End If
@@ -366,7 +367,7 @@ CheckND_OK2:
         lcDiscountPrice = lcPrice - lcPriceDiscount
 
 DoNext:
-        lsMenuKey = ""
+        lsMenuKey = lsKPType
         ' Marks the discounted line in column 2 with an "ND" prefix when it does not already
         ' contain "ND".
         If InStr(lsKPType, "ND") <= 0 Then lsMenuKey = "ND" & lsKPType

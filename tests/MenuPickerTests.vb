@@ -136,9 +136,15 @@ Public Class MenuPickerTests
                                f.fgTmp.Row = 1
                                f.chkChangeItem.Checked = True
                                Btn(f.pnlMenuItem, "紅豆麵包").PerformClick()
+                               Tap(f, "蛋糕", "草莓蛋糕")                        ' 2 of 3 refused: the line keeps 3
+                               Key(Of frmNumKey)("3")
+                               f.cmdQty.PerformClick()
+                               f.chkChangeItem.Checked = True
+                               Key(Of frmNumKey)("2")
+                               Btn(f.pnlMenuItem, "巧克力蛋糕").PerformClick()
                            End Sub)
         Assert.True(lbShown)
-        Assert.Equal({"下午茶套餐|單價|1|250|", "紅豆麵包|[換]|1|0|", "司康|單價|1|0|"}, lsLines)
+        Assert.Equal({"下午茶套餐|單價|1|250|", "紅豆麵包|[換]|1|0|", "司康|單價|1|0|", "草莓蛋糕|6吋|3|1350|"}, lsLines)
         Assert.Contains("並非附餐項目, 無法換菜", Messages)
     End Sub
 
@@ -219,12 +225,58 @@ Public Class MenuPickerTests
         Assert.Equal("960", msSubTotal)
     End Sub
 
+    ''' <summary>A category with more notes than buttons shows them a page at a time, each once, 下一頁 on the last button.</summary>
+    <Fact>
+    Public Sub NotesPageOnTheLastButton()
+        MainForm()
+        goFC.ExecuteParam("Insert Into MENUNOTE (TypeNo, ListNo, ItemNote) Select 102, n, 'N' || n From generate_series(?, ?) n", 3, 9)
+        Dim lsPages As String = ""
+        Dim lNotes = Function(f As fmSelectItem) String.Join(",", f.pnlMenuNote.Controls.Cast(Of Control).Where(Function(c) c.Visible).Select(Function(c) c.Text))
+        Try
+            Pick(Sub(f)
+                     Tap(f, "蛋糕")                                              ' 4 notes: the last button hidden
+                     Tap(f, "麵包")
+                     lsPages = lNotes(f)
+                     Btn(f.pnlMenuNote, "下一頁").PerformClick()
+                     lsPages &= "/" & lNotes(f)
+                 End Sub)
+        Finally
+            goFC.ExecuteParam("Delete From MENUNOTE Where TypeNo = 102 And ListNo Between ? And ?", 3, 9)
+        End Try
+        Assert.Equal("切片,加熱,N3,N4,N5,N6,N7,下一頁/N8,N9,下一頁", lsPages)
+    End Sub
+
+    ''' <summary>
+    ''' The category's Discount (the percent kept) reaches the line's price and amount; an item whose
+    ''' first price is the 0.01 marker takes its second, discounted or not.
+    ''' </summary>
+    <Fact>
+    Public Sub ItemTakesItsCategoryDiscountAndItsFirstRealPrice()
+        MainForm()
+        goFC.ExecuteParam("Insert Into MENUITEM (TypeNo, ItemNo, ItemName, ItemCode, ItemType, Price1, Price2, Price3) Values (101, 9, '水果塔', 'C009', 'NT', 0.01, 100, 0.01)")
+        Dim lsLines As List(Of String)
+        Try
+            lsLines = Pick(Sub(f)
+                               Tap(f, "蛋糕", "水果塔")
+                               goFC.ExecuteParam("Update MENUTYPE Set Discount = 90 Where TypeNo = 101")
+                               Tap(f, "蛋糕", "草莓蛋糕", "水果塔")
+                           End Sub)
+        Finally
+            goFC.ExecuteParam("Update MENUTYPE Set Discount = 0 Where TypeNo = 101")
+            goFC.ExecuteParam("Delete From MENUITEM Where ItemCode = 'C009'")
+        End Try
+        Assert.Equal({"水果塔|8吋|1|100|", "草莓蛋糕|6吋|1|405|", "水果塔|8吋|1|90|"}, lsLines)
+        Assert.Equal("595", msSubTotal)
+    End Sub
+
     <Fact>
     Public Sub LineDiscountsTakeTheCodeAndRefuseALineAlreadyDiscounted()
         Messages.Clear()
         Dim lsLines = Pick(Sub(f)
                                Tap(f, "蛋糕", "草莓蛋糕", "巧克力蛋糕")
                                f.fgTmp.Row = 1
+                               Key(Of frmNumKey)("0.5")
+                               f.cmdQty.PerformClick()
                                PickCode("90%")
                                f.cmdItemDiscount.PerformClick()
                                f.cmdItemDiscount.PerformClick()
@@ -234,8 +286,8 @@ Public Class MenuPickerTests
                                f.fgTmp.Row = 2
                                f.cmdItemDO.PerformClick()
                            End Sub)
-        Assert.Equal({"草莓蛋糕|6吋90%|1|405|", "巧克力蛋糕|ND6吋|1|480|", "巧克力蛋糕-八折|ND|1|-96|"}, lsLines)
-        Assert.Equal("789", msSubTotal)
+        Assert.Equal({"草莓蛋糕|6吋90%|0.5|202.5|", "巧克力蛋糕|ND6吋|1|480|", "巧克力蛋糕-八折|ND|1|-96|"}, lsLines)
+        Assert.Equal("587", msSubTotal)
         Assert.Contains("本品項已折扣過,請先恢復原價再折扣", Messages)
         Assert.Contains("本品項已折扣過,請先恢復原價再折價", Messages)
     End Sub
@@ -277,7 +329,7 @@ Public Class MenuPickerTests
     Public Sub DiscountsAskThePasswordWhenOneIsSet()
         MainForm()
         goFC.ExecuteParam("Insert Into Param (ParamName, ParamValue) Values ('DiscountPassword', ?)", "1234")
-        Dim lForm As New fmSelectItem
+        Dim lForm As New fmSelectItem, lsShown As String = Nothing
         Try
             Messages.Clear()
             Dim lsLines = Pick(Sub(f)
@@ -287,9 +339,19 @@ Public Class MenuPickerTests
                                    Key(Of frmNumKey)("1234")
                                    PickCode("90%")
                                    f.cmdItemDO.PerformClick()
+                                   Btn(f.pnlMenuItem, "巧克力蛋糕").PerformClick()
+                                   Key(Of frmNumKey)("1234")
+                                   PickCode("S")
+                                   Answer(Of frmNumKey)(Sub(k)
+                                                            lsShown = k.txtValue.Text          ' the amount prompt starts empty
+                                                            k.txtValue.Text = "50"
+                                                            k.cmdOK.PerformClick()
+                                                        End Sub)
+                                   f.cmdItemDO.PerformClick()
                                End Sub, lForm)
             Assert.Contains("折扣密碼錯誤(DiscountPassword)", Messages)
-            Assert.Equal({"草莓蛋糕|ND6吋|1|450|", "草莓蛋糕-九折|ND|1|-45|"}, lsLines)
+            Assert.Equal("", lsShown)
+            Assert.Equal({"草莓蛋糕|ND6吋|1|450|", "草莓蛋糕-九折|ND|1|-45|", "巧克力蛋糕|ND6吋|1|480|", "巧克力蛋糕-折價(輸入金額)|ND|1|-50|"}, lsLines)
         Finally
             lForm.Dispose()
             goFC.ExecuteParam("Delete From Param Where ParamName = 'DiscountPassword'")

@@ -120,9 +120,9 @@ Error_Renamed:
 
             If bInsert Then
                 vPOI.RNo = ValFS(fgItem(i, 31))
-                vPOI.Update(goFC)
+                If Not vPOI.Update(goFC) Then Exit Function
             Else
-                vPOI.AddNew(goFC)
+                If Not vPOI.AddNew(goFC) Then Exit Function
             End If
 
             '單店APCS
@@ -133,22 +133,22 @@ Error_Renamed:
                     ' row uses column 31. The add-or-update choice for both comes only from column
                     ' 31.
                     vPOI.RNo = ValFS(fgItem(i, 0))
-                    vPOI.Update(mcntPO)
+                    If Not vPOI.Update(mcntPO) Then Exit Function
                 Else
-                    vPOI.AddNew(mcntPO)
+                    If Not vPOI.AddNew(mcntPO) Then Exit Function
                 End If
             End If
 
         Next i
 
-        ' After ErrorProc, Resume Next continues with the following statement. The loop goes on to
-        ' later rows and this line is still reached.
+        ' Reached only when every row was written: a row that fails to save, or an error, leaves
+        ' the result False.
         ExecAUDitems = True
-
+Exit_Renamed:
         Exit Function
 Error_Renamed:
         ErrorProc("ExecAUDitems")
-        Resume Next
+        Resume Exit_Renamed
     End Function
     Private Function MoveData(ByRef puRec As PO_H) As Boolean
         On Error GoTo Error_Renamed
@@ -219,7 +219,7 @@ Exit_Renamed:
         Exit Function
 Error_Renamed:
         ErrorProc("MoveData")
-        Resume Next
+        Resume Exit_Renamed
     End Function
     Public Sub New()
 
@@ -277,7 +277,7 @@ Error_Renamed:
         Dim xLocation As String
         Dim xFileName As String
         Dim xInfo As Object
-        Dim objToolTip As ToolTip
+        Static objToolTip As ToolTip
 
         xDirectroy = System.Windows.Forms.Application.StartupPath
         xLocation = System.Reflection.Assembly.GetExecutingAssembly.Location
@@ -286,9 +286,9 @@ Error_Renamed:
         xF = My.Computer.FileSystem.GetFileInfo(xDirectroy & "\" & xFileName)
 
         xInfo = xF.CreationTime
-        ' A new ToolTip is made on every click. It shows when the running program file was
-        ' created.
-        objToolTip = New ToolTip()
+        ' One ToolTip is made on the first click and reused. It shows when the running program file
+        ' was created.
+        If objToolTip Is Nothing Then objToolTip = New ToolTip()
         objToolTip.SetToolTip(lblProgID, xInfo)
 
 Exit_Renamed:

@@ -148,7 +148,7 @@ FirstLoop:
             End If
             txtOrderNo2.Text = OrderNo
         End If
-        MoveData(obData)
+        If Not MoveData(obData) Then GoTo CloseServer
         If miRNO_POH <> 0 Then
             ' RNo is not shared between the two databases. For this reason, the head-office update
             ' at the mbStore = False branch takes its RNo from fgList column 0 instead.
@@ -177,7 +177,7 @@ FirstLoop:
                 End If
             End If
         End If
-        ExecAUDitems()
+        If Not ExecAUDitems() Then GoTo CloseServer
         QueryPO()
         TabPage.SelectedIndex = 1
         TabPage.TabPages.Item(2).TabVisible = False

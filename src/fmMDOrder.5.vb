@@ -121,11 +121,12 @@ ErrHand:
 
         vPoint = ".31"
         fgSumItem.Visible = True
+ExitProc:
         On Error Resume Next
         Exit Sub
 ErrHand:
         ErrorProc("fgList_Click" & vPoint)
-        Resume Next
+        Resume ExitProc
     End Sub
 
     Private Sub txtShipDate_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles txtShipDate.DoubleClick
@@ -228,11 +229,12 @@ ErrHand:
                 fgItem.Item(iR, 18) = vTemp
             End If
         Next
+ExitProc:
         On Error Resume Next
         Exit Sub
 ErrHand:
         ErrorProc("cmdCalcS2Qty_Click")
-        Resume Next
+        Resume ExitProc
     End Sub
 
     Private Sub txtShipTime_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles txtShipTime.DoubleClick

@@ -217,6 +217,33 @@ Public Class SplitDeliveryTests
         Assert.Equal("/3/1350", lsCells)
     End Sub
 
+    ''' <summary>
+    ''' A line the database refuses (a remark longer than PO_I keeps) leaves the new child on its page, not
+    ''' taken as saved; a child row clicked while PO_I can't be read shows one error and no more.
+    ''' </summary>
+    <Fact>
+    Public Sub FailedWritesAndReadsAreNotTakenAsDone()
+        Dim lsParent As String = AddMD()
+        Dim liTab As Integer, liErrors As Integer = -1
+        OpenMD(lsParent, Sub(f)
+                             AddChild(f, 1)
+                             AddChild(f, 1, New String("x"c, 201))
+                             liTab = f.TabPage.SelectedIndex
+                             f.cmdCancel.PerformClick()
+                             f.fgList.Row = 1
+                             Messages.Clear()
+                             goFC.ExecuteParam("Alter Table PO_I Rename To PO_I_Away")
+                             Try
+                                 Raise(f.fgList, "Click")
+                             Finally
+                                 goFC.ExecuteParam("Alter Table PO_I_Away Rename To PO_I")
+                             End Try
+                             liErrors = Messages.Count
+                         End Sub)
+        Assert.Equal(2, liTab)
+        Assert.Equal(1, liErrors)
+    End Sub
+
     <Fact>
     Public Sub AnOrderNotSplitAndAChildSplitAgainAreRefused()
         Dim lsPlain As String = AddMD("外送")

@@ -250,7 +250,7 @@ Partial Public Class fmAP601
                 lsParagraph = lsParagraph & llQty & "#"
                 lsParagraph = lsParagraph & lsItemRemark & "#"
                 lsParagraph = lsParagraph & lsOrderNo & ";"
-                .AddTable(lvDetailTitles, lvTitles, lsParagraph, "", "", True)
+                .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
                 poPrinter.AddFGLine(lsParagraph)
 NextRecord:
                 lrsPrn.MoveNext()
@@ -279,7 +279,7 @@ NextRecord:
                 ' The balance is header Amt minus PayedAmt, so 5000 - 2000 prints 3,000.
                 lsParagraph = lsParagraph & FormatFS(ldblAmt - ldblPayed, "#,##0") & ";"
             End If
-            .AddTable(lvDetailTitles, lvTitles, lsParagraph, "", "", True)
+            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
 
             '匯款資訊

@@ -221,7 +221,7 @@ Partial Public Class fmAP601
                 lsTable = lsTable & lsMDLot2 & ";"
                 ' Each item is added as its own table in the same column format, so the rows stay
                 ' aligned under the header.
-                .AddTable(lsCol9, ls9, _
+                .AddTable(lsCol9, "", _
                         lsTable, "", "", True)
             Next
 
@@ -506,6 +506,7 @@ Err_:
             txtTEL2.Text = lsTEL2
         Else
             lsNewOrderNo = GenOrderNo(lsOPDate)
+            If lsNewOrderNo = "" Then GoTo Exit_
             txtOrderNo.Text = lsNewOrderNo
             txtShipDate.Text = lsDatePicked
             txtOrderDate.Text = lsOPDate

@@ -9,7 +9,7 @@ Partial Public Class fmAP601
     ''' unknown code shows a message and cancels, so focus stays in the field.
     ''' </summary>
     Private Sub txtINVType_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtINVType.Validating
-        On Error Resume Next
+        On Error GoTo ErrH
         Dim lsDscp As String = ""
         Dim lsMsg As String = ""
         If Trim(txtINVType.Text) = "" Then
@@ -32,7 +32,7 @@ ErrH:
     End Sub
 
     Private Sub txtOrderType_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtOrderType.Validating
-        On Error Resume Next
+        On Error GoTo ErrH
         Dim lsDscp As String = ""
         Dim lsMsg As String = ""
         If Trim(txtOrderType.Text) = "" Then
@@ -251,7 +251,7 @@ ErrH:
                 lsTitle = lsTitle & lsItemName & "#"
                 lsTitle = lsTitle & fgItem(lnR, 13) & "#"
                 lsTitle = lsTitle & fgItem(lnR, 16) & ";"
-                .AddTable(lsTBM, lsData, lsTitle, "", "", True)
+                .AddTable(lsTBM, "", lsTitle, "", "", True)
 
                 If lvS2Item <> "" Then
                     ' The sub-item is printed as its own single-cell row, 2700 wide, below its

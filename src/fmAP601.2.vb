@@ -95,12 +95,12 @@ Partial Public Class fmAP601
         vTmp = vDestFilespec & "轉檔完成[" & My.Computer.Name & "/" & gPOSID & "]"
         WriteAPLog(App.EXEName, "GenPOFile", vTmp)
         GenPOFile = True
+ExitProc:
         Exit Function
-' After an error is logged, execution resumes at the next statement, so the remaining steps still
-' run.
+' After an error is logged, the export stops there and the function returns False.
 ErrHandler:
         ErrorProc("fmAP601_GenPOFile")
-        Resume Next
+        Resume ExitProc
     End Function
 
     ''' <summary>
@@ -172,11 +172,12 @@ ErrHandler:
         Next
 
         ExecAddItems = True
+ExitProc:
         Exit Function
-' Errors are logged and the loop continues with the next statement.
+' An error is logged and the function returns False, so the caller rolls the order back.
 ErrHandler:
         ErrorProc("ExecAddItems")
-        Resume Next
+        Resume ExitProc
     End Function
 
     ''' <summary>

@@ -68,7 +68,7 @@ err_Renamed:
             .ColWidth(1) = 100
 
             .ColAlignment(0) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter
-            .ColAlignment(0) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
+            .ColAlignment(1) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
             .SelectionMode = C1.Win.C1FlexGrid.Classic.SelModeSettings.flexSelectionListBox
             .Rows = 1
             .Editable = C1.Win.C1FlexGrid.Classic.EditableSettings.flexEDNone

@@ -498,6 +498,7 @@ err_Renamed:
         ' The number goes into the text box first because MoveData reads the order number from
         ' txtOrderNo.
         pvOrderNo = GenOrderNo(txtOrderDate.Text)
+        If pvOrderNo = "" Then Exit Function
         txtOrderNo.Text = pvOrderNo
         pvCmd = New PO_H
         If Not MoveData(pvCmd) Then Exit Function

@@ -622,7 +622,7 @@ ExecVOID_SubOrderErr:               '0810923
 
         '0810928+
         If txtShipTerm.Text = "分批交貨" And bmBK3.gvCustApp = "STL" Then
-            ExecVOID_SubOrder(lsOrderNo)
+            If ExecVOID_SubOrder(lsOrderNo) = False Then GoTo ExecVOIDExit
         End If
         '0810928-
         '0801203-

@@ -146,6 +146,7 @@ Partial Public Class fmAP601
 
 Exit_:
         On Error Resume Next
+        C1F.Close()
 
         Exit Sub
 Err_:
@@ -501,6 +502,7 @@ Err_:
         End With
 
         fP.ShowDialog()
+        fP.Dispose()
 
 Exit_:
         On Error Resume Next

@@ -128,6 +128,7 @@ Partial Public Class fmAP601
                 .EndDoc()
             End With
             frmX.ShowDialog()
+            frmX.Dispose()
         End If
 ExitSub:
         On Error Resume Next
@@ -193,9 +194,9 @@ ExitSub:
         Exit Sub
 ErrorHandler:
         ErrorProc("cmdTM88List_Click")
-        ' Resume Next continues after the failing statement, so the remaining rows are still
-        ' processed.
-        Resume Next
+        ' An error stops at the row it happened on, so a row whose update failed is not marked
+        ' shipped; rows after it are left for the next click.
+        Resume ExitSub
     End Sub
 
     Private Sub cmdPrintOrder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPrintOrder.Click
@@ -272,6 +273,7 @@ ErrorHandler:
             .EndDoc()
         End With
         sysObj.ShowDialog()
+        sysObj.Dispose()
 ExitSub:
         On Error Resume Next
         sysObj = Nothing

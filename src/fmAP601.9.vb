@@ -298,7 +298,7 @@ NextL11:
             lv_1 = lv_1 & fgItem.Item(lvRow, 17) & "#"
             lv_1 = lv_1 & lsS2X & ";"
 
-            .AddTable(lsListFmt, lsCalendar, lv_1, "", "", True)
+            .AddTable(lsListFmt, "", lv_1, "", "", True)
             poPrinter.AddFGLine(lv_1)
 NextI2:
          Next

@@ -121,6 +121,29 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub NothingIsSavedWhenALineFailsOrNoNumberCanBeDrawn()
+        Dim lsTag As String = Tag("W")
+        Dim lsNo As String = AddOrder(lsTag)
+        Dim lForm As fmAP601 = Query(lsTag)
+        lForm.cmdUpdate.PerformClick()
+        lForm.fgItem(1, 16) = "99999999999999999999"     ' a quantity no line can hold
+        lForm.cmdExec.PerformClick()
+        Dim lsUpdate As String = lForm.lblMsg.Text
+        goFC.ExecuteParam("Alter Table XXNo Rename To XXNo_")
+        Try
+            AddOrder(lsTag)                                  ' 取號錯誤: neither the add nor a copy is saved
+            lForm = Query(lsTag)
+            PickDate(Today.AddDays(40))
+            lForm.cmdCopyPO.PerformClick()
+        Finally
+            goFC.ExecuteParam("Alter Table XXNo_ Rename To XXNo")
+        End Try
+        Assert.Equal("資料修改失敗", lsUpdate)
+        Assert.Equal("2", goFC.ExecuteParam("Select Sum(Qty) From PO_I Where OrderNo = ?", lsNo)(0))
+        Assert.Equal("1", goFC.ExecuteParam("Select Count(*) From PO_H Where CustName = ?", lsTag)(0))
+    End Sub
+
+    <Fact>
     Public Sub ShipDateLockRefusesToModifyOrSaveWithinItsDays()
         Dim lsTag As String = Tag("W")
         AddOrder(lsTag & "F")

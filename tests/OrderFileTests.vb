@@ -26,6 +26,20 @@ Public Class OrderFileTests
         Assert.Equal(File.ReadAllText(lsFile), File.ReadAllText(Path.Combine("..\BAK\PO", Path.GetFileName(lsFile))))
     End Sub
 
+    ''' <summary>A send folder that isn't there: the order file fails and is not logged as written.</summary>
+    <Fact>
+    Public Sub OrderFileThatCannotBeWrittenIsNotLoggedAsDone()
+        Dim lForm As fmAP601 = MainForm()
+        Dim lsDir As String = lForm.textSendDir.Text, lsNo As String
+        lForm.textSendDir.Text = Path.Combine(lsDir, Tag("none"))
+        Try
+            lsNo = AddOrder(Tag("File"))
+        Finally
+            lForm.textSendDir.Text = lsDir
+        End Try
+        Assert.Equal("0", goFC.ExecuteParam("Select Count(*) From APLog Where Action = 'GenPOFile' And Detail Like ?", "%PO" & lsNo & "%")(0))
+    End Sub
+
     ''' <summary>With 自動傳送訂單 ticked, a save lists the send folder and sends it as 傳送 does.</summary>
     <Fact>
     Public Sub AutoSendPutsSavedOrderOnFtpServerAndMovesItIntoLog()

@@ -69,6 +69,7 @@ Public Class PrintTests
         Assert.Contains("2 | 巧克力蛋糕 |  | 6吋 | 480 | 2 | 960 | ", lsDoc)
         Assert.Contains("訂金: | 300 | 金額: | 1,410 | 餘額: | 1110", lsDoc)
         Assert.Equal(2, Split(lsDoc, "收貨人簽名:").Length - 1)
+        Assert.Equal(2, Split(lsDoc, "序號 | 品名").Length - 1)     ' the items' header once a copy
         Assert.DoesNotContain("會計聯", lsOne)
         Assert.Contains("顧客聯", lsOne)
         Assert.Contains("1 | 草莓蛋糕 |  | 6吋 | 450 | 1 | 450 | ", lsOne)
@@ -90,6 +91,8 @@ Public Class PrintTests
         Assert.Contains("訂單編號:" & lsChild, lsPages(1))
         Assert.Contains("總單: | " & lsNo, lsPages(1))
         Assert.Contains("0 | 0 | 0 | 0 | 0", lsPages(1))
+        Assert.Equal(1, Split(lsPages(0), "序號 | 代號").Length - 1)
+        Assert.Equal(1, Split(lsPages(0), "原價總金額").Length - 1)
     End Sub
 
     <Fact>
@@ -118,6 +121,7 @@ Public Class PrintTests
         Dim lsSlip As String = File.ReadAllText(lsFiles(0))
         Assert.Contains("訂單編號:" & lsNo, lsSlip)
         Assert.Contains("品名 | 單價 | 數量" & vbCrLf & "草莓蛋糕-6吋 | 450 | 1" & vbCrLf, lsSlip)
+        Assert.Equal(1, Split(lsSlip, "品名 | 單價 | 數量").Length - 1)
         Assert.DoesNotContain("會計聯", lsSlip)
     End Sub
 
@@ -176,6 +180,22 @@ Public Class PrintTests
         lrs.MoveNext()
         Assert.Equal("已取貨", lrs("Status"))
         Assert.Equal("1", lrs("Logs"))
+    End Sub
+
+    <Fact>
+    Public Sub HiddenTM88ListLeavesARowWhoseUpdateFailsUnmarked()
+        Dim lsName As String = Tag("Shp")
+        SaveOrder(lsName)
+        Dim lForm As fmAP601 = Query(lsName)
+        lForm.fgList.Row = 1
+        lForm.fgList.RowSel = 1
+        goFC.ExecuteParam("Alter Table PO_H Add Constraint NoShip Check (Status <> '已出貨') Not Valid")
+        Try
+            AsBuild("SP", Sub() Raise(lForm.cmdTM88List, "Click"))
+        Finally
+            goFC.ExecuteParam("Alter Table PO_H Drop Constraint NoShip")
+        End Try
+        Assert.Equal("", lForm.fgList(1, 28))
     End Sub
 
     <Fact>

@@ -84,7 +84,6 @@ ErrProc:
             .PriceCap = .Price1Cap
             .PriceType = "1"
             .Qty = 1
-            .Amt = .Price
 
             ' A leading "-" in KPType stops the sale before any prompt is shown or any row is
             ' added.

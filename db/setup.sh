@@ -12,7 +12,7 @@ for f in schema.sql seed.sql; do
   [ -f "$here/$f" ] && PGPASSWORD=ap601 psql -q -v ON_ERROR_STOP=1 -h localhost -U ap601 -d "$db" -f "$here/$f" >/dev/null
 done
 # Head office stand-in: head office's database on this machine, as the connection string in
-# src/fmMDOrder.2.vb names it: database BHQ, owned by the login role whose name and password are that
+# src/fmMDOrder.Init.vb names it: database BHQ, owned by the login role whose name and password are that
 # string's UID and PWD as written. It holds the store schema (PO_H and PO_I are what head-office mode
 # reads and writes); db/import-bhq.sh puts a store order into it.
 sudo_pg psql -q -v ON_ERROR_STOP=1 -c 'DROP DATABASE IF EXISTS "BHQ" WITH (FORCE)' >/dev/null

@@ -9,7 +9,7 @@ Option Explicit On
 Public Class RecordTests
     Implements IDisposable
 
-    ' fmAP601.3.vb DataDisp (the order list) and DataDispItem (the order's lines), by OrderNo.
+    ' fmAP601.Query.vb DataDisp (the order list) and DataDispItem (the order's lines), by OrderNo.
     Private Const LIST_SQL As String = "Select RNo , SourceID , OrderType ,  OrderNo , OrderDate , ShipDate , ShipTime  , CustName , VIPNo , Addr ," &
         " TEL1 , TEL2 , INVCustName , INVType , PayType  ,  AreaCode , UBNo ,  ShipCustName , ShipAddr , ShipTerm ,  ShipTEL1 ,ShipTEL2 , Discount ," &
         " MiscAmt , PayedAmt , Amt  , INVMark , ClearMark , Status , Remark , POSID , UserID , UpdUserID ,StoreID , FileDate , UpdDate  From PO_H" &
@@ -51,7 +51,7 @@ Public Class RecordTests
     <Fact>
     Public Sub OrderLineTakesGridTextAndKeepsDefaultsForEmptyDates()
         Dim lRec As New PO_I, lRS As FitsRS
-        ' As fmAP601.2.vb ExecAddItems fills it from a new grid row: texts, amounts through ValFS, no dates yet.
+        ' As fmAP601.Init.vb ExecAddItems fills it from a new grid row: texts, amounts through ValFS, no dates yet.
         lRec.OrderNo = msOrderNo : lRec.OrderDate = "2024/05/01" : lRec.ListNo = "1" : lRec.TypeNo = "1001" : lRec.TypeName = "蛋糕"
         lRec.ItemName = "草莓蛋糕" : lRec.Price = ValFS("350") : lRec.PriceType = "1" : lRec.Qty = CLng(ValFS("2")) : lRec.Amt = ValFS("700")
         lRec.DelMark = "" : lRec.FileDate = "" : lRec.UpdDate = ""

@@ -27,7 +27,7 @@ Namespace C1.Win.C1Command
         Public Property TabStyle As TabStyleEnum
         Public Property VisualStyleBase As VisualStyle
 
-        Public Shadows ReadOnly Property TabPages As New C1DockingTabPageCollection(Me)
+        Public Shadows ReadOnly Property TabPages As New C1DockingTabPages(Me)
 
         Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
             MyBase.OnControlAdded(e)
@@ -59,7 +59,7 @@ Namespace C1.Win.C1Command
     End Class
 
     ''' <summary>Every page of a C1DockingTab, shown or not.</summary>
-    Public Class C1DockingTabPageCollection
+    Public Class C1DockingTabPages
         Private ReadOnly mTab As C1DockingTab
         Friend Sub New(pTab As C1DockingTab)
             mTab = pTab

@@ -43,27 +43,26 @@ Partial Public Class fmAP601
                 .AddTable(lvSpec, "", lvTitle, "", Color.Yellow, True)
                 frmX.AddFGLine(lvTitle)
                 For I As Integer = 1 To fgList.Rows - 1
-                    lvFAmount = ValFS(Format(fgList(I, 25), ""))
+                    lvFAmount = ValFS(Format(fgList(I, FGLIST_Amt), ""))
                     lvSQL = ""
                     ' Each row is ten cells joined by "#" and closed by ";", matching TableSep and
                     ' lvSpec, as in "A#B#C#D#E#F#G#H#I#J;".
                     lvSQL = lvSQL & fgList(I, FGLIST_StoreID) & "#" '店別
-                    lvSQL = lvSQL & fgList(I, 3) & "#" '訂單編號
-                    lvSQL = lvSQL & fgList(I, 4) & "#" '訂單日期
-                    lvSQL = lvSQL & fgList(I, 5) & "#" '訂單交貨日期
-                    lvSQL = lvSQL & fgList(I, 6) & "#" '送貨時間
-                    lvSQL = lvSQL & fgList(I, 7) & "#"
-                    ' Column 10 is used when not blank; otherwise the customer name in column 11
-                    ' is used.
-                    If Trim(fgList(I, 10)) <> "" Then
-                        lvSQL = lvSQL & fgList(I, 10) & "#"
+                    lvSQL = lvSQL & fgList(I, FGLIST_OrderNo) & "#" '訂單編號
+                    lvSQL = lvSQL & fgList(I, FGLIST_OrderDate) & "#" '訂單日期
+                    lvSQL = lvSQL & fgList(I, FGLIST_ShipDate) & "#" '訂單交貨日期
+                    lvSQL = lvSQL & fgList(I, FGLIST_ShipTime) & "#" '送貨時間
+                    lvSQL = lvSQL & fgList(I, FGLIST_CustName) & "#"
+                    ' TEL1 is used when not blank; otherwise TEL2 is used.
+                    If Trim(fgList(I, FGLIST_TEL1)) <> "" Then
+                        lvSQL = lvSQL & fgList(I, FGLIST_TEL1) & "#"
                     Else
-                        lvSQL = lvSQL & fgList(I, 11) & "#" '客戶名
+                        lvSQL = lvSQL & fgList(I, FGLIST_TEL2) & "#" '電話
                     End If
 
-                    lvSQL = lvSQL & fgList(I, 24) & "#" '訂金
-                    lvSQL = lvSQL & fgList(I, 25) & "#" '總額
-                    lvSQL = lvSQL & fgList(I, 28) & ";" '狀態  unpaid ,paid ,paiddeposit
+                    lvSQL = lvSQL & fgList(I, FGLIST_PayedAmt) & "#" '訂金
+                    lvSQL = lvSQL & fgList(I, FGLIST_Amt) & "#" '總額
+                    lvSQL = lvSQL & fgList(I, FGLIST_Status) & ";" '狀態  unpaid ,paid ,paiddeposit
                     '因為出現換行字,所以先不限定行數,
                     .AddTable(lvSpec, lvTitle, lvSQL, "", "", True)
                     ' The same string goes to the printed table and to AddFGLine, so both stay row
@@ -71,7 +70,7 @@ Partial Public Class fmAP601
                     frmX.AddFGLine(lvSQL)
 
                     lvRealAmount = lvRealAmount + lvFAmount
-                    lvoStatus = fgList(I, 28)
+                    lvoStatus = fgList(I, FGLIST_Status)
                     ' Only the first two characters of the status are compared. Any status
                     ' starting with 已取 counts as picked up and every other status as not picked
                     ' up, so lvPaid + lvUnpaid always equals lvRealAmount.
@@ -83,7 +82,7 @@ Partial Public Class fmAP601
                     ' lvFAmount switches here from the order total in column 25 to the deposit in
                     ' column 24, so the total must be added to lvRealAmount and to lvPaid or
                     ' lvUnpaid before this line.
-                    lvFAmount = ValFS(Format(fgList(I, 24), ""))
+                    lvFAmount = ValFS(Format(fgList(I, FGLIST_PayedAmt), ""))
                     ' Deposits are summed for every row whatever its status. lvAmt is what the
                     ' totals row and the deposit line print.
                     lvAmt = lvAmt + lvFAmount
@@ -159,7 +158,7 @@ ErrorHandler:
         ' even when no update is made.
         For i = 1 To Me.fgList.Rows - 1 Step 1
             If Not fgList.IsSelected(i) Then Continue For
-            lvOrderNo = ValFS(fgList(i, 0))
+            lvOrderNo = ValFS(fgList(i, FGLIST_RNo))
 
             Dim lvStatus As Object
             lvStatus = fgList(i, FGLIST_Status)
@@ -178,16 +177,16 @@ ErrorHandler:
                     vSQL = vSQL & " where rno = " & lvOrderNo
 
                     goFC.Execute(vSQL, 0)
-                    Call WriteAPLog("BHQ0601", _T("出貨設定", ""), fgList(i, 3), Nothing)
+                    Call WriteAPLog("BHQ0601", _T("出貨設定", ""), fgList(i, FGLIST_OrderNo), Nothing)
                     fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, i, 0, i, fgList.Cols - 1) = &HC0FFC0
-                    fgList(i, 28) = "已出貨"
+                    fgList(i, FGLIST_Status) = "已出貨"
                     fgList(i, FGLIST_Remark) = "[" & cmdTM88List.Tag & "]" & fgList(i, FGLIST_Remark)
                     fgList(i, FGLIST_UpdUserID) = gUserID
 
                     DoEvents()
                 End If
             End If
-            Call WriteAPLog("BHQ0601", _T("印出貨單", ""), fgList(i, 3), Nothing)
+            Call WriteAPLog("BHQ0601", _T("印出貨單", ""), fgList(i, FGLIST_OrderNo), Nothing)
         Next
 ExitSub:
         On Error Resume Next

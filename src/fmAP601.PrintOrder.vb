@@ -251,10 +251,10 @@ Partial Public Class fmAP601
          ' Row 0 is the grid header, so item rows start at 1.
          For lvRow = 1 To fgItem.Rows - 1
             lsBHQ0601Corp = ""
-            lv_6 = fgItem.Item(lvRow, 12)
-            lv_5 = fgItem.Item(lvRow, 22)
-            lsItemKind = fgItem.Item(lvRow, 19)
-            lsParaPrice = ValFS(fgItem.Item(lvRow, 13))
+            lv_6 = fgItem.Item(lvRow, FGITEM_ItemName)
+            lv_5 = fgItem.Item(lvRow, FGITEM_Remark)
+            lsItemKind = fgItem.Item(lvRow, FGITEM_ItemType)
+            lsParaPrice = ValFS(fgItem.Item(lvRow, FGITEM_Price))
 
             ' When this option is ticked, S2 and SX kinds are left out entirely.
             If chkNoPrintS2Item.Checked = True Then
@@ -289,13 +289,13 @@ NextL11:
 
             lv_1 = ""
 
-            lv_1 = lv_1 & fgItem.Item(lvRow, 9) & "#"
-            lv_1 = lv_1 & fgItem.Item(lvRow, 12) & "#"
+            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_ListNo) & "#"
+            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_ItemName) & "#"
             lv_1 = lv_1 & lsBHQ0601Corp & "#"
-            lv_1 = lv_1 & fgItem.Item(lvRow, 15) & "#"
-            lv_1 = lv_1 & fgItem.Item(lvRow, 13) & "#"
-            lv_1 = lv_1 & fgItem.Item(lvRow, 16) & "#"
-            lv_1 = lv_1 & fgItem.Item(lvRow, 17) & "#"
+            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_PriceCap) & "#"
+            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_Price) & "#"
+            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_Qty) & "#"
+            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_Amt) & "#"
             lv_1 = lv_1 & lsS2X & ";"
 
             .AddTable(lsListFmt, "", lv_1, "", "", True)

@@ -226,10 +226,10 @@ ErrH:
             For lnR = 1 To fgItem.Rows - 1
                 ' Grid columns used here: 12 item name, 13 price, 15 remark, 16 quantity, 19 set
                 ' code and 22 the sub-item shown under the row.
-                lvItemB = fgItem(lnR, 12)
-                lvS2Item = fgItem(lnR, 22)
-                lsRemark = fgItem(lnR, 15)
-                lsItemCode = fgItem(lnR, 19)
+                lvItemB = fgItem(lnR, FGITEM_ItemName)
+                lvS2Item = fgItem(lnR, FGITEM_Remark)
+                lsRemark = fgItem(lnR, FGITEM_PriceCap)
+                lsItemCode = fgItem(lnR, FGITEM_ItemType)
 
                 ' When the box is checked, S2 and SX rows are left out, and so are their sub-item
                 ' lines.
@@ -249,8 +249,8 @@ ErrH:
                 End If
                 lsTitle = ""
                 lsTitle = lsTitle & lsItemName & "#"
-                lsTitle = lsTitle & fgItem(lnR, 13) & "#"
-                lsTitle = lsTitle & fgItem(lnR, 16) & ";"
+                lsTitle = lsTitle & fgItem(lnR, FGITEM_Price) & "#"
+                lsTitle = lsTitle & fgItem(lnR, FGITEM_Qty) & ";"
                 .AddTable(lsTBM, "", lsTitle, "", "", True)
 
                 If lvS2Item <> "" Then
@@ -476,8 +476,8 @@ ErrH:
 
             ' Column 19 holds the row's set code (S1, SN, SP, S2, SX), and column 12 holds the
             ' item name. The current S2 name is kept in lsSppr_id as the item being replaced.
-            lsSOItemName = fgItem(lnRow, 19)
-            lsOItemName = fgItem(lnRow, 12)
+            lsSOItemName = fgItem(lnRow, FGITEM_ItemType)
+            lsOItemName = fgItem(lnRow, FGITEM_ItemName)
             lsSppr_id = lsOItemName
 
             If lsSOItemName <> "S2" Then
@@ -491,9 +491,9 @@ ErrH:
             ' row blanks the name and the walk goes on, so the name stays empty only when no
             ' parent exists above.
             For lnI = lnRow - 1 To 1 Step -1
-                Select Case fgItem(lnI, 19)
+                Select Case fgItem(lnI, FGITEM_ItemType)
                     Case "S1", "SN", "SP"
-                        lsOItemName = fgItem(lnI, 12)
+                        lsOItemName = fgItem(lnI, FGITEM_ItemName)
                         Exit For
                     Case Else
                         lsOItemName = ""
@@ -557,8 +557,8 @@ ErrH:
             End If
 
             ' 顯示在畫面上
-            fgItem(lnRow, 12) = lsPickItem
-            fgItem(lnRow, 20) = lsItemcode
+            fgItem(lnRow, FGITEM_ItemName) = lsPickItem
+            fgItem(lnRow, FGITEM_ItemCode) = lsItemcode
 
             ' msOItemName receives the replaced S2 name, not the parent name.
             mbUpdateS2 = True

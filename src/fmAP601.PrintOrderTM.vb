@@ -167,10 +167,10 @@ Partial Public Class fmAP601
                 Dim i As Integer
                 Dim lsMM_G() As String
                 lsMDItem = ""
-                lsItem = fgItem.Item(lsRow, 12)
-                lsMDLot = fgItem.Item(lsRow, 22)
-                lsRemark1 = fgItem.Item(lsRow, 15) '//顯示備註1 (爆底)
-                lsMMAId = fgItem.Item(lsRow, 19)
+                lsItem = fgItem.Item(lsRow, FGITEM_ItemName)
+                lsMDLot = fgItem.Item(lsRow, FGITEM_Remark)
+                lsRemark1 = fgItem.Item(lsRow, FGITEM_PriceCap) '//顯示備註1 (爆底)
+                lsMMAId = fgItem.Item(lsRow, FGITEM_ItemType)
                 ' When the box is ticked, rows whose type code is "S2" or "SX" are left off the
                 ' slip.
                 If chkNoPrintS2Item.Checked = True Then
@@ -216,8 +216,8 @@ Partial Public Class fmAP601
                 ' A "#" or ";" inside any cell text would be taken as a cell or row break and
                 ' shift the columns.
                 lsTable = lsTable & lsNo & "#"
-                lsTable = lsTable & fgItem.Item(lsRow, 13) & "#"
-                lsTable = lsTable & fgItem.Item(lsRow, 16) & "#"
+                lsTable = lsTable & fgItem.Item(lsRow, FGITEM_Price) & "#"
+                lsTable = lsTable & fgItem.Item(lsRow, FGITEM_Qty) & "#"
                 lsTable = lsTable & lsMDLot2 & ";"
                 ' Each item is added as its own table in the same column format, so the rows stay
                 ' aligned under the header.
@@ -578,7 +578,7 @@ Err_:
         ' Row 0 is the header, and a row index past the last data row is ignored.
         If lsRow < 1 Or lsRow > fgList.Rows - 1 Then
         Else
-            lsItem = fgList.Item(lsRow, 3)
+            lsItem = fgList.Item(lsRow, FGLIST_OrderNo)
             fmMDOrder.ShowForm(lsItem)
         End If
 

@@ -12,7 +12,7 @@ Partial Public Class fmAP601
         ' A single row is only the header, so nothing is printed.
         If fgList.Rows <> 1 Then
             Dim lvFAmount As Decimal
-            Dim lvSQL, lvSpec, lvTitle As Object
+            Dim lvLine, lvSpec, lvTitle As Object
             lvSpec = "" : lvTitle = ""
             lvSpec = "<1000#^1200#^1200#^1200#^800#<1200#<1200#>800#>1000#<1000;"
             lvTitle = _T("店別#訂單編號#訂單日期#交貨日期#時間#客戶#電話#訂金#總額#狀態;", "")
@@ -38,36 +38,36 @@ Partial Public Class fmAP601
                 lvAmt = 0
                 lvDeposit = 0
                 Dim lvoStatus As Object
-                lvSQL = ""
+                lvLine = ""
                 .TextAlign = 7
                 .AddTable(lvSpec, "", lvTitle, "", Color.Yellow, True)
                 frmX.AddFGLine(lvTitle)
                 For I As Integer = 1 To fgList.Rows - 1
                     lvFAmount = ValFS(Format(fgList(I, FGLIST_Amt), ""))
-                    lvSQL = ""
+                    lvLine = ""
                     ' Each row is ten cells joined by "#" and closed by ";", matching TableSep and
                     ' lvSpec, as in "A#B#C#D#E#F#G#H#I#J;".
-                    lvSQL = lvSQL & fgList(I, FGLIST_StoreID) & "#" '店別
-                    lvSQL = lvSQL & fgList(I, FGLIST_OrderNo) & "#" '訂單編號
-                    lvSQL = lvSQL & fgList(I, FGLIST_OrderDate) & "#" '訂單日期
-                    lvSQL = lvSQL & fgList(I, FGLIST_ShipDate) & "#" '訂單交貨日期
-                    lvSQL = lvSQL & fgList(I, FGLIST_ShipTime) & "#" '送貨時間
-                    lvSQL = lvSQL & fgList(I, FGLIST_CustName) & "#"
+                    lvLine = lvLine & fgList(I, FGLIST_StoreID) & "#" '店別
+                    lvLine = lvLine & fgList(I, FGLIST_OrderNo) & "#" '訂單編號
+                    lvLine = lvLine & fgList(I, FGLIST_OrderDate) & "#" '訂單日期
+                    lvLine = lvLine & fgList(I, FGLIST_ShipDate) & "#" '訂單交貨日期
+                    lvLine = lvLine & fgList(I, FGLIST_ShipTime) & "#" '送貨時間
+                    lvLine = lvLine & fgList(I, FGLIST_CustName) & "#"
                     ' TEL1 is used when not blank; otherwise TEL2 is used.
                     If Trim(fgList(I, FGLIST_TEL1)) <> "" Then
-                        lvSQL = lvSQL & fgList(I, FGLIST_TEL1) & "#"
+                        lvLine = lvLine & fgList(I, FGLIST_TEL1) & "#"
                     Else
-                        lvSQL = lvSQL & fgList(I, FGLIST_TEL2) & "#" '電話
+                        lvLine = lvLine & fgList(I, FGLIST_TEL2) & "#" '電話
                     End If
 
-                    lvSQL = lvSQL & fgList(I, FGLIST_PayedAmt) & "#" '訂金
-                    lvSQL = lvSQL & fgList(I, FGLIST_Amt) & "#" '總額
-                    lvSQL = lvSQL & fgList(I, FGLIST_Status) & ";" '狀態  unpaid ,paid ,paiddeposit
+                    lvLine = lvLine & fgList(I, FGLIST_PayedAmt) & "#" '訂金
+                    lvLine = lvLine & fgList(I, FGLIST_Amt) & "#" '總額
+                    lvLine = lvLine & fgList(I, FGLIST_Status) & ";" '狀態  unpaid ,paid ,paiddeposit
                     '因為出現換行字,所以先不限定行數,
-                    .AddTable(lvSpec, lvTitle, lvSQL, "", "", True)
+                    .AddTable(lvSpec, lvTitle, lvLine, "", "", True)
                     ' The same string goes to the printed table and to AddFGLine, so both stay row
                     ' for row in step.
-                    frmX.AddFGLine(lvSQL)
+                    frmX.AddFGLine(lvLine)
 
                     lvRealAmount = lvRealAmount + lvFAmount
                     lvoStatus = fgList(I, FGLIST_Status)
@@ -90,39 +90,39 @@ Partial Public Class fmAP601
                         lvDeposit = lvDeposit + lvFAmount
                     End If
                 Next
-                lvSQL = ""
+                lvLine = ""
                 ' The totals row keeps the ten cells of lvSpec: the label, six empty cells, the
                 ' deposit sum, the total sum and an empty status.
-                lvSQL = lvSQL & _T("合計#", "")
-                lvSQL = lvSQL & "#" '訂單編號
-                lvSQL = lvSQL & "#"
-                lvSQL = lvSQL & "#"
-                lvSQL = lvSQL & "#"
-                lvSQL = lvSQL & "#"
-                lvSQL = lvSQL & "#"
-                lvSQL = lvSQL & lvAmt & "#" '訂金
-                lvSQL = lvSQL & lvRealAmount & "#" '總額
-                lvSQL = lvSQL & ";" '狀態  unpaid ,paid ,paiddeposit
+                lvLine = lvLine & _T("合計#", "")
+                lvLine = lvLine & "#" '訂單編號
+                lvLine = lvLine & "#"
+                lvLine = lvLine & "#"
+                lvLine = lvLine & "#"
+                lvLine = lvLine & "#"
+                lvLine = lvLine & "#"
+                lvLine = lvLine & lvAmt & "#" '訂金
+                lvLine = lvLine & lvRealAmount & "#" '總額
+                lvLine = lvLine & ";" '狀態  unpaid ,paid ,paiddeposit
                 '因為出現換行字,所以先不限定行數,
-                .AddTable(lvSpec, lvTitle, lvSQL, "", "", True)
-                frmX.AddFGLine(lvSQL)
+                .AddTable(lvSpec, lvTitle, lvLine, "", "", True)
+                frmX.AddFGLine(lvLine)
                 .TextAlign = 6
                 .CurrentY = .CurrentY + 200
-                lvSQL = _T("總金額:", "") & FormatFS(lvRealAmount, gAmtFmt)
-                .Paragraph = lvSQL
-                frmX.AddFGLine(lvSQL)
+                lvLine = _T("總金額:", "") & FormatFS(lvRealAmount, gAmtFmt)
+                .Paragraph = lvLine
+                frmX.AddFGLine(lvLine)
 
-                lvSQL = _T("已付訂金總額:", "") & FormatFS(lvAmt, gAmtFmt)
-                .Paragraph = lvSQL
-                frmX.AddFGLine(lvSQL)
+                lvLine = _T("已付訂金總額:", "") & FormatFS(lvAmt, gAmtFmt)
+                .Paragraph = lvLine
+                frmX.AddFGLine(lvLine)
 
-                lvSQL = _T("己取貨總額:", "") & FormatFS(lvPaid, gAmtFmt)
-                .Paragraph = lvSQL
-                frmX.AddFGLine(lvSQL)
+                lvLine = _T("己取貨總額:", "") & FormatFS(lvPaid, gAmtFmt)
+                .Paragraph = lvLine
+                frmX.AddFGLine(lvLine)
 
-                lvSQL = _T("未取貨總額:", "") & FormatFS(lvUnpaid, gAmtFmt)
-                .Paragraph = lvSQL
-                frmX.AddFGLine(lvSQL)
+                lvLine = _T("未取貨總額:", "") & FormatFS(lvUnpaid, gAmtFmt)
+                .Paragraph = lvLine
+                frmX.AddFGLine(lvLine)
 
                 .EndDoc()
             End With
@@ -143,7 +143,7 @@ ErrorHandler:
         lvAction = "" : lvMsg = ""
 
         Dim i As Object
-        Dim lvOrderNo As Object
+        Dim lvRNo As Object
         i = fgList.Row
 
         Dim frmX As New frmVSPBlank
@@ -158,7 +158,7 @@ ErrorHandler:
         ' even when no update is made.
         For i = 1 To Me.fgList.Rows - 1 Step 1
             If Not fgList.IsSelected(i) Then Continue For
-            lvOrderNo = ValFS(fgList(i, FGLIST_RNo))
+            lvRNo = ValFS(fgList(i, FGLIST_RNo))
 
             Dim lvStatus As Object
             lvStatus = fgList(i, FGLIST_Status)
@@ -173,8 +173,8 @@ ErrorHandler:
                         vSQL = vSQL & " , Remark = " & QuotStr("[" & cmdTM88List.Tag & "]", False) & " + Remark "
                     End If
                     vSQL = vSQL & " , UpdUserID = " & QuotStr(Me.txtUpdUserID.Text & "-" & gUserID, False)
-                    ' lvOrderNo is a number from ValFS, so it is inserted without quotes.
-                    vSQL = vSQL & " where rno = " & lvOrderNo
+                    ' lvRNo is a number from ValFS, so it is inserted without quotes.
+                    vSQL = vSQL & " where rno = " & lvRNo
 
                     goFC.Execute(vSQL, 0)
                     Call WriteAPLog("BHQ0601", _T("出貨設定", ""), fgList(i, FGLIST_OrderNo), Nothing)
@@ -211,10 +211,10 @@ ErrorHandler:
         End If
         Dim lvType As String
         If chkPrintByTM.Checked Then
-            Dim lvSpec
-            lvSpec = GetSetting("AP7", "KP", "CPrinter", "")
-            If frmTM88.IsPrinterInstalled(lvSpec) Then
-                frmTM88.vsp.Device = lvSpec
+            Dim lvPrinter
+            lvPrinter = GetSetting("AP7", "KP", "CPrinter", "")
+            If frmTM88.IsPrinterInstalled(lvPrinter) Then
+                frmTM88.vsp.Device = lvPrinter
             End If
             ' With this box checked, one slip with an empty copy type is printed. Otherwise an
             ' accounting copy is printed, then a customer copy.

@@ -9,19 +9,19 @@ Partial Public Class fmAP601
    Private Function PrintOrder(ByVal poPrinter As frmVSPBlank, Optional ByVal psType As String = "")
 
       On Error GoTo ErrHandle
-      Dim lsCustName As Object, lsEng_Code As Object
-      Dim lsListFmt As Object, lsCalendar As Object, lv_1 As Object
-      Dim lsAbortRemark As Object = ""
+      Dim lsCustName As Object, lsFont As Object
+      Dim lsListFmt As Object, lsTitles As Object, lsParagraph As Object
+      Dim lsStoreRemark As Object = ""
       Dim lsHead2 As Object, lsHead3 As Object
       Dim lsRowData As Object
-      Dim lv_3 As Object, lv_4 As Object
+      Dim lvY1 As Object, lvY2 As Object
       Dim lnParamFontSize As Object
-      Dim lbc As Object
+      Dim lsParts As Object
       Dim lsAreaCode As String
-      Dim lsFirstChar As Object, lv_6 As Object, lsItemKind As Object
-      Dim lsParaPrice As Object, lv_5 As Object
-      Dim lsBHQ0601Corp As Object, lsS2X As Object
-      Dim lab() As String
+      Dim lsFirstChar As Object, lsItem As Object, lsItemKind As Object
+      Dim lsParaPrice As Object, lsMDLot As Object
+      Dim lsMDItem As Object, lsS2X As Object
+      Dim lsRemarkLines() As String
       Dim liCnt As Integer
       Dim lvRow As Object, lvPart As Object
 
@@ -33,10 +33,10 @@ Partial Public Class fmAP601
       End If
 
       If lsRowData <> "" Then
-         lsAbortRemark = lsRowData
+         lsStoreRemark = lsRowData
       Else
          If gvCustApp = "SP" Then
-            lsAbortRemark = _T("五天內不得更改訂單(喜餅類7天)", "")
+            lsStoreRemark = _T("五天內不得更改訂單(喜餅類7天)", "")
          End If
       End If
 
@@ -56,15 +56,15 @@ Partial Public Class fmAP601
       If lsHead2 = "" Then lsHead2 = txtSourceID.Text
 
       lsListFmt = ""
-      lsCalendar = ""
+      lsTitles = ""
       ' Eight '#'-separated header cells, matching the eight-column item format set below. The
       ' third cell has no caption and receives the letter-led parts of column 22.
-      lsCalendar = _T("序號#品名##價別#單價#數量#金額#備註;", "")
+      lsTitles = _T("序號#品名##價別#單價#數量#金額#備註;", "")
 
       lnParamFontSize = 12
 
       With poPrinter.vsp
-         lsEng_Code = .FontName
+         lsFont = .FontName
          ' Without the signature option, rows are packed tighter and the body font drops from 12
          ' to 11.
          If chkPrintSign.Checked = False Then
@@ -79,21 +79,21 @@ Partial Public Class fmAP601
          .FontSize = 16
          .FontBold = 1
 
-         ' lv_3 marks the top of the title block and lv_4 its bottom. psType and the head lines
-         ' are printed back from lv_3. The tables then resume from lv_4, so the side text never
+         ' lvY1 marks the top of the title block and lvY2 its bottom. psType and the head lines
+         ' are printed back from lvY1. The tables then resume from lvY2, so the side text never
          ' pushes them down.
-         lv_3 = .CurrentY
+         lvY1 = .CurrentY
          .Paragraph = lsCustName
          poPrinter.AddFGLine(lsCustName)
 
-         .FontName = lsEng_Code
+         .FontName = lsFont
          .TextAlign = 7
          .FontSize = 16
-         lv_1 = _T("客戶訂單", "")
-         .Paragraph = lv_1
-         poPrinter.AddFGLine(lv_1)
-         lv_4 = .CurrentY
-         .CurrentY = lv_3
+         lsParagraph = _T("客戶訂單", "")
+         .Paragraph = lsParagraph
+         poPrinter.AddFGLine(lsParagraph)
+         lvY2 = .CurrentY
+         .CurrentY = lvY1
          .FontBold = 0
          .TextAlign = 6
          .FontSize = 12
@@ -103,103 +103,103 @@ Partial Public Class fmAP601
          .FontBold = 1
          .FontSize = lnParamFontSize
          .FontBold = 0
-         .CurrentY = lv_3 + 50
+         .CurrentY = lvY1 + 50
 
          .TextAlign = 8
          .Paragraph = lsHead2
          poPrinter.AddFGLine(lsHead2)
-         lv_1 = _T("電話:", "") & lsHead3
-         .Paragraph = lv_1
-         poPrinter.AddFGLine(lv_1)
+         lsParagraph = _T("電話:", "") & lsHead3
+         .Paragraph = lsParagraph
+         poPrinter.AddFGLine(lsParagraph)
 
-         .CurrentY = lv_4 + 50
+         .CurrentY = lvY2 + 50
 
          .TableBorder = 0
          .TextAlign = 6
          ' Three label/value pairs. Each row string must supply six '#' fields and end with ';'.
          lsListFmt = ">1250#<2200#>1250#<2200#>1250#<2200;"
-         lv_1 = _T("訂單編號:", "") & "#" & txtOrderNo.Text & "#"
-         lv_1 = lv_1 & _T("訂貨日期:", "") & "#" & txtOrderDate.Text & "#"
-         lv_1 = lv_1 & _T("接單人:", "") & "#" & txtUserID.Text & ";"
+         lsParagraph = _T("訂單編號:", "") & "#" & txtOrderNo.Text & "#"
+         lsParagraph = lsParagraph & _T("訂貨日期:", "") & "#" & txtOrderDate.Text & "#"
+         lsParagraph = lsParagraph & _T("接單人:", "") & "#" & txtUserID.Text & ";"
 
-         .AddTable(lsListFmt, "", lv_1, "", "", True)
+         .AddTable(lsListFmt, "", lsParagraph, "", "", True)
 
-         poPrinter.AddFGLine(lv_1)
+         poPrinter.AddFGLine(lsParagraph)
 
          lsListFmt = ">1250#<2200#>1250#<2200#>1250#<2200;"
-         lv_1 = _T("交貨日期:", "") & "#" & txtShipDate.Text & "#"
-         lv_1 = lv_1 & _T("交貨時間:", "") & "#" & txtShipTime.Text & "#"
-            lv_1 = lv_1 & _T("取貨方式:", "") & "#" & txtShipTerm.Text & ";"
+         lsParagraph = _T("交貨日期:", "") & "#" & txtShipDate.Text & "#"
+         lsParagraph = lsParagraph & _T("交貨時間:", "") & "#" & txtShipTime.Text & "#"
+            lsParagraph = lsParagraph & _T("取貨方式:", "") & "#" & txtShipTerm.Text & ";"
 
 
-         .AddTable(lsListFmt, "", lv_1, "", "", True)
-         poPrinter.AddFGLine(lv_1)
+         .AddTable(lsListFmt, "", lsParagraph, "", "", True)
+         poPrinter.AddFGLine(lsParagraph)
 
 
 
             lsListFmt = ">1250#<2200#>1250#<4400;"
-            lv_1 = _T("客戶姓名:", "") & "#" & txtCustName.Text & "#"
+            lsParagraph = _T("客戶姓名:", "") & "#" & txtCustName.Text & "#"
             If gvCustApp = "STL" Then
-               lv_1 = lv_1 & _T("E-Mail:", "") & "#" & txtAddr.Text & ";"
+               lsParagraph = lsParagraph & _T("E-Mail:", "") & "#" & txtAddr.Text & ";"
             Else
-               lv_1 = lv_1 & _T("地址:", "") & "#" & txtAddr.Text & ";"
+               lsParagraph = lsParagraph & _T("地址:", "") & "#" & txtAddr.Text & ";"
             End If
 
-            .AddTable(lsListFmt, "", lv_1, "", "", True)
-            poPrinter.AddFGLine(lv_1)
+            .AddTable(lsListFmt, "", lsParagraph, "", "", True)
+            poPrinter.AddFGLine(lsParagraph)
 
 
          lsListFmt = ">1250#<2200#>1250#<2200#>1250#<2200;"
-            lv_1 = _T("聯絡電話:", "") & "#" & txtTEL1.Text & "#"
-            lv_1 = lv_1 & _T("手機:", "") & "#" & txtTEL2.Text & "#"
+            lsParagraph = _T("聯絡電話:", "") & "#" & txtTEL1.Text & "#"
+            lsParagraph = lsParagraph & _T("手機:", "") & "#" & txtTEL2.Text & "#"
             If txtINVType.Text <> "" Then
                ' With an invoice type, its code description fills the label cell and "統編:" moves
                ' into the value cell.
-               lv_1 = lv_1 & FitsDB.goFC.CodeDscp("InvType", txtINVType.Text) & "#" & _T("統編:", "") & txtUBNo.Text & ";"
+               lsParagraph = lsParagraph & FitsDB.goFC.CodeDscp("InvType", txtINVType.Text) & "#" & _T("統編:", "") & txtUBNo.Text & ";"
             Else
-               lv_1 = lv_1 & _T("統編:", "") & "#" & txtUBNo.Text & ";"
+               lsParagraph = lsParagraph & _T("統編:", "") & "#" & txtUBNo.Text & ";"
             End If
 
-         .AddTable(lsListFmt, "", lv_1, "", "", True)
-            poPrinter.AddFGLine(lv_1)
+         .AddTable(lsListFmt, "", lsParagraph, "", "", True)
+            poPrinter.AddFGLine(lsParagraph)
 
             lsListFmt = ">1250#<2200#<6600;"
-            lv_1 = _T("收貨人:  ", "") & "#" & txtShipCustName.Text
-            lv_1 = lv_1 & "#" & _T("地址: ", "") & txtShipAddr.Text & ";"
+            lsParagraph = _T("收貨人:  ", "") & "#" & txtShipCustName.Text
+            lsParagraph = lsParagraph & "#" & _T("地址: ", "") & txtShipAddr.Text & ";"
 
 
-         .AddTable(lsListFmt, "", lv_1, "", "", True)
-            poPrinter.AddFGLine(lv_1)
+         .AddTable(lsListFmt, "", lsParagraph, "", "", True)
+            poPrinter.AddFGLine(lsParagraph)
 
          lsListFmt = ">1250#<2200#>1250#<2200;"
-            lv_1 = _T("聯絡電話:", "") & "#" & txtShipTEL1.Text & "#"
-            lv_1 = lv_1 & _T("手機:", "") & "#" & txtShipTEL2.Text & ";"
+            lsParagraph = _T("聯絡電話:", "") & "#" & txtShipTEL1.Text & "#"
+            lsParagraph = lsParagraph & _T("手機:", "") & "#" & txtShipTEL2.Text & ";"
 
-         .AddTable(lsListFmt, "", lv_1, "", "", True)
-            poPrinter.AddFGLine(lv_1)
+         .AddTable(lsListFmt, "", lsParagraph, "", "", True)
+            poPrinter.AddFGLine(lsParagraph)
 
 
          If chkPrintSign.Checked = False Then
             lsListFmt = ">1250#<2200#>1250#<2200#>1250#<2200;"
-            lv_1 = _T("訂金:", "") & "#" & FormatFS(txtPayedAmt.Text, gAmtFmt) & "#"
-            lv_1 = lv_1 & _T("金額:", "") & "#" & FormatFS(txtAmt.Text, gAmtFmt) & "#"
+            lsParagraph = _T("訂金:", "") & "#" & FormatFS(txtPayedAmt.Text, gAmtFmt) & "#"
+            lsParagraph = lsParagraph & _T("金額:", "") & "#" & FormatFS(txtAmt.Text, gAmtFmt) & "#"
             ' The balance is amount minus deposit and is not passed through gAmtFmt. For example,
             ' 1000 - 300 prints as 700.
-            lv_1 = lv_1 & _T("餘額:", "") & "#" & Decimal.Subtract(ValFS(txtAmt.Text), ValFS(txtPayedAmt.Text)) & ";"
+            lsParagraph = lsParagraph & _T("餘額:", "") & "#" & Decimal.Subtract(ValFS(txtAmt.Text), ValFS(txtPayedAmt.Text)) & ";"
 
-            .AddTable(lsListFmt, "", lv_1, "", "", True)
-            poPrinter.AddFGLine(lv_1)
+            .AddTable(lsListFmt, "", lsParagraph, "", "", True)
+            poPrinter.AddFGLine(lsParagraph)
          Else
 
             lsRowData = .CurrentY
             lsListFmt = ">1250#<4000;"
             ' Two columns only. Deposit, amount and balance share the value cell, separated by
             ' spaces.
-            lv_1 = _T("訂金:", "") & "#" & FormatFS(txtPayedAmt.Text, gAmtFmt) & "   "
-            lv_1 = lv_1 & _T("金額:", "") & FormatFS(txtAmt.Text, gAmtFmt) & "   "
-            lv_1 = lv_1 & _T("餘額:", "") & Decimal.Subtract(ValFS(txtAmt.Text), ValFS(txtPayedAmt.Text)) & ";"
-            .AddTable(lsListFmt, "", lv_1, "", "", True)
-            poPrinter.AddFGLine(lv_1)
+            lsParagraph = _T("訂金:", "") & "#" & FormatFS(txtPayedAmt.Text, gAmtFmt) & "   "
+            lsParagraph = lsParagraph & _T("金額:", "") & FormatFS(txtAmt.Text, gAmtFmt) & "   "
+            lsParagraph = lsParagraph & _T("餘額:", "") & Decimal.Subtract(ValFS(txtAmt.Text), ValFS(txtPayedAmt.Text)) & ";"
+            .AddTable(lsListFmt, "", lsParagraph, "", "", True)
+            poPrinter.AddFGLine(lsParagraph)
          End If
 
             .TextAlign = 6
@@ -208,51 +208,51 @@ Partial Public Class fmAP601
                lsAreaCode = "[" & txtAreaCode.Text & "]"
             End If
             lsListFmt = ">1250#<7000;"
-            lv_1 = ""
+            lsParagraph = ""
             If gvCustApp = "STL" Then
                ' For STL, each '*' in the remark starts a new line. An empty remark still yields
                ' one empty element, so the loop runs once.
-               lab = Split(txtRemark.Text, "*")
-               lv_1 = "備註:" & "#"
-               For liCnt = 0 To UBound(lab)
-                  lv_1 = lv_1 & lab(liCnt) & vbNewLine
+               lsRemarkLines = Split(txtRemark.Text, "*")
+               lsParagraph = "備註:" & "#"
+               For liCnt = 0 To UBound(lsRemarkLines)
+                  lsParagraph = lsParagraph & lsRemarkLines(liCnt) & vbNewLine
                Next
                If Trim(txtInvTypeDscp.Text) = "" Then
-                  lv_1 = lv_1 & lsAreaCode
+                  lsParagraph = lsParagraph & lsAreaCode
                Else
-                  lv_1 = lv_1 & lsAreaCode & " " & txtInvTypeDscp.Text
+                  lsParagraph = lsParagraph & lsAreaCode & " " & txtInvTypeDscp.Text
                End If
             Else
                If Trim(txtInvTypeDscp.Text) = "" Then
-                  lv_1 = lv_1 & "備註:" & "#" & txtRemark.Text & " " & lsAreaCode
+                  lsParagraph = lsParagraph & "備註:" & "#" & txtRemark.Text & " " & lsAreaCode
                Else
-                  lv_1 = lv_1 & "備註:" & "#" & txtRemark.Text & " " & lsAreaCode & " " & txtInvTypeDscp.Text
+                  lsParagraph = lsParagraph & "備註:" & "#" & txtRemark.Text & " " & lsAreaCode & " " & txtInvTypeDscp.Text
                End If
             End If
 
             If Trim(txtPayType.Text) <> "" Then
-               lv_1 = lv_1 & "[" & txtPayType.Text & "]"
+               lsParagraph = lsParagraph & "[" & txtPayType.Text & "]"
             End If
 
-            lv_1 = lv_1 & ";"
-            .AddTable(lsListFmt, "", lv_1, "", "", True)
-            poPrinter.AddFGLine(lv_1)
+            lsParagraph = lsParagraph & ";"
+            .AddTable(lsListFmt, "", lsParagraph, "", "", True)
+            poPrinter.AddFGLine(lsParagraph)
          .TableBorder = 7
          lsListFmt = "<700#<3000#<800#<700#>800#^800#>1000#<2000;"
 
          .CurrentY = .CurrentY + 200
-         lv_1 = ""
+         lsParagraph = ""
          .TextAlign = 7
          .TableSep = "#;"
-         .AddTable(lsListFmt, "", lsCalendar, "", System.Drawing.Color.Yellow, False)
+         .AddTable(lsListFmt, "", lsTitles, "", System.Drawing.Color.Yellow, False)
 
-         poPrinter.AddFGLine(lsCalendar)
+         poPrinter.AddFGLine(lsTitles)
 
          ' Row 0 is the grid header, so item rows start at 1.
          For lvRow = 1 To fgItem.Rows - 1
-            lsBHQ0601Corp = ""
-            lv_6 = fgItem.Item(lvRow, FGITEM_ItemName)
-            lv_5 = fgItem.Item(lvRow, FGITEM_Remark)
+            lsMDItem = ""
+            lsItem = fgItem.Item(lvRow, FGITEM_ItemName)
+            lsMDLot = fgItem.Item(lvRow, FGITEM_Remark)
             lsItemKind = fgItem.Item(lvRow, FGITEM_ItemType)
             lsParaPrice = ValFS(fgItem.Item(lvRow, FGITEM_Price))
 
@@ -267,47 +267,47 @@ Partial Public Class fmAP601
             ' lsS2X keeps the whole column-22 text for the last column. Parts that start with a
             ' letter A-Z go to the third column and empty parts are dropped. For example,
             ' "A1/12//B2" gives "A1/B2".
-            lsS2X = lv_5
-            If lv_5 <> "" And InStr(1, lv_5, "/") Then
-               lbc = Split(lv_5, "/")
-               lv_5 = ""
-               For lvPart = LBound(lbc) To UBound(lbc)
-                  lsRowData = lbc(lvPart)
+            lsS2X = lsMDLot
+            If lsMDLot <> "" And InStr(1, lsMDLot, "/") Then
+               lsParts = Split(lsMDLot, "/")
+               lsMDLot = ""
+               For lvPart = LBound(lsParts) To UBound(lsParts)
+                  lsRowData = lsParts(lvPart)
                   If lsRowData = "" Then GoTo NextL11
                   lsFirstChar = UCase(Mid(lsRowData, 1, 1))
                   If lsFirstChar >= "A" And lsFirstChar <= "Z" Then
-                     lsBHQ0601Corp = lsBHQ0601Corp & "/" & lsRowData
+                     lsMDItem = lsMDItem & "/" & lsRowData
                   Else
-                     lv_5 = lv_5 & "/" & lsRowData
+                     lsMDLot = lsMDLot & "/" & lsRowData
                   End If
 NextL11:
                Next
                ' Drops the leading '/' added by the join.
-               If lv_5 <> "" Then lv_5 = Mid(lv_5, 2)
-               If lsBHQ0601Corp <> "" Then lsBHQ0601Corp = Mid(lsBHQ0601Corp, 2)
+               If lsMDLot <> "" Then lsMDLot = Mid(lsMDLot, 2)
+               If lsMDItem <> "" Then lsMDItem = Mid(lsMDItem, 2)
             End If
 
-            lv_1 = ""
+            lsParagraph = ""
 
-            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_ListNo) & "#"
-            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_ItemName) & "#"
-            lv_1 = lv_1 & lsBHQ0601Corp & "#"
-            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_PriceCap) & "#"
-            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_Price) & "#"
-            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_Qty) & "#"
-            lv_1 = lv_1 & fgItem.Item(lvRow, FGITEM_Amt) & "#"
-            lv_1 = lv_1 & lsS2X & ";"
+            lsParagraph = lsParagraph & fgItem.Item(lvRow, FGITEM_ListNo) & "#"
+            lsParagraph = lsParagraph & fgItem.Item(lvRow, FGITEM_ItemName) & "#"
+            lsParagraph = lsParagraph & lsMDItem & "#"
+            lsParagraph = lsParagraph & fgItem.Item(lvRow, FGITEM_PriceCap) & "#"
+            lsParagraph = lsParagraph & fgItem.Item(lvRow, FGITEM_Price) & "#"
+            lsParagraph = lsParagraph & fgItem.Item(lvRow, FGITEM_Qty) & "#"
+            lsParagraph = lsParagraph & fgItem.Item(lvRow, FGITEM_Amt) & "#"
+            lsParagraph = lsParagraph & lsS2X & ";"
 
-            .AddTable(lsListFmt, "", lv_1, "", "", True)
-            poPrinter.AddFGLine(lv_1)
+            .AddTable(lsListFmt, "", lsParagraph, "", "", True)
+            poPrinter.AddFGLine(lsParagraph)
 NextI2:
          Next
 
          .CurrentY = .CurrentY + 200
 
          .TextAlign = 0
-         If lsAbortRemark <> "" Then
-            .Text = " [" & lsAbortRemark & "]"
+         If lsStoreRemark <> "" Then
+            .Text = " [" & lsStoreRemark & "]"
          End If
          If chkPrintSign.Checked = False Then
          .FontSize = 12

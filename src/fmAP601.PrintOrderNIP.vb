@@ -76,15 +76,15 @@ ErrH:
 
         Dim lsPHead1 As String
         Dim lsPHead2 As String
-        Dim lsTBM, lsData As String
+        Dim lsTableFmt, lsTitles As String
         Dim lnR As Integer
         Dim lsItemName As String
-        Dim lvItemB As Object
+        Dim lvItem As Object
         Dim lvS2Item As Object
         Dim lsRemark As String
-        Dim lsItemCode As String
+        Dim lsItemKind As String
         Dim lsRemark2 As String
-        Dim lsTitle As String
+        Dim lsParagraph As String
 
         lsPHead1 = ""
         lsPHead2 = ""
@@ -99,10 +99,10 @@ ErrH:
         If lsPHead1 = "" Then lsPHead1 = txtStoreID.Text
         Dim lsRemParam As String
         If Not bmADODB.GetParamValue("BHQ0601Remark", lsRemParam, Nothing) Then lsRemParam = ""
-        Dim lsRemark604 As String = ""
-        If lsRemParam <> "" Then lsRemark604 = lsRemParam
-        lsTBM = ""
-        lsData = ""
+        Dim lsStoreRemark As String = ""
+        If lsRemParam <> "" Then lsStoreRemark = lsRemParam
+        lsTableFmt = ""
+        lsTitles = ""
 
         With frmTM88.vsp
 
@@ -118,14 +118,14 @@ ErrH:
             .Paragraph = "  " & gCustName
 
             If psType = _T("出貨單", "") Then
-                lsTitle = _T("出貨單", "")
-                .Paragraph = lsTitle
+                lsParagraph = _T("出貨單", "")
+                .Paragraph = lsParagraph
                 .FontBold = False
                 .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterBottom
                 .FontSize = 12
             Else
-                lsTitle = _T("客戶訂單", "")
-                .Paragraph = "   " & lsTitle
+                lsParagraph = _T("客戶訂單", "")
+                .Paragraph = "   " & lsParagraph
                 .FontBold = False
                 .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterBottom
                 .FontSize = 12
@@ -143,98 +143,98 @@ ErrH:
                 .Paragraph = lsPHead1
             End If
             If lsPHead2 <> "" Then
-                lsTitle = _T("電話:", "") + lsPHead2
-                .Paragraph = lsTitle
+                lsParagraph = _T("電話:", "") + lsPHead2
+                .Paragraph = lsParagraph
             End If
 
             .CurrentY = .CurrentY + 200
 
-            lsTitle = _T("訂單編號:", "") + txtOrderNo.Text
-            .Paragraph = lsTitle
-            lsTitle = _T("訂貨日期:", "") + txtOrderDate.Text
-            .Paragraph = lsTitle
-            lsTitle = _T("交貨日期:", "") + txtShipDate.Text
-            .Paragraph = lsTitle
-            lsTitle = "交貨時間:" + txtShipTime.Text
-            .Paragraph = lsTitle
-            lsTitle = _T("取貨方式:", "") & txtShipTerm.Text
-            .Paragraph = lsTitle
+            lsParagraph = _T("訂單編號:", "") + txtOrderNo.Text
+            .Paragraph = lsParagraph
+            lsParagraph = _T("訂貨日期:", "") + txtOrderDate.Text
+            .Paragraph = lsParagraph
+            lsParagraph = _T("交貨日期:", "") + txtShipDate.Text
+            .Paragraph = lsParagraph
+            lsParagraph = "交貨時間:" + txtShipTime.Text
+            .Paragraph = lsParagraph
+            lsParagraph = _T("取貨方式:", "") & txtShipTerm.Text
+            .Paragraph = lsParagraph
 
             .CurrentY = .CurrentY + 150
 
-            lsTitle = _T("客戶姓名:", "") + txtCustName.Text
-            .Paragraph = lsTitle
-            lsTitle = _T("聯絡電話:", "") + txtTEL1.Text
-            .Paragraph = lsTitle
-            lsTitle = _T("手機:", "") + txtTEL2.Text
-            .Paragraph = lsTitle
-            lsTitle = _T("統編:", "") + txtUBNo.Text
-            .Paragraph = lsTitle
+            lsParagraph = _T("客戶姓名:", "") + txtCustName.Text
+            .Paragraph = lsParagraph
+            lsParagraph = _T("聯絡電話:", "") + txtTEL1.Text
+            .Paragraph = lsParagraph
+            lsParagraph = _T("手機:", "") + txtTEL2.Text
+            .Paragraph = lsParagraph
+            lsParagraph = _T("統編:", "") + txtUBNo.Text
+            .Paragraph = lsParagraph
 
             .CurrentY = .CurrentY + 150
 
             If txtShipCustName.Text <> "" Then
-                lsTitle = _T("收貨人:", "") + txtShipCustName.Text
-                .Paragraph = lsTitle
+                lsParagraph = _T("收貨人:", "") + txtShipCustName.Text
+                .Paragraph = lsParagraph
             End If
             If Me.txtShipAddr.Text <> "" Then
-                lsTitle = _T("地址:", "") + txtShipAddr.Text
-                .Paragraph = lsTitle
+                lsParagraph = _T("地址:", "") + txtShipAddr.Text
+                .Paragraph = lsParagraph
             End If
             If Me.txtShipTEL1.Text <> "" Then
-                lsTitle = _T("電話:", "") + txtShipTEL1.Text
+                lsParagraph = _T("電話:", "") + txtShipTEL1.Text
                 If txtShipTEL2.Text <> "" Then
-                    lsTitle = lsTitle & "/" & txtShipTEL2.Text
+                    lsParagraph = lsParagraph & "/" & txtShipTEL2.Text
                 End If
-                .Paragraph = lsTitle
+                .Paragraph = lsParagraph
             End If
             If txtPayType.Text <> "" Then
-                lsTitle = _T("付款別: ", "") + txtPayType.Text
-                .Paragraph = lsTitle
+                lsParagraph = _T("付款別: ", "") + txtPayType.Text
+                .Paragraph = lsParagraph
             End If
             If txtINVType.Text <> "" Then
-                lsTitle = _T("發票別:", "") + txtINVType.Text
-                .Paragraph = lsTitle
+                lsParagraph = _T("發票別:", "") + txtINVType.Text
+                .Paragraph = lsParagraph
             End If
 
             .CurrentY = .CurrentY + 150
 
-            lsTitle = _T("訂金:", "") + FormatFS(txtPayedAmt.Text, gAmtFmt)
-            .Paragraph = lsTitle
-            lsTitle = _T("金額:", "") + FormatFS(txtAmt.Text, gAmtFmt)
-            .Paragraph = lsTitle
+            lsParagraph = _T("訂金:", "") + FormatFS(txtPayedAmt.Text, gAmtFmt)
+            .Paragraph = lsParagraph
+            lsParagraph = _T("金額:", "") + FormatFS(txtAmt.Text, gAmtFmt)
+            .Paragraph = lsParagraph
             ' The balance is the amount minus the deposit, for example 1000 - 300 = 700. Unlike
             ' the two lines above, it is not passed through gAmtFmt.
-            lsTitle = _T("餘額:", "") & (ValFS(txtAmt.Text) - ValFS(txtPayedAmt.Text))
-            .Paragraph = lsTitle
-            lsTitle = _T("備註:", "") + txtRemark.Text
-            .Paragraph = lsTitle
+            lsParagraph = _T("餘額:", "") & (ValFS(txtAmt.Text) - ValFS(txtPayedAmt.Text))
+            .Paragraph = lsParagraph
+            lsParagraph = _T("備註:", "") + txtRemark.Text
+            .Paragraph = lsParagraph
 
             .MarginLeft = 200
             .FontSize = 9
             .TableBorder = VSPrinter8Lib.TableBorderSettings.tbAll
             ' The format gives three columns: name left-aligned at 1600, price right-aligned at
             ' 600 and quantity centered at 500.
-            lsTBM = "<1600#>600#^500;"
-            lsData = _T("品名#單價#數量;", "")
+            lsTableFmt = "<1600#>600#^500;"
+            lsTitles = _T("品名#單價#數量;", "")
             .CurrentY = .CurrentY + 200
-            lsTitle = ""
+            lsParagraph = ""
             .TableSep = "#;"
             ' This call draws only the yellow header row. Each item row after it is appended to
             ' the same table.
-            .AddTable(lsTBM, "", lsData, "", System.Drawing.Color.Yellow, False)
+            .AddTable(lsTableFmt, "", lsTitles, "", System.Drawing.Color.Yellow, False)
             For lnR = 1 To fgItem.Rows - 1
                 ' Grid columns used here: 12 item name, 13 price, 15 remark, 16 quantity, 19 set
                 ' code and 22 the sub-item shown under the row.
-                lvItemB = fgItem(lnR, FGITEM_ItemName)
+                lvItem = fgItem(lnR, FGITEM_ItemName)
                 lvS2Item = fgItem(lnR, FGITEM_Remark)
                 lsRemark = fgItem(lnR, FGITEM_PriceCap)
-                lsItemCode = fgItem(lnR, FGITEM_ItemType)
+                lsItemKind = fgItem(lnR, FGITEM_ItemType)
 
                 ' When the box is checked, S2 and SX rows are left out, and so are their sub-item
                 ' lines.
                 If chkNoPrintS2Item.Checked Then
-                    Select Case lsItemCode
+                    Select Case lsItemKind
                         Case "S2"
                             Continue For
                         Case "SX"
@@ -243,15 +243,15 @@ ErrH:
                 End If
 
                 If lsRemark <> "" Then
-                    lsItemName = lvItemB & "-" & lsRemark
+                    lsItemName = lvItem & "-" & lsRemark
                 Else
-                    lsItemName = lvItemB
+                    lsItemName = lvItem
                 End If
-                lsTitle = ""
-                lsTitle = lsTitle & lsItemName & "#"
-                lsTitle = lsTitle & fgItem(lnR, FGITEM_Price) & "#"
-                lsTitle = lsTitle & fgItem(lnR, FGITEM_Qty) & ";"
-                .AddTable(lsTBM, "", lsTitle, "", "", True)
+                lsParagraph = ""
+                lsParagraph = lsParagraph & lsItemName & "#"
+                lsParagraph = lsParagraph & fgItem(lnR, FGITEM_Price) & "#"
+                lsParagraph = lsParagraph & fgItem(lnR, FGITEM_Qty) & ";"
+                .AddTable(lsTableFmt, "", lsParagraph, "", "", True)
 
                 If lvS2Item <> "" Then
                     ' The sub-item is printed as its own single-cell row, 2700 wide, below its
@@ -262,9 +262,9 @@ ErrH:
             Next
 
             ' The BHQ0601Remark parameter, when set, is printed in brackets after the items.
-            If lsRemark604 <> "" Then
+            If lsStoreRemark <> "" Then
                 .FontSize = 11
-                .Paragraph = "[" & lsRemark604 & "]"
+                .Paragraph = "[" & lsStoreRemark & "]"
             End If
 
             ' The signature line prints when the box is unchecked.
@@ -434,15 +434,15 @@ ErrH:
 
 
 
-            Dim fs As FitsRS
+            Dim lrs As FitsRS
             Dim lnI As Integer
             Dim lsOrderNo As String
             Dim lsSQL As String
             Dim lsOItemName As String = ""
             Dim lsMsg As String = ""
             Dim lsSProdCode As String = ""
-            Dim lsSOItemName As String = ""
-            Dim lsSppr_id As String = ""
+            Dim lsItemKind As String = ""
+            Dim lsS2ItemName As String = ""
 
             Dim lsStatus As String
             Dim lsSubOrderNo As String
@@ -455,32 +455,32 @@ ErrH:
             lsSQL = lsSQL + " ( select distinct orderno from po_h where invCustName = " & bmBase.QuotStr(lsOrderNo, False)
             lsSQL = lsSQL + "  ) "
 
-            fs = goFC.Execute(lsSQL, 0)
-            Do While fs.EOF = False
-                lsStatus = fs("Status") & ""
-                lsSubOrderNo = fs("OrderNo") & ""
+            lrs = goFC.Execute(lsSQL, 0)
+            Do While lrs.EOF = False
+                lsStatus = lrs("Status") & ""
+                lsSubOrderNo = lrs("OrderNo") & ""
                 If lsStatus = "已取貨" Then
                     lsMsg = "子單已取貨,無法修改S2品項"
                     bmBase.WriteLog(lsMsg & "-Status:" & lsStatus & "/SubOrderNo:" & lsSubOrderNo)
                     frmMsg.ShowMsg(lsMsg, "", False)
                     Exit Sub
                 End If
-                fs.MoveNext()
+                lrs.MoveNext()
             Loop
 
-            lsSOItemName = ""
+            lsItemKind = ""
             lsOItemName = ""
             lsSProdCode = ""
-            lsSppr_id = ""
+            lsS2ItemName = ""
 
 
             ' Column 19 holds the row's set code (S1, SN, SP, S2, SX), and column 12 holds the
-            ' item name. The current S2 name is kept in lsSppr_id as the item being replaced.
-            lsSOItemName = fgItem(lnRow, FGITEM_ItemType)
+            ' item name. The current S2 name is kept in lsS2ItemName as the item being replaced.
+            lsItemKind = fgItem(lnRow, FGITEM_ItemType)
             lsOItemName = fgItem(lnRow, FGITEM_ItemName)
-            lsSppr_id = lsOItemName
+            lsS2ItemName = lsOItemName
 
-            If lsSOItemName <> "S2" Then
+            If lsItemKind <> "S2" Then
                 lsMsg = "非S2品項,無法修正"
                 frmMsg.ShowMsg(lsMsg, "", False)
                 Exit Sub
@@ -509,12 +509,12 @@ ErrH:
             ' Finds the control flag of the current S2 item under this parent. If no row matches,
             ' lsSProdCode stays empty and the next query filters on an empty CtrlFlag.
             lsSQL = "select CtrlFlag from menuitem "
-            lsSQL = lsSQL + " where itemname = " & bmBase.QuotStr(lsSppr_id, False) & ""
+            lsSQL = lsSQL + " where itemname = " & bmBase.QuotStr(lsS2ItemName, False) & ""
             lsSQL = lsSQL + " and remark = " & bmBase.QuotStr(lsOItemName, False) & ""
             lsSQL = lsSQL + " and TypeNo >= 10000 "
-            fs = goFC.Execute(lsSQL, 0)
-            If fs.EOF = False Then
-                lsSProdCode = fs("CtrlFlag") & ""
+            lrs = goFC.Execute(lsSQL, 0)
+            If lrs.EOF = False Then
+                lsSProdCode = lrs("CtrlFlag") & ""
             End If
 
 
@@ -526,8 +526,8 @@ ErrH:
             lsSQL = lsSQL + " and typeno >= 10000 "
             lsSQL = lsSQL + " order by itemno "
 
-            fs = goFC.Execute(lsSQL, 0)
-            If fs.EOF Then
+            lrs = goFC.Execute(lsSQL, 0)
+            If lrs.EOF Then
                 lsMsg = "未找到S2品項"
                 frmMsg.ShowMsg(lsMsg, "", False)
                 bmBase.WriteLog(lsMsg & ":" & lsSQL)
@@ -535,9 +535,9 @@ ErrH:
             End If
             Dim lsItemList As New List(Of String)
 
-            Do While fs.EOF = False
-                lsItemList.Add(fs("itemname"))
-                fs.MoveNext()
+            Do While lrs.EOF = False
+                lsItemList.Add(lrs("itemname"))
+                lrs.MoveNext()
             Loop
             Dim lsPickItem As String
             ' Cancelling the picker leaves the grid and the pending state untouched.
@@ -551,9 +551,9 @@ ErrH:
             lsSQL = lsSQL + " where itemname = " & bmBase.QuotStr(lsPickItem, False) & ""
             lsSQL = lsSQL + " and CtrlFlag = " & bmBase.QuotStr(lsSProdCode, False) & ""
             lsSQL = lsSQL + " and typeno >= 10000 "
-            fs = goFC.Execute(lsSQL, 0)
-            If fs.EOF = False Then
-                lsItemcode = fs("ItemCode") & ""
+            lrs = goFC.Execute(lsSQL, 0)
+            If lrs.EOF = False Then
+                lsItemcode = lrs("ItemCode") & ""
             End If
 
             ' 顯示在畫面上
@@ -563,7 +563,7 @@ ErrH:
             ' msOItemName receives the replaced S2 name, not the parent name.
             mbUpdateS2 = True
             msUpdOrderNo = lsOrderNo
-            msOItemName = lsSppr_id
+            msOItemName = lsS2ItemName
             msChgItemName = lsPickItem
             msChgItemCode = lsItemcode
 

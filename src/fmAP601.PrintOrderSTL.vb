@@ -20,12 +20,12 @@ Partial Public Class fmAP601
         Dim lsShipDate As String, lsShipTime As String, lsShipTEL1 As String, lsShipTEL2 As String, lsShipCustName As String, lsShipAddr As String
         Dim lsCustName As String, lsInvCustName As String, lsUBNo As String, lsAddr As String, lsRemark As String, lsItemCode As String
         Dim lsTel1 As String, lsTel2 As String, lsItemName As String, lsInvType1 As String = "", lsKptype As String, lsItemRemark As String
-        Dim lvDetailTitles As Object, lvDetailColWidth As Object, lvTitles As Object
+        Dim lvTableFmt As Object, lvDetailColWidth As Object, lvTitles As Object
         Dim lvFont As Object, lvFontSize As Object, lvY1 As Object, lvY2 As Object
         Dim lsCorp As String = gCustName, lsHead3 As String = "", lvValue As Object, lsDefault As String = "BHQ0601Remark"
         Dim lsParagraph As String, llQty As Object, llPrice As Object, llAmt As Object
         Dim lsAcctNo As String, lsAcctName As String, lsAcctInfo As String
-        Dim lsRemMeco() As String, lvRemCount As Integer, llCount As Object
+        Dim lsRemarkLines() As String, lvRemCount As Integer, llCount As Object
         Dim llAmtMinus As Object, llAmtAdd As Object
 
         '公司資訊
@@ -105,7 +105,7 @@ Partial Public Class fmAP601
             End If
         End If
 
-        lvDetailTitles = ""
+        lvTableFmt = ""
         lvDetailColWidth = ""
         lvFontSize = 12
         With poPrinter.vsp
@@ -162,35 +162,35 @@ Partial Public Class fmAP601
             .TableBorder = TableBorderSettings.tbNone
             .TextAlign = TextAlignSettings.taLeftMiddle
             ' Column widths are six fixed sizes; '<' aligns the cell left and '>' aligns it right.
-            lvDetailTitles = "<700#<2800#<700#<2800#<700#<3000;"
+            lvTableFmt = "<700#<2800#<700#<2800#<700#<3000;"
             lsParagraph = _T("客戶:") & "#" & lsCustName & "#"
             lsParagraph = lsParagraph & _T("日期:") & "#" & lsOrderDate & "#"
             lsParagraph = lsParagraph & _T("總單:") & "#" & lsInvCustName & ";"
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
 
-            lvDetailTitles = "<700#<2800#<700#<2800#<700#<3000;"
+            lvTableFmt = "<700#<2800#<700#<2800#<700#<3000;"
             lsParagraph = _T("電話:") & "#" & lsTel1 & "#"
             lsParagraph = lsParagraph & _T("手機:") & "#" & lsTel2 & "#"
             lsParagraph = lsParagraph & _T("類型:") & "#" & lsInvType1 & ";"
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
 
-            lvDetailTitles = "<900#<6100#<700#<3000;"
+            lvTableFmt = "<900#<6100#<700#<3000;"
             lsParagraph = _T("E-mail:") & "#" & lsAddr & "#"
             lsParagraph = lsParagraph & _T("統編:") & "#" & lsUBNo & ";"
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
 
 
             'Detail
-            lvDetailTitles = "<700#<900#<3200#>900#>800#<2300#<2200;"
+            lvTableFmt = "<700#<900#<3200#>900#>800#<2300#<2200;"
             lvTitles = _T("序號#代號#品名#訂價#數量#備註#訂單編號;")
             .TableBorder = TableBorderSettings.tbAll
             .CurrentY += 50
             .TextAlign = TextAlignSettings.taRightMiddle
             .TableSep = "#;"
-            .AddTable(lvDetailTitles, "", lvTitles, "", Color.Yellow, False)
+            .AddTable(lvTableFmt, "", lvTitles, "", Color.Yellow, False)
             poPrinter.AddFGLine(lvTitles)
 
             lsParagraph = ""
@@ -250,14 +250,14 @@ Partial Public Class fmAP601
                 lsParagraph = lsParagraph & llQty & "#"
                 lsParagraph = lsParagraph & lsItemRemark & "#"
                 lsParagraph = lsParagraph & lsOrderNo & ";"
-                .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+                .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
                 poPrinter.AddFGLine(lsParagraph)
 NextRecord:
                 lrsPrn.MoveNext()
             Loop
-            lvDetailTitles = ">2400#>1800#>2400#>2400#>2000;"
+            lvTableFmt = ">2400#>1800#>2400#>2400#>2000;"
             lvTitles = _T("原價總金額#折扣金額#應付總金額#訂金#尾款;")
-            .AddTable(lvDetailTitles, "", lvTitles, "", Color.White, False)
+            .AddTable(lvTableFmt, "", lvTitles, "", Color.White, False)
             poPrinter.AddFGLine(lvTitles)
             ' For MD orders, all five total columns print as zero.
             If lsOrderType = "MD" Then
@@ -279,53 +279,53 @@ NextRecord:
                 ' The balance is header Amt minus PayedAmt, so 5000 - 2000 prints 3,000.
                 lsParagraph = lsParagraph & FormatFS(ldblAmt - ldblPayed, "#,##0") & ";"
             End If
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
 
             '匯款資訊
             .TableBorder = TableBorderSettings.tbNone
             .TextAlign = TextAlignSettings.taLeftMiddle
-            lvDetailTitles = "<1200#<9600;"
+            lvTableFmt = "<1200#<9600;"
             lsParagraph = _T("匯款資訊:") & "#" & lsAcctInfo & ";"
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
             lsParagraph = _T("匯款帳號:") & "#" & lsAcctNo & ";"
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
             lsParagraph = _T("匯款戶名:") & "#" & lsAcctName & ";"
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
 
             'Remark
-            lsRemMeco = Split(lsRemark, "*")
+            lsRemarkLines = Split(lsRemark, "*")
             lsParagraph = "出貨備註:" & "#"
-            For lvRemCount = 0 To UBound(lsRemMeco)
-                lsParagraph = lsParagraph & lsRemMeco(lvRemCount) & vbCrLf
+            For lvRemCount = 0 To UBound(lsRemarkLines)
+                lsParagraph = lsParagraph & lsRemarkLines(lvRemCount) & vbCrLf
             Next
             lsParagraph = lsParagraph & ";"
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
             lsParagraph = _T("備註:") & "#;"
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
             ' Leaves a 1000-unit gap before the delivery block.
             .CurrentY += 1000
 
             '送貨資訊
-            lvDetailTitles = "<1200#<2800#<1200#<2500#<700#<2800;"
+            lvTableFmt = "<1200#<2800#<1200#<2500#<700#<2800;"
             lsParagraph = _T("收件人 :") & "#" & lsShipCustName & "#"
             lsParagraph = lsParagraph & _T("聯絡電話:") & "#" & lsShipTEL1 & "#"
             lsParagraph = lsParagraph & _T("手機:") & "#" & lsShipTEL2 & ";"
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
-            lvDetailTitles = "<1200#<2800#<1200#<2500;"
+            lvTableFmt = "<1200#<2800#<1200#<2500;"
             lsParagraph = _T("到貨日期:") & "#" & lsShipDate & "#"
             lsParagraph = lsParagraph & _T("到貨時間:") & "#" & lsShipTime & ";"
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
-            lvDetailTitles = "<1200#<9600;"
+            lvTableFmt = "<1200#<9600;"
             lsParagraph = _T("送貨地址:") & "#" & lsShipAddr & ";"
-            .AddTable(lvDetailTitles, "", lsParagraph, "", "", True)
+            .AddTable(lvTableFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
         End With
 ExitProc:

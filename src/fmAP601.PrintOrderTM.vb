@@ -26,7 +26,7 @@ Partial Public Class fmAP601
         ' line.
         If lsHead2 = "" Then lsHead2 = txtStoreID.Text
         Dim lsRemark, lsM As String
-        Dim lsRow As Integer
+        Dim liRow As Integer
         Dim lsStoreRemark As String = ""
         ' A BHQ0601Remark parameter overrides the built-in remark. The built-in remark is used
         ' only when gvCustApp is "SP". Otherwise no remark is printed.
@@ -37,7 +37,7 @@ Partial Public Class fmAP601
             lsStoreRemark = _T("五天內不得更改訂單(喜餅類7天)", "")
         End If
 
-        Dim lsTableFmt, lsTable, lsCol9, ls1, ls2, ls9, ls16, ls21 As String
+        Dim lsTableFmt, lsTable, lsCol9, ls1, ls2, lsTitles, ls16, ls21 As String
         lsTableFmt = ""
         lsTable = ""
         With frmTM88.vsp
@@ -145,32 +145,32 @@ Partial Public Class fmAP601
             .FontSize = 10
             .TableBorder = VSPrinter8Lib.TableBorderSettings.tbAll '//tbNone 不翻新, tbAll 只留最後,中間會斷掉 ,tbBoxRows 不行, tbBoxColumns不行  
             ' Four columns with widths in twips, aligned left, right, centre and left. The header
-            ' ls9 and every row must have exactly four cells, split by "#" and ended by ";",
+            ' lsTitles and every row must have exactly four cells, split by "#" and ended by ";",
             ' matching TableSep.
             lsCol9 = "<1500#>700#^650#<800;"
-            ls9 = _T("品名#單價#數量#備註;", "")
+            lsTitles = _T("品名#單價#數量#備註;", "")
             .CurrentY += 200
             lsM = ""
             .TextAlign = 6
             ' Title:1 - 2
             .TableSep = "#;"
-            .AddTable(lsCol9, "", ls9, "", Color.Yellow, False)
+            .AddTable(lsCol9, "", lsTitles, "", Color.Yellow, False)
 
 
             ' Row 0 of fgItem is the header. Columns 12, 13, 15, 16, 19 and 22 hold the item,
             ' price, remark 1, quantity, type code and lot text.
-            For lsRow = 1 To fgItem.Rows - 1
+            For liRow = 1 To fgItem.Rows - 1
                 Dim lsItem, lsMDLot As Object
-                Dim lsNo, lsRemark1, lsMMAId As String
+                Dim lsItemName, lsRemark1, lsMMAId As String
                 Dim lsMDItem As String
                 Dim lsMDLot2 As String
                 Dim i As Integer
-                Dim lsMM_G() As String
+                Dim lsParts() As String
                 lsMDItem = ""
-                lsItem = fgItem.Item(lsRow, FGITEM_ItemName)
-                lsMDLot = fgItem.Item(lsRow, FGITEM_Remark)
-                lsRemark1 = fgItem.Item(lsRow, FGITEM_PriceCap) '//顯示備註1 (爆底)
-                lsMMAId = fgItem.Item(lsRow, FGITEM_ItemType)
+                lsItem = fgItem.Item(liRow, FGITEM_ItemName)
+                lsMDLot = fgItem.Item(liRow, FGITEM_Remark)
+                lsRemark1 = fgItem.Item(liRow, FGITEM_PriceCap) '//顯示備註1 (爆底)
+                lsMMAId = fgItem.Item(liRow, FGITEM_ItemType)
                 ' When the box is ticked, rows whose type code is "S2" or "SX" are left off the
                 ' slip.
                 If chkNoPrintS2Item.Checked = True Then
@@ -184,18 +184,18 @@ Partial Public Class fmAP601
                 ' Remark 1 is appended with a hyphen. For example, item "A01" with remark "X"
                 ' prints as "A01-X".
                 If lsRemark1 <> "" Then
-                    lsNo = lsItem & "-" & lsRemark1
+                    lsItemName = lsItem & "-" & lsRemark1
                 Else
-                    lsNo = lsItem
+                    lsItemName = lsItem
                 End If
                 ' Keeps the column 22 text as it was read, because lsMDLot is rebuilt below. This
                 ' copy is what the fourth column prints.
                 lsMDLot2 = lsMDLot
                 If lsMDLot <> "" Then
-                    lsMM_G = Split(CStr(lsMDLot), "/")
+                    lsParts = Split(CStr(lsMDLot), "/")
                     lsMDLot = ""
-                    For i = LBound(lsMM_G) To UBound(lsMM_G)
-                        lsM = lsMM_G(i)
+                    For i = LBound(lsParts) To UBound(lsParts)
+                        lsM = lsParts(i)
                         If lsM = "" Then Continue For
                         lsMMAId = UCase(Mid(lsM, 1, 1))
                         If lsMMAId >= "A" And lsMMAId <= "Z" Then
@@ -215,9 +215,9 @@ Partial Public Class fmAP601
                 lsTable = ""
                 ' A "#" or ";" inside any cell text would be taken as a cell or row break and
                 ' shift the columns.
-                lsTable = lsTable & lsNo & "#"
-                lsTable = lsTable & fgItem.Item(lsRow, FGITEM_Price) & "#"
-                lsTable = lsTable & fgItem.Item(lsRow, FGITEM_Qty) & "#"
+                lsTable = lsTable & lsItemName & "#"
+                lsTable = lsTable & fgItem.Item(liRow, FGITEM_Price) & "#"
+                lsTable = lsTable & fgItem.Item(liRow, FGITEM_Qty) & "#"
                 lsTable = lsTable & lsMDLot2 & ";"
                 ' Each item is added as its own table in the same column format, so the rows stay
                 ' aligned under the header.
@@ -574,11 +574,11 @@ Err_:
     Private Sub cmdMDOrder_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdMDOrder.Click
         On Error GoTo Err_
         Dim lsItem As String
-        Dim lsRow As Integer = fgList.Row
+        Dim liRow As Integer = fgList.Row
         ' Row 0 is the header, and a row index past the last data row is ignored.
-        If lsRow < 1 Or lsRow > fgList.Rows - 1 Then
+        If liRow < 1 Or liRow > fgList.Rows - 1 Then
         Else
-            lsItem = fgList.Item(lsRow, FGLIST_OrderNo)
+            lsItem = fgList.Item(liRow, FGLIST_OrderNo)
             fmMDOrder.ShowForm(lsItem)
         End If
 

@@ -37,7 +37,7 @@ Partial Public Class fmAP601
             lsStoreRemark = _T("五天內不得更改訂單(喜餅類7天)", "")
         End If
 
-        Dim lsTableFmt, lsTable, lsCol9, ls1, ls2, lsTitles, ls16, ls21 As String
+        Dim lsTableFmt, lsTable, lsTitles As String
         lsTableFmt = ""
         lsTable = ""
         With frmTM88.vsp
@@ -147,14 +147,14 @@ Partial Public Class fmAP601
             ' Four columns with widths in twips, aligned left, right, centre and left. The header
             ' lsTitles and every row must have exactly four cells, split by "#" and ended by ";",
             ' matching TableSep.
-            lsCol9 = "<1500#>700#^650#<800;"
+            lsTableFmt = "<1500#>700#^650#<800;"
             lsTitles = _T("品名#單價#數量#備註;", "")
             .CurrentY += 200
             lsM = ""
             .TextAlign = 6
             ' Title:1 - 2
             .TableSep = "#;"
-            .AddTable(lsCol9, "", lsTitles, "", Color.Yellow, False)
+            .AddTable(lsTableFmt, "", lsTitles, "", Color.Yellow, False)
 
 
             ' Row 0 of fgItem is the header. Columns 12, 13, 15, 16, 19 and 22 hold the item,
@@ -221,7 +221,7 @@ Partial Public Class fmAP601
                 lsTable = lsTable & lsMDLot2 & ";"
                 ' Each item is added as its own table in the same column format, so the rows stay
                 ' aligned under the header.
-                .AddTable(lsCol9, "", _
+                .AddTable(lsTableFmt, "", _
                         lsTable, "", "", True)
             Next
 
@@ -252,7 +252,7 @@ Err_:
 
     Private Sub cmdTest_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTest.Click
         Dim lsOrderNo As String = "xxxxxx"
-        frmTM88.Print_PO(CStr(lsOrderNo), "", "")
+        frmTM88.Print_PO(lsOrderNo, "", "")
     End Sub
 
     ''' <summary>
@@ -262,7 +262,7 @@ Err_:
     Private Sub txtShipZIP_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtShipZIP.DoubleClick
         On Error GoTo Err_
         Dim lr As FitsRS
-        Dim lsZIP, lsCity, lsArea, lS As String
+        Dim lsZIP, lsCity, lsArea As String
         Dim lnRowsAffected As Integer
         ' True only when mvFormMode is ADDNEWMODE or UPDATEMODE.
         If Not (mvFormMode <> "ADDNEWMODE" And mvFormMode <> "UPDATEMODE") Then
@@ -298,7 +298,7 @@ Err_:
     Private Sub txtShipAddr1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtShipAddr1.DoubleClick
         On Error GoTo Err_
         Dim lr As FitsRS
-        Dim lsCity, lsArea, lS As String
+        Dim lsCity, lsArea As String
         Dim lnRowsAffected As Integer
         If Not (mvFormMode <> "ADDNEWMODE" And mvFormMode <> "UPDATEMODE") Then
             vSQL = "Select distinct city from ZIP order by city "
@@ -363,7 +363,7 @@ Err_:
     Private Sub txtZIP_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtZIP.DoubleClick
         On Error GoTo Err_
         Dim lr As FitsRS
-        Dim lsZIP, lsCity, lsArea, lS As String
+        Dim lsZIP, lsCity, lsArea As String
         Dim lnRowsAffected As Integer
         If Not (mvFormMode <> "ADDNEWMODE" And mvFormMode <> "UPDATEMODE") Then
             vSQL = "Select  zip , city + area from ZIP order by ZIP "
@@ -398,7 +398,7 @@ Err_:
     Private Sub txtAddr1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtAddr1.DoubleClick
         On Error GoTo Err_
         Dim lr As FitsRS
-        Dim lsCity, lsArea, lS As String
+        Dim lsCity, lsArea As String
         Dim lnRowsAffected As Integer
         If Not (mvFormMode <> "ADDNEWMODE" And mvFormMode <> "UPDATEMODE") Then
             vSQL = "Select distinct city from ZIP order by city "

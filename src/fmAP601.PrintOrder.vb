@@ -185,7 +185,7 @@ Partial Public Class fmAP601
             lsParagraph = lsParagraph & _T("金額:", "") & "#" & FormatFS(txtAmt.Text, gAmtFmt) & "#"
             ' The balance is amount minus deposit and is not passed through gAmtFmt. For example,
             ' 1000 - 300 prints as 700.
-            lsParagraph = lsParagraph & _T("餘額:", "") & "#" & Decimal.Subtract(ValFS(txtAmt.Text), ValFS(txtPayedAmt.Text)) & ";"
+            lsParagraph = lsParagraph & _T("餘額:", "") & "#" & (ValFS(txtAmt.Text) - ValFS(txtPayedAmt.Text)) & ";"
 
             .AddTable(lsListFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
@@ -197,7 +197,7 @@ Partial Public Class fmAP601
             ' spaces.
             lsParagraph = _T("訂金:", "") & "#" & FormatFS(txtPayedAmt.Text, gAmtFmt) & "   "
             lsParagraph = lsParagraph & _T("金額:", "") & FormatFS(txtAmt.Text, gAmtFmt) & "   "
-            lsParagraph = lsParagraph & _T("餘額:", "") & Decimal.Subtract(ValFS(txtAmt.Text), ValFS(txtPayedAmt.Text)) & ";"
+            lsParagraph = lsParagraph & _T("餘額:", "") & (ValFS(txtAmt.Text) - ValFS(txtPayedAmt.Text)) & ";"
             .AddTable(lsListFmt, "", lsParagraph, "", "", True)
             poPrinter.AddFGLine(lsParagraph)
          End If

@@ -256,7 +256,7 @@ err_Renamed:
             ' yyyy/MM/dd text sorts like the calendar, so plain string comparison finds the
             ' minimum and maximum.
             For i = 1 To fgItem.Rows - 1
-                lvDate = CStr(fgItem(i, 27))
+                lvDate = CStr(fgItem(i, FGITEM_FileDate))
                 If lvDate = "" Then
                     lvDate = Format(Now, "yyyy/MM/dd")
                 Else

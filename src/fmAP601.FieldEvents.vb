@@ -32,32 +32,32 @@ Partial Public Class fmAP601
                     ' row gets the previous row's value plus 1, so rows numbered 1, 2, 3 make the
                     ' next one 4.
                     If liRow = 1 Then
-                        fgItem.Item(liRow, 9) = 1
+                        fgItem.Item(liRow, FGITEM_ListNo) = 1
                     Else
-                        fgItem.Item(liRow, 9) = bmBase.ValFS(fgItem.Item(liRow - 1, 9)) + 1
+                        fgItem.Item(liRow, FGITEM_ListNo) = bmBase.ValFS(fgItem.Item(liRow - 1, FGITEM_ListNo)) + 1
                     End If
-                    fgItem.Item(liRow, 1) = txtSourceID.Text
+                    fgItem.Item(liRow, FGITEM_SourceID) = txtSourceID.Text
                     ' Column 11 is cleared first, so it stays empty when MenuType has no row for
                     ' the type number in column 10.
-                    fgItem.Item(liRow, 11) = ""
-                    fgItem.Item(liRow, 12) = .fgTmp.Item(iCnt, 1)
-                    fgItem.Item(liRow, 13) = .fgTmp.Item(iCnt, 5)
-                    fgItem.Item(liRow, 16) = .fgTmp.Item(iCnt, 3)
-                    fgItem.Item(liRow, 17) = .fgTmp.Item(iCnt, 4)
-                    fgItem.Item(liRow, 10) = .fgTmp.Item(iCnt, 8)
-                    fgItem.Item(liRow, 18) = .fgTmp.Item(iCnt, 9)
-                    fgItem.Item(liRow, 19) = .fgTmp.Item(iCnt, 7)
-                    fgItem.Item(liRow, 15) = .fgTmp.Item(iCnt, 2)
-                    fgItem.Item(liRow, 14) = .fgTmp.Item(iCnt, 6)
-                    fgItem.Item(liRow, 22) = .fgTmp.Item(iCnt, 10)
-                    fgItem.Item(liRow, 26) = gStoreID
-                    fgItem.Item(liRow, 20) = .fgTmp.Item(iCnt, 14)
-                    fgItem.Item(liRow, 21) = .fgTmp.Item(iCnt, 11)
+                    fgItem.Item(liRow, FGITEM_TypeName) = ""
+                    fgItem.Item(liRow, FGITEM_ItemName) = .fgTmp.Item(iCnt, 1)
+                    fgItem.Item(liRow, FGITEM_Price) = .fgTmp.Item(iCnt, 5)
+                    fgItem.Item(liRow, FGITEM_Qty) = .fgTmp.Item(iCnt, 3)
+                    fgItem.Item(liRow, FGITEM_Amt) = .fgTmp.Item(iCnt, 4)
+                    fgItem.Item(liRow, FGITEM_TypeNo) = .fgTmp.Item(iCnt, 8)
+                    fgItem.Item(liRow, FGITEM_KPType) = .fgTmp.Item(iCnt, 9)
+                    fgItem.Item(liRow, FGITEM_ItemType) = .fgTmp.Item(iCnt, 7)
+                    fgItem.Item(liRow, FGITEM_PriceCap) = .fgTmp.Item(iCnt, 2)
+                    fgItem.Item(liRow, FGITEM_PriceType) = .fgTmp.Item(iCnt, 6)
+                    fgItem.Item(liRow, FGITEM_Remark) = .fgTmp.Item(iCnt, 10)
+                    fgItem.Item(liRow, FGITEM_StoreID) = gStoreID
+                    fgItem.Item(liRow, FGITEM_ItemCode) = .fgTmp.Item(iCnt, 14)
+                    fgItem.Item(liRow, FGITEM_DelMark) = .fgTmp.Item(iCnt, 11)
                     vSQL = "Select TypeName From MenuType "
-                    vSQL = vSQL & " Where Typeno = " & fgItem.Item(liRow, 10)
+                    vSQL = vSQL & " Where Typeno = " & fgItem.Item(liRow, FGITEM_TypeNo)
                     lrs = goFC.Execute(vSQL, 0)
                     If lrs.EOF = False Then
-                        fgItem.Item(liRow, 11) = lrs("TypeName") & ""
+                        fgItem.Item(liRow, FGITEM_TypeName) = lrs("TypeName") & ""
                     End If
                 Next
                 bmBase.DoEvents()
@@ -99,7 +99,7 @@ ErrHandler:
         lcTAmt = 0
         If fgItem.Rows > 1 Then
             For liRow = 1 To fgItem.Rows - 1
-                lcTAmt = lcTAmt + bmBase.ValFS(fgItem.Item(liRow, 17))
+                lcTAmt = lcTAmt + bmBase.ValFS(fgItem.Item(liRow, FGITEM_Amt))
             Next
             CalcTAmt = lcTAmt
         End If

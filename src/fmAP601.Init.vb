@@ -118,7 +118,7 @@ ErrHandler:
 
         ' Row 0 is the grid header.
         For vRow = 1 To fgItem.Rows - 1
-            vRec.ListNo = CLng(ValFS(fgItem.Item(vRow, 9)))
+            vRec.ListNo = CLng(ValFS(fgItem.Item(vRow, FGITEM_ListNo)))
 
             vRec.SourceID = txtSourceID.Text
             vRec.OrderType = txtOrderType.Text
@@ -129,36 +129,36 @@ ErrHandler:
             vRec.ShipTime = txtShipTime.Text
             vRec.PayType = txtPayType.Text
 
-            vRec.ListNo = fgItem.Item(vRow, 9)
-            vRec.TypeNo = fgItem.Item(vRow, 10)
-            vRec.TypeName = fgItem.Item(vRow, 11)
-            vRec.ItemName = fgItem.Item(vRow, 12)
+            vRec.ListNo = fgItem.Item(vRow, FGITEM_ListNo)
+            vRec.TypeNo = fgItem.Item(vRow, FGITEM_TypeNo)
+            vRec.TypeName = fgItem.Item(vRow, FGITEM_TypeName)
+            vRec.ItemName = fgItem.Item(vRow, FGITEM_ItemName)
             ' Line breaks are removed so the stored name stays on one line.
             vRec.ItemName = Replace(vRec.ItemName, vbNewLine, "")
-            vRec.Price = ValFS(fgItem.Item(vRow, 13))
-            vRec.PriceType = fgItem.Item(vRow, 14)
-            vRec.PriceCap = fgItem.Item(vRow, 15)
-            vRec.Qty = CLng(ValFS(fgItem.Item(vRow, 16)))
-            vRec.Amt = ValFS(fgItem.Item(vRow, 17))
-            vRec.KPType = fgItem.Item(vRow, 18)
-            vRec.ItemType = fgItem.Item(vRow, 19)
-            vRec.ItemCode = fgItem.Item(vRow, 20)
-            vRec.DelMark = fgItem.Item(vRow, 21)
-            vRec.Remark = fgItem.Item(vRow, 22)
+            vRec.Price = ValFS(fgItem.Item(vRow, FGITEM_Price))
+            vRec.PriceType = fgItem.Item(vRow, FGITEM_PriceType)
+            vRec.PriceCap = fgItem.Item(vRow, FGITEM_PriceCap)
+            vRec.Qty = CLng(ValFS(fgItem.Item(vRow, FGITEM_Qty)))
+            vRec.Amt = ValFS(fgItem.Item(vRow, FGITEM_Amt))
+            vRec.KPType = fgItem.Item(vRow, FGITEM_KPType)
+            vRec.ItemType = fgItem.Item(vRow, FGITEM_ItemType)
+            vRec.ItemCode = fgItem.Item(vRow, FGITEM_ItemCode)
+            vRec.DelMark = fgItem.Item(vRow, FGITEM_DelMark)
+            vRec.Remark = fgItem.Item(vRow, FGITEM_Remark)
             vRec.Remark = Replace(vRec.Remark, vbNewLine, "")
-            vRec.POSID = fgItem.Item(vRow, 23)
-            vRec.UserID = fgItem.Item(vRow, 24)
-            vRec.UpdUserID = fgItem.Item(vRow, 25)
-            vRec.StoreID = fgItem.Item(vRow, 26)
-            vRec.FileDate = fgItem.Item(vRow, 27)
-            vRec.UpdDate = fgItem.Item(vRow, 28)
+            vRec.POSID = fgItem.Item(vRow, FGITEM_POSID)
+            vRec.UserID = fgItem.Item(vRow, FGITEM_UserID)
+            vRec.UpdUserID = fgItem.Item(vRow, FGITEM_UpdUserID)
+            vRec.StoreID = fgItem.Item(vRow, FGITEM_StoreID)
+            vRec.FileDate = fgItem.Item(vRow, FGITEM_FileDate)
+            vRec.UpdDate = fgItem.Item(vRow, FGITEM_UpdDate)
             If vRec.AddNew(goFC) = False Then
                 Exit Function
             End If
 
             ' Column 0 keeps the RNo the insert produced. GenPOFile orders the exported lines by
             ' this number.
-            fgItem.Item(vRow, 0) = vRec.RNo
+            fgItem.Item(vRow, FGITEM_RNo) = vRec.RNo
 
             ' For STL in update mode, the row's FileDate is written back onto the new record by
             ' RNo. This is skipped when the grid value is empty.

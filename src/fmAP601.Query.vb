@@ -101,15 +101,15 @@ err_Renamed:
 
 
         With fgList
-            .ColHidden(0) = True
-            .ColHidden(1) = True
+            .ColHidden(FGLIST_RNo) = True
+            .ColHidden(FGLIST_SourceID) = True
 
-            .ColHidden(15) = True
-            .ColHidden(16) = True
-            .ColHidden(12) = True
-            .ColHidden(13) = True
+            .ColHidden(FGLIST_AreaCode) = True
+            .ColHidden(FGLIST_UBNo) = True
+            .ColHidden(FGLIST_INVCustName) = True
+            .ColHidden(FGLIST_INVType) = True
 
-            .ColHidden(26) = True
+            .ColHidden(FGLIST_INVMark) = True
 
             .ColHidden(FGLIST_POSID) = True
             .ColHidden(FGLIST_UserID) = True
@@ -137,25 +137,25 @@ err_Renamed:
             vtemp2 = _T(vSQL, "")
             GridFunc.FGSetHeader(fgItem, vtemp2)
 
-            .ColHidden(0) = True
-            .ColHidden(1) = True
-            .ColHidden(2) = True
-            .ColHidden(3) = True
-            .ColHidden(4) = True
-            .ColHidden(5) = True
-            .ColHidden(14) = True
-            .ColHidden(6) = True
-            .ColHidden(7) = True
-            .ColHidden(21) = True
-            .ColHidden(23) = True
-            .ColHidden(24) = True
-            .ColHidden(25) = True
-            .ColHidden(27) = True
-            .ColHidden(28) = True
-            .ColHidden(26) = True
-            .ColHidden(10) = True
+            .ColHidden(FGITEM_RNo) = True
+            .ColHidden(FGITEM_SourceID) = True
+            .ColHidden(FGITEM_OrderType) = True
+            .ColHidden(FGITEM_OrderNo) = True
+            .ColHidden(FGITEM_OrderDate) = True
+            .ColHidden(FGITEM_AreaCode) = True
+            .ColHidden(FGITEM_PriceType) = True
+            .ColHidden(FGITEM_ShipDate) = True
+            .ColHidden(FGITEM_ShipTime) = True
+            .ColHidden(FGITEM_DelMark) = True
+            .ColHidden(FGITEM_POSID) = True
+            .ColHidden(FGITEM_UserID) = True
+            .ColHidden(FGITEM_UpdUserID) = True
+            .ColHidden(FGITEM_FileDate) = True
+            .ColHidden(FGITEM_UpdDate) = True
+            .ColHidden(FGITEM_StoreID) = True
+            .ColHidden(FGITEM_TypeNo) = True
 
-            .ColHidden(8) = True
+            .ColHidden(FGITEM_PayType) = True
 
 
             ' Every column is left-aligned first. Price, Qty and Amt (13, 16, 17 in the PO_I
@@ -165,9 +165,9 @@ err_Renamed:
                 .FixedAlignment(rowindex) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
             Next
 
-            .ColAlignment(13) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(16) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(17) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGITEM_Price) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGITEM_Qty) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGITEM_Amt) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightCenter
 
             If gvCustApp = "STL" Then
                 ' Columns 0 to 12, up to ItemName, stay fixed. STL differs only in having sorting
@@ -230,11 +230,11 @@ err_Renamed:
         End If
         For rowindex = 1 To fgList.Rows - 1
 
-            vStatus = CStr(fgList(rowindex, 28))
+            vStatus = CStr(fgList(rowindex, FGLIST_Status))
 
             ' Column 2 is OrderType in mvQuerySQL, so despite its name vOrderNo holds the order
             ' type, and rows of type MD get their own colour.
-            vOrderNo = fgList(rowindex, 2)
+            vOrderNo = fgList(rowindex, FGLIST_OrderType)
             If vStatus = "已取貨" Or vStatus = "已出貨" Then
                 fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HC0FFC0", System.Drawing.Color.White)
             Else
@@ -296,19 +296,19 @@ err_Renamed:
                 vRow = pvRow
             End If
 
-            txtRNo.Text = fgList(vRow, 0)
-            txtSourceID.Text = fgList(vRow, 1)
-            txtOrderType.Text = fgList(vRow, 2)
-            txtOrderNo.Text = fgList(vRow, 3)
+            txtRNo.Text = fgList(vRow, FGLIST_RNo)
+            txtSourceID.Text = fgList(vRow, FGLIST_SourceID)
+            txtOrderType.Text = fgList(vRow, FGLIST_OrderType)
+            txtOrderNo.Text = fgList(vRow, FGLIST_OrderNo)
 
 
-            txtOrderDate.Text = fgList(vRow, 4)
+            txtOrderDate.Text = fgList(vRow, FGLIST_OrderDate)
 
-            txtAreaCode.Text = fgList(vRow, 15)
-            txtCustName.Text = fgList(vRow, 7)
-            txtVIPNo.Text = fgList(vRow, 8)
+            txtAreaCode.Text = fgList(vRow, FGLIST_AreaCode)
+            txtCustName.Text = fgList(vRow, FGLIST_CustName)
+            txtVIPNo.Text = fgList(vRow, FGLIST_VIPNo)
 
-            vAddr = fgList(vRow, 9)
+            vAddr = fgList(vRow, FGLIST_Addr)
 
 
             ' Addresses are stored as ZIP-address and split at the first "-". For example,
@@ -349,26 +349,26 @@ err_Renamed:
                 txtAddr2.Text = ""
             End If
 
-            txtTEL1.Text = fgList(vRow, 10)
-            txtTEL2.Text = fgList(vRow, 11)
+            txtTEL1.Text = fgList(vRow, FGLIST_TEL1)
+            txtTEL2.Text = fgList(vRow, FGLIST_TEL2)
 
-            txtUBNo.Text = fgList(vRow, 16)
+            txtUBNo.Text = fgList(vRow, FGLIST_UBNo)
 
-            txtINVCustName.Text = fgList(vRow, 12)
-            txtINVType.Text = fgList(vRow, 13)
-            txtPayType.Text = fgList(vRow, 14)
+            txtINVCustName.Text = fgList(vRow, FGLIST_INVCustName)
+            txtINVType.Text = fgList(vRow, FGLIST_INVType)
+            txtPayType.Text = fgList(vRow, FGLIST_PayType)
 
-            txtShipDate.Text = fgList(vRow, 5)
-            txtShipTime.Text = fgList(vRow, 6)
+            txtShipDate.Text = fgList(vRow, FGLIST_ShipDate)
+            txtShipTime.Text = fgList(vRow, FGLIST_ShipTime)
 
-            txtStatus.Text = fgList(vRow, 28)
+            txtStatus.Text = fgList(vRow, FGLIST_Status)
             ' Tag keeps the status as loaded from the grid.
             txtStatus.Tag = txtStatus.Text
 
-            txtShipCustName.Text = fgList(vRow, 17)
+            txtShipCustName.Text = fgList(vRow, FGLIST_ShipCustName)
 
 
-            vAddr = fgList(vRow, 18)
+            vAddr = fgList(vRow, FGLIST_ShipAddr)
 
 
             If InStr(vAddr, "-") > 0 Then
@@ -401,25 +401,25 @@ err_Renamed:
                 txtShipAddr2.Text = ""
             End If
 
-            txtShipTerm.Text = fgList(vRow, 19)
-            txtShipTEL1.Text = fgList(vRow, 20)
-            txtShipTEL2.Text = fgList(vRow, 21)
+            txtShipTerm.Text = fgList(vRow, FGLIST_ShipTerm)
+            txtShipTEL1.Text = fgList(vRow, FGLIST_ShipTEL1)
+            txtShipTEL2.Text = fgList(vRow, FGLIST_ShipTEL2)
 
-            txtMiscAmt.Text = fgList(vRow, 23)
-            txtAmt.Text = fgList(vRow, 25)
+            txtMiscAmt.Text = fgList(vRow, FGLIST_MiscAmt)
+            txtAmt.Text = fgList(vRow, FGLIST_Amt)
 
             txtRemark.Text = fgList(vRow, FGLIST_Remark)
 
 
-            txtINVMark.Text = fgList(vRow, 26)
+            txtINVMark.Text = fgList(vRow, FGLIST_INVMark)
             txtUserID.Text = fgList(vRow, FGLIST_UserID)
             txtUpdUserID.Text = fgList(vRow, FGLIST_UpdUserID)
             txtFileDate.Text = fgList(vRow, FGLIST_FileDate)
 
-            txtPayedAmt.Text = fgList(vRow, 24)
+            txtPayedAmt.Text = fgList(vRow, FGLIST_PayedAmt)
             ' Only "Y", in any case, counts as cleared. Anything else, including empty, is shown
             ' unchecked.
-            If UCase(fgList(vRow, 27)) = "Y" Then
+            If UCase(fgList(vRow, FGLIST_ClearMark)) = "Y" Then
                 chkClearMark.Checked = True
                 chkClearMark.BackColor = System.Drawing.Color.LightSkyBlue
 

@@ -288,12 +288,12 @@ Err_:
         Dim MSG As String
         Dim SQL As String
 
-        ItemQty_O = ValFS(fgItem(piRow, 16))
+        ItemQty_O = ValFS(fgItem(piRow, FGITEM_Qty))
 
         Dim NoEdit As Boolean = False
         Dim GType As String
 
-        GType = fgItem(piRow, 19)
+        GType = fgItem(piRow, FGITEM_ItemType)
         ' S2, SX and A1 rows cannot be edited directly. They change only through their main row.
         Select Case GType
             Case "S1", "SN", "SP", "SD"
@@ -328,9 +328,9 @@ Err_:
             Exit Sub
         End If
 
-        fgItem(piRow, 16) = ItemQty
+        fgItem(piRow, FGITEM_Qty) = ItemQty
         ' Line amount is unit price (column 13) times the new quantity, e.g. 120 x 2 = 240.
-        fgItem(piRow, 17) = ValFS(fgItem(piRow, 13)) * ItemQty
+        fgItem(piRow, FGITEM_Amt) = ValFS(fgItem(piRow, FGITEM_Price)) * ItemQty
 
         ' Only S1, SN, SP and SD rows carry add-ons that must follow the new quantity.
         If NoEdit = True Then
@@ -372,13 +372,13 @@ Err_:
         ' Add-ons are expected directly below their main row. The first row of any other type ends
         ' the group, so the next main row's add-ons are left untouched.
         For r = piRow + 1 To fgItem.Rows - 1
-            Select Case fgItem(r, 19)
+            Select Case fgItem(r, FGITEM_ItemType)
                 Case "S2", "SX", "S3", "A1"
                     ' Each add-on is scaled by the same ratio as its main row, and Int drops the
                     ' fraction. For example, an add-on of 3 with the main row going from 4 to 2
                     ' gives Int(3 * 2 / 4) = Int(1.5) = 1.
-                    fgItem(r, 16) = Int(ValFS(fgItem(r, 16)) * piS1Qty / piS1Qty_O)
-                    fgItem(r, 17) = ValFS(fgItem(r, 16)) * ValFS(fgItem(r, 13))
+                    fgItem(r, FGITEM_Qty) = Int(ValFS(fgItem(r, FGITEM_Qty)) * piS1Qty / piS1Qty_O)
+                    fgItem(r, FGITEM_Amt) = ValFS(fgItem(r, FGITEM_Qty)) * ValFS(fgItem(r, FGITEM_Price))
                 Case Else
                     Exit For
             End Select
@@ -471,18 +471,18 @@ Err_:
             For i = 1 To fgList.Rows - 1
                 ' Only the amount in column 25 goes into the grand total. The deposit in column 24
                 ' is printed but not summed.
-                DN = ValFS(Format(fgList(i, 25), ""))
+                DN = ValFS(Format(fgList(i, FGLIST_Amt), ""))
 
                 Amt = ""
-                Amt = Amt & fgList(i, 3) & "#"
-                Amt = Amt & fgList(i, 4) & "#"
-                Amt = Amt & fgList(i, 5) & "#"
-                Amt = Amt & fgList(i, 6) & "#"
-                Amt = Amt & fgList(i, 7) & "#"
-                Amt = Amt & fgList(i, 10) & "#"
-                Amt = Amt & fgList(i, 11) & "#"
-                Amt = Amt & fgList(i, 24) & "#"
-                Amt = Amt & fgList(i, 25) & ";"
+                Amt = Amt & fgList(i, FGLIST_OrderNo) & "#"
+                Amt = Amt & fgList(i, FGLIST_OrderDate) & "#"
+                Amt = Amt & fgList(i, FGLIST_ShipDate) & "#"
+                Amt = Amt & fgList(i, FGLIST_ShipTime) & "#"
+                Amt = Amt & fgList(i, FGLIST_CustName) & "#"
+                Amt = Amt & fgList(i, FGLIST_TEL1) & "#"
+                Amt = Amt & fgList(i, FGLIST_TEL2) & "#"
+                Amt = Amt & fgList(i, FGLIST_PayedAmt) & "#"
+                Amt = Amt & fgList(i, FGLIST_Amt) & ";"
 
 
                 .AddTable(RowInfo, PrintCommand, Amt, "", "", True)

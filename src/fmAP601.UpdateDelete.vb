@@ -565,10 +565,10 @@ ExecVOID_SubOrderErr:               '0810923
         Me.Cursor = Cursors.WaitCursor
         '0809219
         For i = 1 To fgItem.Rows - 1
-            liRNo = System.Convert.ToInt32(ValFS(fgItem.Item(i, 0)))
-            liQty = System.Convert.ToInt32(ValFS(fgItem.Item(i, 16)))
-            ldQty = ValFS(fgItem.Item(i, 17))
-            lsRemark = fgItem.Item(i, 22)
+            liRNo = System.Convert.ToInt32(ValFS(fgItem.Item(i, FGITEM_RNo)))
+            liQty = System.Convert.ToInt32(ValFS(fgItem.Item(i, FGITEM_Qty)))
+            ldQty = ValFS(fgItem.Item(i, FGITEM_Amt))
+            lsRemark = fgItem.Item(i, FGITEM_Remark)
 
             ' The old quantity and amount are kept in the remark as qty/amount/remark, cut to 40
             ' characters. For example, 2, 150 and "gift" become "2/150/gift".
@@ -584,9 +584,9 @@ ExecVOID_SubOrderErr:               '0810923
             lsSQL = lsSQL & " , upddate = " & bmBase.gGetDate
             lsSQL = lsSQL & " where rno = " & liRNo
             ' The grid is zeroed here as well, so the form matches the database without a reload.
-            fgItem.Item(i, 16) = 0
-            fgItem.Item(i, 17) = 0
-            fgItem.Item(i, 22) = lsRemark
+            fgItem.Item(i, FGITEM_Qty) = 0
+            fgItem.Item(i, FGITEM_Amt) = 0
+            fgItem.Item(i, FGITEM_Remark) = lsRemark
 
             FitsDB.goFC.Execute(lsSQL, 0)
 

@@ -125,7 +125,7 @@ err_Renamed:
 
 
         With fgItem
-            .Cols = FGLIST_Remark
+            .Cols = 29
             vSQL = ""
 
             vSQL = "記錄序號|來源別|訂單類型|訂單號碼|訂貨日期|區域別|"

@@ -6,7 +6,7 @@ Partial Public Class fmAP601
     Dim mbUpdateS2 As Boolean = False
 
     Sub SetADDNEWMODE()
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         '====初始設定========================================
         Call ClearForm(pag1)
         Call UnlockForm(pag1)
@@ -30,17 +30,17 @@ Partial Public Class fmAP601
         cmdExec.Enabled = True
         cmdCancel.Enabled = True
         Call EnableEdit(True)
-exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-err_Renamed:
+ErrHandler:
         Call ErrorProc("SetAddNewMode")
-        Resume exit_Renamed
+        Resume ExitProc
         Resume Next
     End Sub
 
     Private Sub SetUpdateMode()
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         Call UnlockForm(pag1)
         mvFormMode = "UPDATEMODE"
         lblMsg.Text = ""
@@ -57,12 +57,12 @@ err_Renamed:
         cmdExec.Enabled = True
         cmdCancel.Enabled = True
         Call EnableEdit(True)
-exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-err_Renamed:
+ErrHandler:
         Call ErrorProc("SetUpdateMode")
-        Resume exit_Renamed
+        Resume ExitProc
         Resume Next
     End Sub
 
@@ -72,7 +72,7 @@ err_Renamed:
     End Sub
 
     Private Sub fmAP601_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         ' Enter is turned into Tab so it moves focus to the next field. SuppressKeyPress stops the
         ' Enter from also reaching the control.
         If e.KeyCode = Keys.Enter Then
@@ -80,12 +80,12 @@ err_Renamed:
             SendKeys.Send("{TAB}")
             e.SuppressKeyPress = True
         End If
-exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-err_Renamed:
+ErrHandler:
         Call ErrorSave("fmAP601_KeyDown", "")
-        Resume exit_Renamed
+        Resume ExitProc
         Resume Next
     End Sub
 
@@ -100,7 +100,7 @@ err_Renamed:
 
     ' -- 顯示版本資訊
     Private Sub lblProgID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblProgID.Click
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         Dim fi As IO.FileInfo
         Dim tp As ToolTip
         Dim upfolder As String = System.Windows.Forms.Application.StartupPath
@@ -111,12 +111,12 @@ err_Renamed:
         Dim Info As Object = fi.CreationTime
         tp = New ToolTip
         tp.SetToolTip(lblProgID, Info)
-exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-err_Renamed:
+ErrHandler:
         Call ErrorProc("lblProgID_Click")
-        Resume exit_Renamed
+        Resume ExitProc
         Resume Next
     End Sub
 
@@ -126,7 +126,7 @@ err_Renamed:
     End Sub
 
     Private Sub cmdLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLast.Click
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         Dim pvOrderDate, pvOrderNo As String
         pvOrderDate = ""
         pvOrderNo = ""
@@ -140,17 +140,17 @@ err_Renamed:
             Exit Sub
         End If
         fgList.Row = (fgList.Rows - 1)
-exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-err_Renamed:
+ErrHandler:
         Call ErrorProc("cmdLast_Click")
-        Resume exit_Renamed
+        Resume ExitProc
         Resume Next
     End Sub
 
     Private Sub cmdFirst_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdFirst.Click
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         Dim pvOrderDate, pvOrderNo As String
         pvOrderDate = ""
         pvOrderNo = ""
@@ -158,17 +158,17 @@ err_Renamed:
         If fgList.Rows <= 1 Then Exit Sub
         If fgList.Row = 1 Then Exit Sub
         fgList.Row = 1
-exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-err_Renamed:
+ErrHandler:
         Call ErrorProc("cmdFirst_Click")
-        Resume exit_Renamed
+        Resume ExitProc
         Resume Next
     End Sub
 
     Private Sub cmdNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNext.Click
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         lblMsg.Text = ""
         If fgList.Rows <= 1 Then Exit Sub
         If fgList.Row + 1 >= fgList.Rows Then
@@ -176,14 +176,14 @@ err_Renamed:
         End If
         fgList.Row = fgList.Row + 1
         Exit Sub
-err_Renamed:
+ErrHandler:
         Call ErrorProc("cmdNext_Click")
         Exit Sub
         Resume Next
     End Sub
 
     Private Sub cmdPrevious_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPrevious.Click
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         lblMsg.Text = ""
         If fgList.Rows <= 1 Then Exit Sub
         ' Row 0 is the header, so Previous stops at row 1.
@@ -192,7 +192,7 @@ err_Renamed:
         End If
         fgList.Row = (fgList.Row - 1)
         Exit Sub
-err_Renamed:
+ErrHandler:
         Call ErrorProc("cmdPrevious_Click")
         Exit Sub
         Resume Next
@@ -211,12 +211,12 @@ err_Renamed:
 
     Private Sub cmdExec_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdExec.Click
         Dim lbIXLATOAllPromo, lbAllPromo As Boolean
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         Dim lvMsg As String
         lblMsg.Text = ""
         Me.Cursor = Cursors.WaitCursor
         ' Exec stays disabled while it runs to block a second click. Every path, including errors,
-        ' goes through Exit_Renamed, which restores the button and the cursor.
+        ' goes through ExitProc, which restores the button and the cursor.
         cmdExec.Enabled = False
 
         ' The IXLATO customer uses its own promotion engine. Other customers calculate
@@ -226,14 +226,14 @@ err_Renamed:
             If txtShipDate.Text = "" And txtShipTerm.Text = _T("分批交貨", "") Then
                 vMsg = "交貨日期一定要輸入"
                 Call frmMsg.ShowMsg(vMsg, "", False)
-                GoTo Exit_Renamed
+                GoTo ExitProc
             End If
             ' Batch shipment quantities are checked against the grid only when an existing order
             ' is updated.
             If mvFormMode = "UPDATEMODE" Then
                 If txtShipTerm.Text = _T("分批交貨", "") Then
                     If Not fmMDOrder.CheckShipQty(txtOrderNo.Text, fgItem) Then
-                        GoTo Exit_Renamed
+                        GoTo ExitProc
                     End If
                 End If
             End If
@@ -245,7 +245,7 @@ err_Renamed:
             If lvTotalAmt < lvPaidAmt Then
                 vMsg = "訂單總金額不可小於訂金金額,請檢查"
                 Call frmMsg.ShowMsg(vMsg, "", False)
-                GoTo Exit_Renamed
+                GoTo ExitProc
             End If
             Dim lvMinDate, lvMaxDate, lvPromoKey, lvDate As String
             Dim i As Integer
@@ -327,7 +327,7 @@ err_Renamed:
                             lvMsg = lvMsg & vbCrLf & "請檢查網路狀態"
                         End If
                         Call frmMsg.ShowMsg(lvMsg, "", False)
-                        GoTo Exit_Renamed
+                        GoTo ExitProc
                     End If
                 End If
                 If ExecAddNew() = True Then
@@ -371,19 +371,19 @@ err_Renamed:
                 End If
         End Select
 
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         Me.Cursor = Cursors.Default
         cmdExec.Enabled = True
         Exit Sub
-err_Renamed:
+ErrHandler:
         Call ErrorProc("cmdExec_Click")
-        Resume Exit_Renamed
+        Resume ExitProc
         Resume Next
     End Sub
 
     Private Function GenPO_BAK(ByVal pvOrderNo) As Boolean
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         Dim lvMsg As String
         Dim rs As FitsRS
         Dim PO_BAK, tableSQL, lvPOH As String
@@ -436,17 +436,17 @@ err_Renamed:
         lvMsg = PO_BAK & "備份完成[" & GetComputerName() & "]"
         Call WriteLog(lvMsg)
         GenPO_BAK = True
-exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Function
-err_Renamed:
+ErrHandler:
         Call ErrorProc("GenPO_BAK")
-        Resume exit_Renamed
+        Resume ExitProc
         Resume Next
     End Function
 
     Private Function GenOrderNo(ByVal pvOrderDate As String) As String
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         Dim lvDate, lvNo As String
         Dim rs As FitsRS
         Dim lvMsg As String
@@ -477,12 +477,12 @@ Retry:
             GoTo Retry
         End If
         GenOrderNo = lvNo
-exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Function
-err_Renamed:
+ErrHandler:
         Call ErrorProc("GenOrderNo")
-        Resume exit_Renamed
+        Resume ExitProc
         Resume Next
     End Function
 
@@ -490,7 +490,7 @@ err_Renamed:
         Dim pvCmd As PO_H
         Dim inTrans As Boolean
         Dim pvOrderNo As String
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         ExecAddNew = False
         ' Validation runs before a number is drawn, so a rejected form does not use one up.
         If Not DataCheck() Then Exit Function
@@ -508,20 +508,20 @@ err_Renamed:
         goFC.BeginTrans()
         inTrans = True
         If Not pvCmd.AddNew(goFC) Then
-            GoTo Exit_Renamed
+            GoTo ExitProc
         End If
         ' The header's RNo after the insert is shown on the form before the items are written.
         txtRNo.Text = pvCmd.RNo
         If Not ExecAddItems() Then
             Call goFC.WriteAPLog(App.EXEName, "ExecAddNew", _T("訂單明細無法寫入", ""))
-            GoTo Exit_Renamed
+            GoTo ExitProc
         End If
         goFC.CommitTrans()
         inTrans = False
         ExecAddNew = True
         ' On success, exit here so the rollback below is skipped.
         Exit Function
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         ' A rollback happens only if BeginTrans was reached. Failures in validation or MoveData
         ' skip it.
@@ -529,15 +529,15 @@ Exit_Renamed:
             goFC.RollbackTrans()
         End If
         Exit Function
-err_Renamed:
+ErrHandler:
         Call ErrorProc("ExecAddNew")
-        Resume Exit_Renamed
+        Resume ExitProc
         Resume Next
     End Function
 
 
     Private Function MoveData(ByRef puRec As PO_H) As Boolean
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         Dim lsAddr As String
         Dim lvMsg, lvModelInfo As String
         MoveData = False
@@ -590,12 +590,12 @@ err_Renamed:
         ' The store always comes from the global setting, never from the form.
         puRec.StoreID = gStoreID
         MoveData = True
-exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Function
-err_Renamed:
+ErrHandler:
         Call ErrorProc("MoveData")
-        Resume exit_Renamed
+        Resume ExitProc
         Resume Next
     End Function
 

@@ -6,7 +6,7 @@ Partial Public Class fmAP601
 
     Private Sub UpdateS2SubOrderNo()
 
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         Dim rsA As FitsRS
         Dim vOrderNo As String
         Dim rnoQueryStr As String
@@ -46,7 +46,7 @@ Partial Public Class fmAP601
         msChgItemCode = ""
         On Error Resume Next
         Exit Sub
-err_Renamed:
+ErrHandler:
         ' Resume Next continues at the statement after the one that failed, so the steps that
         ' follow still run.
         ErrorProc("fmAP601_UpdateS2SubOrderNo")
@@ -55,7 +55,7 @@ err_Renamed:
 
     Private Sub InitGrid()
 
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
 
         Dim vtemp1 As String = ""
         Dim vtemp2 As String = ""
@@ -183,13 +183,13 @@ err_Renamed:
 
         On Error Resume Next
         Exit Sub
-err_Renamed:
+ErrHandler:
         ErrorProc("InitGrid")
         Resume Next
     End Sub
 
     Private Function ExecQuery()
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
 
         Dim vOrderNo As String
         Dim rowindex
@@ -269,14 +269,14 @@ err_Renamed:
         ExecQuery = True
         ExecQuery = True
         Exit Function
-err_Renamed:
+ErrHandler:
         ErrorProc("ExecQuery")
 
         Resume Next
     End Function
 
     Public Sub DataDisp(Optional ByVal pvRow As Integer = 0)
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
 
         Dim rsA As FitsRS
         Dim vAddr As String
@@ -448,13 +448,13 @@ err_Renamed:
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Exit Sub
 
-err_Renamed:
+ErrHandler:
         ErrorProc("DataDisp")
         Resume Next
     End Sub
 
     Private Sub DataDispItem()
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
 
         vSQL = "Select RNo , SourceID , OrderType , OrderNo ,"
         vSQL = vSQL & "OrderDate , AreaCode , ShipDate , ShipTime , "
@@ -474,14 +474,14 @@ err_Renamed:
 
         On Error Resume Next
         Exit Sub
-err_Renamed:
+ErrHandler:
         ErrorProc("DataDispItem")
 
         Resume Next
     End Sub
 
     Public Sub SetBrowseMode()
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         LockForm(pag1)
         mvFormMode = "BROWSEMODE"
         lblMsg.Text = ""
@@ -505,7 +505,7 @@ err_Renamed:
 
         On Error Resume Next
         Exit Sub
-err_Renamed:
+ErrHandler:
         ErrorProc("SetBrowseMode")
         Resume Next
     End Sub

@@ -9,17 +9,17 @@ Partial Public Class fmAP601
         On Error GoTo ErrHandler
         Dim rsA As FitsRS
         Dim vOrderNo As String
-        Dim rnoQueryStr As String
+        Dim vUpdateSql As String
         Dim vOrderNoSql As String
 
-        rnoQueryStr = "update po_i set itemname = " & QuotStr(msChgItemName, False) & " , itemcode = " & " " & QuotStr(msChgItemCode, False)
-        rnoQueryStr = rnoQueryStr & " where orderno in "
+        vUpdateSql = "update po_i set itemname = " & QuotStr(msChgItemName, False) & " , itemcode = " & " " & QuotStr(msChgItemCode, False)
+        vUpdateSql = vUpdateSql & " where orderno in "
         ' Orders are picked by po_h.invCustName equal to msUpdOrderNo. Only items still named
         ' msOItemName in those orders get the new name and code.
-        rnoQueryStr = rnoQueryStr & " ( select distinct orderno from po_h where invCustName = " & QuotStr(msUpdOrderNo, False) & "  ) "
-        rnoQueryStr = rnoQueryStr & "  and itemname = " & QuotStr(msOItemName, False)
-        WriteLog(rnoQueryStr)
-        goFC.Execute(rnoQueryStr, 0)
+        vUpdateSql = vUpdateSql & " ( select distinct orderno from po_h where invCustName = " & QuotStr(msUpdOrderNo, False) & "  ) "
+        vUpdateSql = vUpdateSql & "  and itemname = " & QuotStr(msOItemName, False)
+        WriteLog(vUpdateSql)
+        goFC.Execute(vUpdateSql, 0)
         ' The same order set is read again after the update, so a file is regenerated for every
         ' order under that invCustName, including orders where no item matched.
         vOrderNoSql = "select distinct orderno from po_h where invCustName = " & QuotStr(msUpdOrderNo, False)
@@ -59,8 +59,8 @@ ErrHandler:
 
         Dim vtemp1 As String = ""
         Dim vtemp2 As String = ""
-        Dim vSQL As String
-        Dim rowindex As Integer
+        Dim vHeader As String
+        Dim colindex As Integer
         With fgFile
             .Cols = 2
 
@@ -126,15 +126,15 @@ ErrHandler:
 
         With fgItem
             .Cols = 29
-            vSQL = ""
+            vHeader = ""
 
-            vSQL = "記錄序號|來源別|訂單類型|訂單號碼|訂貨日期|區域別|"
-            vSQL = vSQL & "送貨日期|送貨時間|付款方式|排序號|類別代號|"
-            vSQL = vSQL & "類別名稱|產品名稱|單價|價別||數量|"
-            vSQL = vSQL & "金額|部門|產品別|產品代碼|刪除記號|備註說明|"
-            vSQL = vSQL & "POS識別碼|建檔人員代號|更新人員代號|店代號|"
-            vSQL = vSQL & "建檔日期|更新日期"
-            vtemp2 = _T(vSQL, "")
+            vHeader = "記錄序號|來源別|訂單類型|訂單號碼|訂貨日期|區域別|"
+            vHeader = vHeader & "送貨日期|送貨時間|付款方式|排序號|類別代號|"
+            vHeader = vHeader & "類別名稱|產品名稱|單價|價別||數量|"
+            vHeader = vHeader & "金額|部門|產品別|產品代碼|刪除記號|備註說明|"
+            vHeader = vHeader & "POS識別碼|建檔人員代號|更新人員代號|店代號|"
+            vHeader = vHeader & "建檔日期|更新日期"
+            vtemp2 = _T(vHeader, "")
             GridFunc.FGSetHeader(fgItem, vtemp2)
 
             .ColHidden(FGITEM_RNo) = True
@@ -160,9 +160,9 @@ ErrHandler:
 
             ' Every column is left-aligned first. Price, Qty and Amt (13, 16, 17 in the PO_I
             ' select) are then switched to right alignment.
-            For rowindex = 0 To .Cols - 1
-                .ColAlignment(rowindex) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter
-                .FixedAlignment(rowindex) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
+            For colindex = 0 To .Cols - 1
+                .ColAlignment(colindex) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter
+                .FixedAlignment(colindex) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
             Next
 
             .ColAlignment(FGITEM_Price) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightCenter
@@ -191,7 +191,7 @@ ErrHandler:
     Private Function ExecQuery()
         On Error GoTo ErrHandler
 
-        Dim vOrderNo As String
+        Dim vOrderType As String
         Dim rowindex
         Dim vStatus As String
 
@@ -232,9 +232,8 @@ ErrHandler:
 
             vStatus = CStr(fgList(rowindex, FGLIST_Status))
 
-            ' Column 2 is OrderType in mvQuerySQL, so despite its name vOrderNo holds the order
-            ' type, and rows of type MD get their own colour.
-            vOrderNo = fgList(rowindex, FGLIST_OrderType)
+            ' Rows of order type MD get their own colour.
+            vOrderType = fgList(rowindex, FGLIST_OrderType)
             If vStatus = "已取貨" Or vStatus = "已出貨" Then
                 fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HC0FFC0", System.Drawing.Color.White)
             Else
@@ -248,7 +247,7 @@ ErrHandler:
                             fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HC0C0C0", System.Drawing.Color.White)
                         End If
                     Else
-                        If vOrderNo = "MD" Then
+                        If vOrderType = "MD" Then
                             fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&H80FF", System.Drawing.Color.White)
                         Else
                             fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HFFFFFF", System.Drawing.Color.White)

@@ -386,7 +386,7 @@ ErrHandler:
         On Error GoTo ErrHandler
         Dim lvMsg As String
         Dim rs As FitsRS
-        Dim PO_BAK, tableSQL, lvPOH As String
+        Dim PO_BAK, lvTableID, lvPOH As String
         Dim lvLogPath As String
         ' The backup goes to the LOG folder one level above the application folder, named
         ' PO<OrderNo>_<YYMMDD_hhmmss>.txt.
@@ -400,7 +400,7 @@ ErrHandler:
         If FileExists(PO_BAK) Then
             Kill(PO_BAK)
         End If
-        tableSQL = "TABLECSV_PO_H"
+        lvTableID = "TABLECSV_PO_H"
         vSQL = "Select SourceID , OrderType , OrderNo , OrderDate , AreaCode , "
         vSQL = vSQL & "CustName , VIPNo , Addr , TEL1 , TEL2 , UBNo , INVCustName , INVType , "
         vSQL = vSQL & "PayType  , ShipDate , ShipTime  , ShipCustName , ShipAddr , ShipTerm ,  ShipTEL1 ,"
@@ -412,12 +412,12 @@ ErrHandler:
         If Not rs.EOF() Then
             rs.WriteToCSV(PO_BAK, "PO_H", True)
         Else
-            tableSQL = "TABLECSV_DELETE"
-            WriteText(tableSQL, PO_BAK, Nothing)
+            lvTableID = "TABLECSV_DELETE"
+            WriteText(lvTableID, PO_BAK, Nothing)
             Exit Function
         End If
 
-        tableSQL = "TABLECSV_PO_I"
+        lvTableID = "TABLECSV_PO_I"
         vSQL = "Select RNo, SourceID , OrderType , OrderNo ,"
         vSQL = vSQL & "OrderDate , AreaCode , ShipDate , ShipTime , "
         vSQL = vSQL & "PayType , ListNo , TypeNo , TypeName , ItemName ,"
@@ -487,7 +487,7 @@ ErrHandler:
     End Function
 
     Private Function ExecAddNew()
-        Dim pvCmd As PO_H
+        Dim loPOH As PO_H
         Dim inTrans As Boolean
         Dim pvOrderNo As String
         On Error GoTo ErrHandler
@@ -500,18 +500,18 @@ ErrHandler:
         pvOrderNo = GenOrderNo(txtOrderDate.Text)
         If pvOrderNo = "" Then Exit Function
         txtOrderNo.Text = pvOrderNo
-        pvCmd = New PO_H
-        If Not MoveData(pvCmd) Then Exit Function
+        loPOH = New PO_H
+        If Not MoveData(loPOH) Then Exit Function
 
         ' The header and items share one transaction. Any failure from here on rolls both back, so
         ' a header is never left without its items.
         goFC.BeginTrans()
         inTrans = True
-        If Not pvCmd.AddNew(goFC) Then
+        If Not loPOH.AddNew(goFC) Then
             GoTo ExitProc
         End If
         ' The header's RNo after the insert is shown on the form before the items are written.
-        txtRNo.Text = pvCmd.RNo
+        txtRNo.Text = loPOH.RNo
         If Not ExecAddItems() Then
             Call goFC.WriteAPLog(App.EXEName, "ExecAddNew", _T("訂單明細無法寫入", ""))
             GoTo ExitProc

@@ -508,7 +508,7 @@ ExecVOID_SubOrderErr:               '0810923
     Private Function ExecVOID()
         On Error GoTo ExecVOIDErr
         Dim loRS As FitsRS
-        Dim i As Integer, ldQty As Decimal, liQty As Integer
+        Dim i As Integer, ldAmt As Decimal, liQty As Integer
         Dim lsRemark As String, lsSQL As String, liRNo As Integer
         Dim lsOrderNo As String
         Dim lsTermCode As String = "", lsOrderNo2 As String, lsStatus As String
@@ -567,12 +567,12 @@ ExecVOID_SubOrderErr:               '0810923
         For i = 1 To fgItem.Rows - 1
             liRNo = System.Convert.ToInt32(ValFS(fgItem.Item(i, FGITEM_RNo)))
             liQty = System.Convert.ToInt32(ValFS(fgItem.Item(i, FGITEM_Qty)))
-            ldQty = ValFS(fgItem.Item(i, FGITEM_Amt))
+            ldAmt = ValFS(fgItem.Item(i, FGITEM_Amt))
             lsRemark = fgItem.Item(i, FGITEM_Remark)
 
             ' The old quantity and amount are kept in the remark as qty/amount/remark, cut to 40
             ' characters. For example, 2, 150 and "gift" become "2/150/gift".
-            lsRemark = liQty & "/" & ldQty & "/" & lsRemark
+            lsRemark = liQty & "/" & ldAmt & "/" & lsRemark
 
             If Len(lsRemark) > 40 Then
                 lsRemark = LeftFS(lsRemark, 40)

@@ -138,13 +138,13 @@ ErrHandler:
         On Error GoTo ErrHandler
         Dim lsProcName As String = ""
         Dim lsSQL As String = ""
-        Dim fb As FolderBrowserDialog
+        Dim lDialog As FolderBrowserDialog
 
-        fb = New FolderBrowserDialog
+        lDialog = New FolderBrowserDialog
         ' Cancelling the dialog exits before anything is saved, so the stored folder and the file
         ' list stay as they were.
-        If fb.ShowDialog() = DialogResult.OK Then
-            Me.textSendDir.Text = fb.SelectedPath
+        If lDialog.ShowDialog() = DialogResult.OK Then
+            Me.textSendDir.Text = lDialog.SelectedPath
         Else
             Exit Sub
         End If
@@ -618,20 +618,20 @@ ErrHandler:
         On Error GoTo ErrHandler
         ' The last row shown is kept between calls, so moving between columns of the same row does
         ' not reload it. It starts at 0, the header row.
-        Static vDoRowColChange As Integer
+        Static vLastRow As Integer
         ' Rows are shown only in browse mode. mvFormMode is an Object, so this is a late-bound
         ' string comparison.
         If mvFormMode <> "BROWSEMODE" Then
             ' A row selected outside browse mode (a saved or copied order) is the one the details show.
-            vDoRowColChange = Me.fgList.Row
+            vLastRow = Me.fgList.Row
             Exit Sub
         End If
 
         ' DataDisp runs before the row is recorded, so the stored row is updated even if the
         ' display fails and Resume Next continues.
-        If vDoRowColChange <> Me.fgList.Row Then
+        If vLastRow <> Me.fgList.Row Then
             Call DataDisp(0)
-            vDoRowColChange = Me.fgList.Row
+            vLastRow = Me.fgList.Row
         End If
 
         ' Scrolls the grid when the current row was moved to by keyboard or code and is off

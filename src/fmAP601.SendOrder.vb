@@ -10,7 +10,7 @@ Partial Public Class fmAP601
     Private Sub SendOrderProc()
         On Error GoTo Err_
 
-        Dim C1F As FitsFTP
+        Dim FtpConn As FitsFTP
 
         '..為考量傳送後不會再次傳送檔案 會被移至Local端的 "LOG"目錄
         Dim s As String
@@ -25,7 +25,7 @@ Partial Public Class fmAP601
 
         Dim smsg As String
 
-        Dim fg1 As String, fg2 As String
+        Dim FromPath As String, LogPath As String
 
         Dim FtpFN As String
         Dim LocalDir As String, i As Integer
@@ -74,15 +74,15 @@ Partial Public Class fmAP601
         End If
 
         '..連線
-        C1F = New FitsFTP(FtpHostIP, FtpUserName, FtpPassword, "", "")
-        C1F.Open()
+        FtpConn = New FitsFTP(FtpHostIP, FtpUserName, FtpPassword, "", "")
+        FtpConn.Open()
 
         MSG = _T("FTP連線OK", "")
         DisplblMsg(lblMsg, MSG, 0)
 
         '..同步處理
         If ToDir <> "" Then
-            C1F.ChDir(ToDir)
+            FtpConn.ChDir(ToDir)
         End If
 
         ' Sent files are moved into LOG so they are not uploaded again. If LOG is missing,
@@ -102,12 +102,12 @@ Partial Public Class fmAP601
 
             FromFn = fgFile(i, 0)
 
-            fg1 = AddBackslash(textSendDir.Text, "\") & FromFn
-            fg2 = AddBackslash(LogDir, "\") & FromFn
+            FromPath = AddBackslash(textSendDir.Text, "\") & FromFn
+            LogPath = AddBackslash(LogDir, "\") & FromFn
 
             ' Sending stops at the first failed upload. Files sent before it have already been
             ' moved, and later rows stay unsent.
-            If C1F.PutFile(textSendDir.Text & "\" & FromFn, FromFn, MSG) = False Then
+            If FtpConn.PutFile(textSendDir.Text & "\" & FromFn, FromFn, MSG) = False Then
                 MSG = FromFn & "上傳失敗:" & MSG
                 WriteLog(MSG)
                 DisplblMsg(lblMsg, MSG, 0)
@@ -120,22 +120,22 @@ Partial Public Class fmAP601
                 MSG = FromFn & ":" & MSG
                 DisplblMsg(lblMsg, MSG, 0)
 
-                MSG = fg1 & MSG & "[" & GetComputerName() & "]"
+                MSG = FromPath & MSG & "[" & GetComputerName() & "]"
                 WriteLog(MSG)
 
                 '..要改名 
-                If FileExists(fg2) Then
-                    File.Delete(fg2)
+                If FileExists(LogPath) Then
+                    File.Delete(LogPath)
                 End If
                 ' A file listed in the grid may not exist in the send folder, so it is moved only
                 ' if present.
-                If FileExists(fg1) Then File.Move(fg1, fg2)
+                If FileExists(FromPath) Then File.Move(FromPath, LogPath)
 
             End If
 
         Next
 
-        C1F.Close()
+        FtpConn.Close()
 
         If ret = True Then
             MSG = _T("PO檔傳送完成", "")
@@ -146,7 +146,7 @@ Partial Public Class fmAP601
 
 Exit_:
         On Error Resume Next
-        C1F.Close()
+        FtpConn.Close()
 
         Exit Sub
 Err_:
@@ -163,10 +163,10 @@ Err_:
         Dim fRsOrder As FitsRS
         Dim SQL As String = ""
 
-        Dim s As String, Status As String
+        Dim s As String, ShipTerm As String
         Dim MSG As String = ""
         s = txtOrderNo.Text
-        Status = txtShipTerm.Text
+        ShipTerm = txtShipTerm.Text
 
         Dim MF As New frmVSPBlank
         Dim i As Integer
@@ -184,7 +184,7 @@ Err_:
 
             ' For a split delivery, every non-voided order whose InvCustName holds this order
             ' number is printed after it, each on its own page.
-            If Status = "分批交貨" Then
+            If ShipTerm = "分批交貨" Then
                 SQL = "select Orderno from po_h"
                 SQL = SQL & " where InvCustName = " & QuotStr(s, False)
                 SQL = SQL & " and Status <> '已作廢' "
@@ -290,20 +290,20 @@ Err_:
 
         ItemQty_O = ValFS(fgItem(piRow, FGITEM_Qty))
 
-        Dim NoEdit As Boolean = False
+        Dim HasAddOns As Boolean = False
         Dim GType As String
 
         GType = fgItem(piRow, FGITEM_ItemType)
         ' S2, SX and A1 rows cannot be edited directly. They change only through their main row.
         Select Case GType
             Case "S1", "SN", "SP", "SD"
-                NoEdit = True
+                HasAddOns = True
             Case "S2", "SX", "A1"
                 MSG = "本項目為附餐項目, 請調整S1項"
                 frmMsg.ShowMsg(MSG, "", False)
                 Exit Sub
             Case Else
-                NoEdit = False
+                HasAddOns = False
         End Select
 
         If frmNumKey.ShowInput(EditQty, "請輸入要修改的數量", "") = False Then
@@ -333,7 +333,7 @@ Err_:
         fgItem(piRow, FGITEM_Amt) = ValFS(fgItem(piRow, FGITEM_Price)) * ItemQty
 
         ' Only S1, SN, SP and SD rows carry add-ons that must follow the new quantity.
-        If NoEdit = True Then
+        If HasAddOns = True Then
             AdjustS2Qty_601(piRow, ItemQty, ItemQty_O)
         End If
 
@@ -414,7 +414,7 @@ Err_:
 
     Private Sub cmdPrintOrderList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintOrderList.Click
         Dim i As Object
-        Dim Amt As Object
+        Dim RowText As Object
         Dim TAmt As Decimal
 
         On Error GoTo Err_
@@ -430,11 +430,11 @@ Err_:
         End If
 
         Dim RowInfo As String = ""
-        Dim PrintCommand As String = ""
+        Dim HeaderText As String = ""
 
         ' Nine column widths, matching the nine headers below and the nine fields built per row.
         RowInfo = "1700#^1200#^1200#^800#<1200#<1200#<1200#>800#>1000;"
-        PrintCommand = _T("訂單編號#訂單日期#交貨日期#時間#客戶#電話#手機#訂金#金額;", "")
+        HeaderText = _T("訂單編號#訂單日期#交貨日期#時間#客戶#電話#手機#訂金#金額;", "")
 
         fP = New frmPrint
         fP.fvHeader = ""
@@ -460,36 +460,36 @@ Err_:
             .TextAlign = 7
 
             .TableSep = "#;"
-            Amt = ""
+            RowText = ""
 
-            .AddTable(RowInfo, "", PrintCommand, "", Color.Yellow, True)
+            .AddTable(RowInfo, "", HeaderText, "", Color.Yellow, True)
 
-            fP.AddFGLine(PrintCommand)
+            fP.AddFGLine(HeaderText)
 
-            Dim DN As Decimal
+            Dim RowAmt As Decimal
 
             For i = 1 To fgList.Rows - 1
                 ' Only the amount in column 25 goes into the grand total. The deposit in column 24
                 ' is printed but not summed.
-                DN = ValFS(Format(fgList(i, FGLIST_Amt), ""))
+                RowAmt = ValFS(Format(fgList(i, FGLIST_Amt), ""))
 
-                Amt = ""
-                Amt = Amt & fgList(i, FGLIST_OrderNo) & "#"
-                Amt = Amt & fgList(i, FGLIST_OrderDate) & "#"
-                Amt = Amt & fgList(i, FGLIST_ShipDate) & "#"
-                Amt = Amt & fgList(i, FGLIST_ShipTime) & "#"
-                Amt = Amt & fgList(i, FGLIST_CustName) & "#"
-                Amt = Amt & fgList(i, FGLIST_TEL1) & "#"
-                Amt = Amt & fgList(i, FGLIST_TEL2) & "#"
-                Amt = Amt & fgList(i, FGLIST_PayedAmt) & "#"
-                Amt = Amt & fgList(i, FGLIST_Amt) & ";"
+                RowText = ""
+                RowText = RowText & fgList(i, FGLIST_OrderNo) & "#"
+                RowText = RowText & fgList(i, FGLIST_OrderDate) & "#"
+                RowText = RowText & fgList(i, FGLIST_ShipDate) & "#"
+                RowText = RowText & fgList(i, FGLIST_ShipTime) & "#"
+                RowText = RowText & fgList(i, FGLIST_CustName) & "#"
+                RowText = RowText & fgList(i, FGLIST_TEL1) & "#"
+                RowText = RowText & fgList(i, FGLIST_TEL2) & "#"
+                RowText = RowText & fgList(i, FGLIST_PayedAmt) & "#"
+                RowText = RowText & fgList(i, FGLIST_Amt) & ";"
 
 
-                .AddTable(RowInfo, PrintCommand, Amt, "", "", True)
+                .AddTable(RowInfo, HeaderText, RowText, "", "", True)
 
-                fP.AddFGLine(Amt)
+                fP.AddFGLine(RowText)
 
-                TAmt = TAmt + DN
+                TAmt = TAmt + RowAmt
 
             Next
             .CurrentY = .CurrentY + 200

@@ -94,8 +94,7 @@ ErrHandler:
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' The mode label doubles as a clock, updated on each tick.
-        Dim tt As String = Format(Now, "HH:mm:ss")
-        lblMode.Text = tt
+        lblMode.Text = Format(Now, "HH:mm:ss")
     End Sub
 
     ' -- 顯示版本資訊
@@ -108,9 +107,8 @@ ErrHandler:
         Dim file As String = IO.Path.GetFileName(path)
         ' The tooltip shows the creation time of the running program file.
         fi = My.Computer.FileSystem.GetFileInfo(upfolder & "\" & file)
-        Dim Info As Object = fi.CreationTime
         tp = New ToolTip
-        tp.SetToolTip(lblProgID, Info)
+        tp.SetToolTip(lblProgID, fi.CreationTime)
 ExitProc:
         On Error Resume Next
         Exit Sub

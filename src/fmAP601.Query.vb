@@ -58,7 +58,6 @@ ErrHandler:
         On Error GoTo ErrHandler
 
         Dim vtemp1 As String = ""
-        Dim vtemp2 As String = ""
         Dim vHeader As String
         Dim colindex As Integer
         With fgFile
@@ -134,8 +133,7 @@ ErrHandler:
             vHeader = vHeader & "金額|部門|產品別|產品代碼|刪除記號|備註說明|"
             vHeader = vHeader & "POS識別碼|建檔人員代號|更新人員代號|店代號|"
             vHeader = vHeader & "建檔日期|更新日期"
-            vtemp2 = _T(vHeader, "")
-            GridFunc.FGSetHeader(fgItem, vtemp2)
+            GridFunc.FGSetHeader(fgItem, _T(vHeader, ""))
 
             .ColHidden(FGITEM_RNo) = True
             .ColHidden(FGITEM_SourceID) = True
@@ -205,9 +203,7 @@ ErrHandler:
 
         ' SetQuery fills vWhere and returns False when no query is to run. vWhere is appended
         ' straight after "From PO_H", so it has to carry its own Where keyword.
-        Dim vResult As Object = fmQuery.SetQuery("PO_H", vWhere, vWhichCase)
-
-        If vResult = False Then
+        If fmQuery.SetQuery("PO_H", vWhere, vWhichCase) = False Then
             Exit Function
         End If
 
@@ -265,7 +261,6 @@ ErrHandler:
         End If
 
         ' True is reached only when at least one order was loaded and displayed.
-        ExecQuery = True
         ExecQuery = True
         Exit Function
 ErrHandler:

@@ -88,17 +88,17 @@ Partial Public Class fmMDOrder
         End Select
         sTotQty = 0
         For i = 1 To fgItem.Rows - 1
-            sTotQty = sTotQty + ValFS(fgItem.Item(i, 18))
+            sTotQty = sTotQty + ValFS(fgItem.Item(i, FGITEM_Qty))
         Next i
         ' Column 19 amounts are summed into dsubAmt, which becomes both Amt and PayedAmt of the
         ' sub-order.
         For i = 1 To fgItem.Rows - 1
-            dAmt = ValFS(fgItem.Item(i, 19))
+            dAmt = ValFS(fgItem.Item(i, FGITEM_Amt))
             dsubAmt = dsubAmt + dAmt
-            iMDQty = CInt(ValFS(fgItem.Item(i, 18)))
-            iReQty = CInt(ValFS(fgItem.Item(i, 32)))
-            iQty = CInt(ValFS(fgItem.Item(i, 17)))
-            sMsg = fgItem.Item(i, 12)
+            iMDQty = CInt(ValFS(fgItem.Item(i, FGITEM_Qty)))
+            iReQty = CInt(ValFS(fgItem.Item(i, FGITEM_OriginQty)))
+            iQty = CInt(ValFS(fgItem.Item(i, FGITEM_AvailQty)))
+            sMsg = fgItem.Item(i, FGITEM_ItemName)
             ' The requested quantity (column 18) may not exceed column 17 plus column 32. Column
             ' 32 is the quantity this sub-order already held when loaded for editing, and "0" for
             ' a new one. For example, 17 = 3 and 32 = 2 allows up to 5.
@@ -120,7 +120,7 @@ Partial Public Class fmMDOrder
             obData.POSID = fgList.Item(fgList.Row, FGLIST_POSID)
             obData.StoreID = fgList.Item(fgList.Row, FGLIST_StoreID)
             obData.UpdUserID = gUserID
-            obData.OrderDate = fgList.Item(fgList.Row, 6)
+            obData.OrderDate = fgList.Item(fgList.Row, FGLIST_OrderDate)
         Else
             obData.POSID = gPOSID
             obData.StoreID = gStoreID
@@ -167,7 +167,7 @@ FirstLoop:
         If mbStore = False Then
 
             If miRNO_POH <> 0 Then
-                obData.RNo = CLng(ValFS(fgList.Item(fgList.Row, 0)))
+                obData.RNo = CLng(ValFS(fgList.Item(fgList.Row, FGLIST_RNo)))
                 If Not obData.Update(mcntPO) Then
                     GoTo CloseServer
                 End If
@@ -231,7 +231,7 @@ ErrorHandler:
             GoTo CloseServer
         End If
 
-        sOrderNo = fgList.Item(iRow, 5)
+        sOrderNo = fgList.Item(iRow, FGLIST_OrderNo)
         vSQL = "select * from po_h "
         vSQL = vSQL & " where orderno =  " & QuotStr(sOrderNo, False)
         oRs = mcntPO.Execute(vSQL, 0)
@@ -302,11 +302,11 @@ ErrorHandler:
         ' quantity being entered, and column 32 the quantity already saved.
         For i = 1 To fgItem.Rows - 1
             '清除前一次的值
-            fgItem.Item(i, 19) = "0"
-            fgItem.Item(i, 0) = "0"
-            fgItem.Item(i, 31) = "0"
-            fgItem.Item(i, 18) = "0"
-            fgItem.Item(i, 32) = "0"
+            fgItem.Item(i, FGITEM_Amt) = "0"
+            fgItem.Item(i, FGITEM_RNo) = "0"
+            fgItem.Item(i, FGITEM_RNO2) = "0"
+            fgItem.Item(i, FGITEM_Qty) = "0"
+            fgItem.Item(i, FGITEM_OriginQty) = "0"
         Next i
         '---取得子單本身的數量---
         vSQL = "Select * from po_i "
@@ -326,14 +326,14 @@ ErrorHandler:
             ' An item row matches on ListNo (column 9), TypeNo (column 10) and ItemName (column
             ' 12). Only the first matching grid row is filled.
             For i = 1 To fgItem.Rows - 1
-                If iListNo = Val(fgItem.Item(i, 9)) Then
-                    If sTypeNo = fgItem.Item(i, 10) And sItemName = fgItem.Item(i, 12) Then
-                        fgItem.Item(i, 0) = lRNo
-                        fgItem.Item(i, 31) = lRNo
-                        fgItem.Item(i, 18) = iQty
-                        fgItem.Item(i, 32) = iQty
-                        fgItem.Item(i, 19) = dAmt
-                        fgItem.Item(i, 24) = sItemNoRemark
+                If iListNo = Val(fgItem.Item(i, FGITEM_ListNo)) Then
+                    If sTypeNo = fgItem.Item(i, FGITEM_TypeNo) And sItemName = fgItem.Item(i, FGITEM_ItemName) Then
+                        fgItem.Item(i, FGITEM_RNo) = lRNo
+                        fgItem.Item(i, FGITEM_RNO2) = lRNo
+                        fgItem.Item(i, FGITEM_Qty) = iQty
+                        fgItem.Item(i, FGITEM_OriginQty) = iQty
+                        fgItem.Item(i, FGITEM_Amt) = dAmt
+                        fgItem.Item(i, FGITEM_Remark) = sItemNoRemark
                         Exit For
                     End If
                 End If
@@ -352,9 +352,9 @@ ErrorHandler:
                 sItemName = oRs("ItemName") & ""
                 sTypeNo = oRs("TypeNo") & ""
                 For i = 1 To fgItem.Rows - 1
-                    If iListNo = Val(fgItem.Item(i, 9)) Then
-                        If sTypeNo = fgItem.Item(i, 10) And sItemName = fgItem.Item(i, 12) Then
-                            fgItem.Item(i, 31) = lRNo
+                    If iListNo = Val(fgItem.Item(i, FGITEM_ListNo)) Then
+                        If sTypeNo = fgItem.Item(i, FGITEM_TypeNo) And sItemName = fgItem.Item(i, FGITEM_ItemName) Then
+                            fgItem.Item(i, FGITEM_RNO2) = lRNo
                             Exit For
                         End If
                     End If
@@ -389,14 +389,14 @@ CloseServer:
         miRNO_POH = 0
 
         For i As Integer = 1 To fgItem.Rows - 1
-            fgItem.Item(i, 0) = ""
-            fgItem.Item(i, 31) = ""
-            fgItem.Item(i, 18) = ""
-            fgItem.Item(i, 19) = ""
-            fgItem.Item(i, 24) = ""
+            fgItem.Item(i, FGITEM_RNo) = ""
+            fgItem.Item(i, FGITEM_RNO2) = ""
+            fgItem.Item(i, FGITEM_Qty) = ""
+            fgItem.Item(i, FGITEM_Amt) = ""
+            fgItem.Item(i, FGITEM_Remark) = ""
             ' Column 32 is "0" because a new sub-order has no saved quantity to add back in the
             ' availability check.
-            fgItem.Item(i, 32) = "0"
+            fgItem.Item(i, FGITEM_OriginQty) = "0"
         Next
         txtStatus2.Text = _T("已付訂", "")
         txtOrderNo2.Text = ""
@@ -448,8 +448,8 @@ ErrorProc:
         On Error GoTo ErrorHandler
         ' Only the quantity (18) and item remark (24) columns are editable.
         Select Case e.Col
-            Case 18
-            Case 24
+            Case FGITEM_Qty
+            Case FGITEM_Remark
             Case Else
                 Dim sMsg As String
                 sMsg = _T("本欄位不能修改", "")
@@ -468,7 +468,7 @@ ErrorHandler:
         On Error GoTo ErrorProc
         '輸入數量
         Select Case fgItem.Col
-            Case 18
+            Case FGITEM_Qty
         End Select
 ExitProc:
         On Error Resume Next
@@ -489,7 +489,7 @@ ErrorProc:
         Dim sTypeCode As String
 
         ' Only S1, SN and SP rows drive the quantities of the rows that follow them.
-        Select Case fgItem.Item(fgItem.Row, 21)
+        Select Case fgItem.Item(fgItem.Row, FGITEM_ItemType)
             Case "S1", "SN", "SP"
                 iRow = fgItem.Row
                 ' Row 0 is the header, and the last row has no following row to scale.
@@ -502,7 +502,7 @@ ErrorProc:
                     frmMsg.ShowMsg(sMsg, "", False)
                     Exit Sub
                 End If
-                iS1Qty = CInt(ValFS(fgItem.Item(iRow, 16)))
+                iS1Qty = CInt(ValFS(fgItem.Item(iRow, FGITEM_TotalQty)))
 
                 If piQty < 0 Then
                     sMsg = _T("S1項數量錯誤", "")
@@ -511,21 +511,21 @@ ErrorProc:
                 End If
                 '找對應的S2
                 For i = iRow + 1 To fgItem.Rows - 1
-                    sTypeCode = fgItem.Item(i, 21)
+                    sTypeCode = fgItem.Item(i, FGITEM_ItemType)
                     Select Case sTypeCode
                         Case "S2", "S3", "A1"
                         Case Else
                             Exit For
                     End Select
                     If piQty = 0 Then
-                        fgItem.Item(i, 18) = 0
+                        fgItem.Item(i, FGITEM_Qty) = 0
                     Else
-                        iS2Qty = CInt(ValFS(fgItem.Item(i, 16)))
+                        iS2Qty = CInt(ValFS(fgItem.Item(i, FGITEM_TotalQty)))
                         ' CInt rounds halves to even, so 1.5 becomes 2 and 2.5 becomes 2. A zero
                         ' column 16 on the S1 row, with piQty nonzero, overflows CInt and ends in
                         ' ErrorProc.
                         iQty = CInt((piQty) * (iS2Qty / iS1Qty))
-                        fgItem.Item(i, 18) = iQty
+                        fgItem.Item(i, FGITEM_Qty) = iQty
                     End If
                 Next
         End Select

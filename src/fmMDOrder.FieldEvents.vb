@@ -17,7 +17,7 @@ Partial Public Class fmMDOrder
         Temp = UCase(Trim(fgItem.EditText))
 
         Select Case e.Col
-            Case 18
+            Case FGITEM_Qty
                 ' A blank or "0" entry is accepted as clearing the line. Anything else must be
                 ' numeric or the edit is cancelled.
                 If (Temp <> "" AndAlso Temp <> "0") AndAlso Not IsNumeric(Temp) Then
@@ -29,13 +29,13 @@ Partial Public Class fmMDOrder
 
                 lvNowQty = ValFS(Temp)
 
-                lvUnitCBM = ValFS(fgItem.Item(e.Row, 32))
-                lvAvailQty = ValFS(fgItem.Item(e.Row, 17))
+                lvUnitCBM = ValFS(fgItem.Item(e.Row, FGITEM_OriginQty))
+                lvAvailQty = ValFS(fgItem.Item(e.Row, FGITEM_AvailQty))
                 ' The column-32 value is subtracted from the entry before it is compared with the
                 ' available quantity in column 17.
                 lvNowQty = lvNowQty - lvUnitCBM
 
-                vTemp = fgItem.Item(e.Row, 12)
+                vTemp = fgItem.Item(e.Row, FGITEM_ItemName)
 
                 If ValFS(Temp) <> 0 Then
                     ' Any non-zero entry is refused when nothing is available. Otherwise it is
@@ -52,10 +52,10 @@ Partial Public Class fmMDOrder
 
                 ' A zero quantity leaves column 19 empty rather than 0.
                 If ValFS(Temp) = 0 Then
-                    fgItem.Item(e.Row, 19) = ""
+                    fgItem.Item(e.Row, FGITEM_Amt) = ""
                 Else
                     ' Volume is quantity times the per-unit figure in column 13, e.g. 5 × 0.4 = 2.
-                    fgItem.Item(e.Row, 19) = ValFS(Temp) * ValFS(fgItem.Item(e.Row, 13))
+                    fgItem.Item(e.Row, FGITEM_Amt) = ValFS(Temp) * ValFS(fgItem.Item(e.Row, FGITEM_Price))
                 End If
                 If gvCustApp = "STL" Then
                     ' For STL, the sub-item rows under this line are recalculated from the new
@@ -82,7 +82,7 @@ ErrHand:
         If iR < 1 Or iR > fgList.Rows - 1 Then Exit Sub
 
         If Not ConnectServer() Then Exit Sub
-        vOrderNo = fgList.Item(iR, 5)
+        vOrderNo = fgList.Item(iR, FGLIST_OrderNo)
         ' vPoint records how far the routine got, so the error message shows the failing step.
         vPoint = ".00."
 
@@ -105,10 +105,10 @@ ErrHand:
                 ' The list number, type and item name must all match. Only the first matching
                 ' summary row receives the quantity. Summary rows without a match keep their
                 ' current column-10 value.
-                If vListNo = fgSumItem.Item(iR, 0) Then
-                    If vTypeNo = fgSumItem.Item(iR, 1) And _
-                        vItemName = fgSumItem.Item(iR, 3) Then
-                        fgSumItem.Item(iR, 10) = vQty
+                If vListNo = fgSumItem.Item(iR, FGSUMITEM_ListNo) Then
+                    If vTypeNo = fgSumItem.Item(iR, FGSUMITEM_TypeNo) And _
+                        vItemName = fgSumItem.Item(iR, FGSUMITEM_ItemName) Then
+                        fgSumItem.Item(iR, FGSUMITEM_Qty) = vQty
                         Exit For
                     End If
                 End If
@@ -189,7 +189,7 @@ ErrHand:
             frmMsg.ShowMsg(vMsg, "", False)
             Exit Sub
         End If
-        vTypeNo = fgItem.Item(fgItem.Row, 21)
+        vTypeNo = fgItem.Item(fgItem.Row, FGITEM_ItemType)
 
         Select Case vTypeNo
             Case "S1", "SN", "SP"
@@ -200,8 +200,8 @@ ErrHand:
                 Exit Sub
         End Select
         '**2008/03/26 (1)S1Qty (2)S1QBal
-        iOri = ValFS(fgItem.Item(iR, 16))
-        iQty = ValFS(fgItem.Item(iR, 18))
+        iOri = ValFS(fgItem.Item(iR, FGITEM_TotalQty))
+        iQty = ValFS(fgItem.Item(iR, FGITEM_Qty))
         If iQty < 0 Then        '數量不能小於零
             vMsg = _T("S1項數量錯誤", "")
             frmMsg.ShowMsg(vMsg, "", False)
@@ -210,7 +210,7 @@ ErrHand:
         ' Sub-items are the S2/S3/A1 rows directly below the main item. The first row of another
         ' type ends the group.
         For iR = iR + 1 To fgItem.Rows - 1      '指到後一項(次項)
-            vTypeNo = fgItem.Item(iR, 21)
+            vTypeNo = fgItem.Item(iR, FGITEM_ItemType)
             Select Case vTypeNo
                 Case "S2", "S3", "A1"
                     '可以
@@ -219,14 +219,14 @@ ErrHand:
             End Select
 
             If iQty = 0 Then
-                fgItem.Item(iR, 18) = 0
+                fgItem.Item(iR, FGITEM_Qty) = 0
             Else
-                iS2Qty = ValFS(fgItem.Item(iR, 16))
+                iS2Qty = ValFS(fgItem.Item(iR, FGITEM_TotalQty))
                 ' Sub-item quantity keeps its original ratio to the main item. With main 10→4 and
                 ' sub-item 25, it becomes 4 × (25/10) = 10. The result is stored as an Integer, so
                 ' fractions are rounded.
                 vTemp = iQty * (iS2Qty / iOri)          '**2008/03/27 改回原寫法
-                fgItem.Item(iR, 18) = vTemp
+                fgItem.Item(iR, FGITEM_Qty) = vTemp
             End If
         Next
 ExitProc:

@@ -270,25 +270,25 @@ L1:
             For i = 1 To fgItem.Rows - 1
                 ' Only the first fgItem row with the same ListNo, TypeNo and ItemName is updated.
                 ' Every matching fgSumItem row below is updated.
-                If lsListNo = fgItem.Item(i, 9) Then
-                    If lsTypeNo = fgItem.Item(i, 10) And lsItemName = fgItem.Item(i, 12) Then
-                        liOrgQty = ValFS(fgItem.Item(i, 16))
+                If lsListNo = fgItem.Item(i, FGITEM_ListNo) Then
+                    If lsTypeNo = fgItem.Item(i, FGITEM_TypeNo) And lsItemName = fgItem.Item(i, FGITEM_ItemName) Then
+                        liOrgQty = ValFS(fgItem.Item(i, FGITEM_TotalQty))
                         ' Remaining = parent quantity minus the sum over all child orders, e.g. 10
                         ' ordered and 7 shipped gives 3. It goes negative if the children already
                         ' exceed the parent.
-                        fgItem.Item(i, 17) = liOrgQty - liQty
+                        fgItem.Item(i, FGITEM_AvailQty) = liOrgQty - liQty
                         Exit For
                     End If
                 End If
             Next
             For j = 1 To fgSumItem.Rows - 1
-                If lsListNo = fgSumItem.Item(j, 0) Then
-                    If lsTypeNo = fgSumItem.Item(j, 1) And lsItemName = fgSumItem.Item(j, 3) Then
-                        liOrgQty = ValFS(fgSumItem.Item(j, 7))
+                If lsListNo = fgSumItem.Item(j, FGSUMITEM_ListNo) Then
+                    If lsTypeNo = fgSumItem.Item(j, FGSUMITEM_TypeNo) And lsItemName = fgSumItem.Item(j, FGSUMITEM_ItemName) Then
+                        liOrgQty = ValFS(fgSumItem.Item(j, FGSUMITEM_OrderQty))
                         ' Column 8 holds the shipped quantity and column 9 the remaining one.
                         ' These are the placeholder columns f1 and f2 of the fgSumItem query.
-                        fgSumItem.Item(j, 8) = liQty
-                        fgSumItem.Item(j, 9) = liOrgQty - liQty
+                        fgSumItem.Item(j, FGSUMITEM_TotalOut) = liQty
+                        fgSumItem.Item(j, FGSUMITEM_AvailQty) = liOrgQty - liQty
                     End If
                 End If
             Next
@@ -325,26 +325,26 @@ L1:
         lsCaption = "記錄序號|SourceID|來源別|類型|ordertypeDscp|訂單編號|訂貨日期|區別|AreaCodeDscp|客戶名稱|會員編號|地址|聯絡電話1|聯絡電話2|客戶統編|母單編號|發票方式|付款別|PayTypeDscp|交貨日期|交貨時間|收貨人名稱|收貨地址|交貨方式|ShipTermDscp|收貨人電話1|收貨人電話2|折扣|其它金額|訂金|總金額||已付清|狀態|備註|電腦名稱|建檔人員|資料更新人員|店代號|建檔日期|更新日期"
         Call FGSetHeader(fgList, lsCaption)
         With fgList
-            .ColHidden(0) = True : .ColHidden(1) = True : .ColHidden(4) = True
-            .ColHidden(8) = True : .ColHidden(18) = True : .ColHidden(24) = True
+            .ColHidden(FGLIST_RNo) = True : .ColHidden(FGLIST_SourceID) = True : .ColHidden(FGLIST_OrderTypeDscp) = True
+            .ColHidden(FGLIST_AreaCodeDscp) = True : .ColHidden(FGLIST_PayTypeDscp) = True : .ColHidden(FGLIST_ShipTermDscp) = True
             .ColHidden(FGLIST_POSID) = True : .ColHidden(FGLIST_UserID) = True : .ColHidden(FGLIST_StoreID) = True
             ' 客戶資料
-            .ColHidden(9) = True : .ColHidden(10) = True : .ColHidden(11) = True : .ColHidden(12) = True
-            .ColHidden(13) = True : .ColHidden(14) = True : .ColHidden(15) = True : .ColHidden(16) = True
-            .ColHidden(18) = True
-            .ColHidden(27) = True : .ColHidden(28) = True : .ColHidden(29) = True
-            .ColHidden(31) = True : .ColHidden(32) = True
+            .ColHidden(FGLIST_CustName) = True : .ColHidden(FGLIST_VIPNo) = True : .ColHidden(FGLIST_Addr) = True : .ColHidden(FGLIST_TEL1) = True
+            .ColHidden(FGLIST_TEL2) = True : .ColHidden(FGLIST_UBNo) = True : .ColHidden(FGLIST_INVCustName) = True : .ColHidden(FGLIST_INVType) = True
+            .ColHidden(FGLIST_PayTypeDscp) = True
+            .ColHidden(FGLIST_Discount) = True : .ColHidden(FGLIST_MiscAmt) = True : .ColHidden(FGLIST_PayedAmt) = True
+            .ColHidden(FGLIST_INVMark) = True : .ColHidden(FGLIST_ClearMark) = True
             .FrozenCols = 6
             For i = 0 To .Cols - 1
                 .ColAlignment(i) = AlignmentSettings.flexAlignLeftCenter
                 .FixedAlignment(i) = AlignmentSettings.flexAlignCenterCenter
             Next
-            .ColAlignment(20) = AlignmentSettings.flexAlignCenterCenter
-            .ColAlignment(32) = AlignmentSettings.flexAlignCenterCenter
-            .ColAlignment(27) = AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(28) = AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(30) = AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(29) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGLIST_ShipTime) = AlignmentSettings.flexAlignCenterCenter
+            .ColAlignment(FGLIST_ClearMark) = AlignmentSettings.flexAlignCenterCenter
+            .ColAlignment(FGLIST_Discount) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGLIST_MiscAmt) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGLIST_Amt) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGLIST_PayedAmt) = AlignmentSettings.flexAlignRightCenter
             .Rows = 1
         End With
 
@@ -353,13 +353,13 @@ L1:
             lsCaption = "序號|類別代號|"
             lsCaption &= "類別名稱|產品名稱|單價|PT|價別|母單總數|已出量|未出量|本單數量"
             Call FGSetHeader(fgSumItem, lsCaption)
-            .ColHidden(1) = True : .ColHidden(2) = True
-            .ColHidden(5) = True : .ColHidden(6) = True
-            .ColAlignment(4) = AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(7) = AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(8) = AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(10) = AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(9) = AlignmentSettings.flexAlignRightCenter
+            .ColHidden(FGSUMITEM_TypeNo) = True : .ColHidden(FGSUMITEM_TypeName) = True
+            .ColHidden(FGSUMITEM_PriceType) = True : .ColHidden(FGSUMITEM_PriceCap) = True
+            .ColAlignment(FGSUMITEM_Price) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGSUMITEM_OrderQty) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGSUMITEM_TotalOut) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGSUMITEM_Qty) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGSUMITEM_AvailQty) = AlignmentSettings.flexAlignRightCenter
             .Rows = 1
         End With
 
@@ -372,22 +372,22 @@ L1:
             lsCaption &= "POS識別碼|建檔人員代號|交易記錄|店代號|"
             lsCaption &= "建檔日期|更新日期|RNO2|OriginQty"
             Call FGSetHeader(fgItem, lsCaption)
-            .ColHidden(0) = True : .ColHidden(31) = True : .ColHidden(1) = True : .ColHidden(2) = True
-            .ColHidden(3) = True : .ColHidden(4) = True : .ColHidden(5) = True : .ColHidden(14) = True
-            .ColHidden(6) = True : .ColHidden(7) = True : .ColHidden(23) = True : .ColHidden(25) = True
-            .ColHidden(26) = True : .ColHidden(29) = True
-            .ColHidden(30) = True : .ColHidden(28) = True
-            .ColHidden(10) = True : .ColHidden(8) = True : .ColHidden(32) = True
-            If CheckIDE() = True Then .ColHidden(32) = False
+            .ColHidden(FGITEM_RNo) = True : .ColHidden(FGITEM_RNO2) = True : .ColHidden(FGITEM_SourceID) = True : .ColHidden(FGITEM_OrderType) = True
+            .ColHidden(FGITEM_OrderNo) = True : .ColHidden(FGITEM_OrderDate) = True : .ColHidden(FGITEM_AreaCode) = True : .ColHidden(FGITEM_PriceType) = True
+            .ColHidden(FGITEM_ShipDate) = True : .ColHidden(FGITEM_ShipTime) = True : .ColHidden(FGITEM_DelMark) = True : .ColHidden(FGITEM_POSID) = True
+            .ColHidden(FGITEM_UserID) = True : .ColHidden(FGITEM_FileDate) = True
+            .ColHidden(FGITEM_UpdDate) = True : .ColHidden(FGITEM_StoreID) = True
+            .ColHidden(FGITEM_TypeNo) = True : .ColHidden(FGITEM_PayType) = True : .ColHidden(FGITEM_OriginQty) = True
+            If CheckIDE() = True Then .ColHidden(FGITEM_OriginQty) = False
             For j = 0 To .Cols - 1
                 .ColAlignment(j) = AlignmentSettings.flexAlignLeftCenter
                 .FixedAlignment(j) = AlignmentSettings.flexAlignCenterCenter
             Next
-            .ColAlignment(13) = AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(18) = AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(19) = AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(16) = AlignmentSettings.flexAlignRightCenter
-            .ColAlignment(17) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGITEM_Price) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGITEM_Qty) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGITEM_Amt) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGITEM_TotalQty) = AlignmentSettings.flexAlignRightCenter
+            .ColAlignment(FGITEM_AvailQty) = AlignmentSettings.flexAlignRightCenter
             .Editable = EditableSettings.flexEDKbdMouse
             ' The first 18 columns are fixed and cannot be edited, which covers Qty (16) and the
             ' remaining quantity (17). Editing starts at column 18.

@@ -29,7 +29,7 @@ Partial Public Class fmMDOrder
         ' Column FGLIST_Status holds the status text and column 3 the member class.
         For j = 1 To fgList.Rows - 1
             sStatus = fgList(j, FGLIST_Status)
-            sVIP = fgList(j, 3)
+            sVIP = fgList(j, FGLIST_OrderType)
             ' The status checks come before the member class, so a picked-up, shipped or voided
             ' "MD" order takes the status colour. Every branch sets a colour.
             If sStatus = "已取貨" Or sStatus = "已出貨" Then
@@ -76,7 +76,7 @@ Error_Renamed:
         rec = 0
         For i = 1 To fgItem.Rows - 1
 
-            vPOI.RNo = ValFS(fgItem(i, 31))
+            vPOI.RNo = ValFS(fgItem(i, FGITEM_RNO2))
 
             vPOI.SourceID = txtSourceID.Text
             vPOI.OrderType = txtOrderType.Text
@@ -86,30 +86,30 @@ Error_Renamed:
             vPOI.ShipDate = txtShipDate.Text
             vPOI.ShipTime = txtShipTime.Text
             vPOI.PayType = txtPayType.Text
-            vPOI.ListNo = fgItem(i, 9)
-            vPOI.TypeNo = fgItem(i, 10)
-            vPOI.TypeName = fgItem(i, 11)
-            vPOI.ItemName = fgItem(i, 12)
+            vPOI.ListNo = fgItem(i, FGITEM_ListNo)
+            vPOI.TypeNo = fgItem(i, FGITEM_TypeNo)
+            vPOI.TypeName = fgItem(i, FGITEM_TypeName)
+            vPOI.ItemName = fgItem(i, FGITEM_ItemName)
             ' Line breaks typed into the grid cell are removed before saving.
             vPOI.ItemName = Replace(vPOI.ItemName, vbCrLf, "")
 
-            vPOI.Price = ValFS(fgItem(i, 13))
-            vPOI.PriceType = fgItem(i, 14)
-            vPOI.PriceCap = fgItem(i, 15)
-            vPOI.Qty = ValFS(fgItem(i, 18))
-            vPOI.Amt = ValFS(fgItem(i, 19))
-            vPOI.KPType = fgItem(i, 20)
-            vPOI.ItemType = fgItem(i, 21)
-            vPOI.ItemCode = fgItem(i, 22)
-            vPOI.DelMark = fgItem(i, 23)
-            vPOI.Remark = fgItem(i, 24)
+            vPOI.Price = ValFS(fgItem(i, FGITEM_Price))
+            vPOI.PriceType = fgItem(i, FGITEM_PriceType)
+            vPOI.PriceCap = fgItem(i, FGITEM_PriceCap)
+            vPOI.Qty = ValFS(fgItem(i, FGITEM_Qty))
+            vPOI.Amt = ValFS(fgItem(i, FGITEM_Amt))
+            vPOI.KPType = fgItem(i, FGITEM_KPType)
+            vPOI.ItemType = fgItem(i, FGITEM_ItemType)
+            vPOI.ItemCode = fgItem(i, FGITEM_ItemCode)
+            vPOI.DelMark = fgItem(i, FGITEM_DelMark)
+            vPOI.Remark = fgItem(i, FGITEM_Remark)
             vPOI.Remark = Replace(vPOI.Remark, vbCrLf, "")
-            vPOI.POSID = fgItem(i, 25)
-            vPOI.UserID = fgItem(i, 26)
-            vPOI.UpdUserID = fgItem(i, 27)
-            vPOI.StoreID = fgItem(i, 28)
-            vPOI.FileDate = fgItem(i, 29)
-            vPOI.UpdDate = fgItem(i, 30)
+            vPOI.POSID = fgItem(i, FGITEM_POSID)
+            vPOI.UserID = fgItem(i, FGITEM_UserID)
+            vPOI.UpdUserID = fgItem(i, FGITEM_UpdUserID)
+            vPOI.StoreID = fgItem(i, FGITEM_StoreID)
+            vPOI.FileDate = fgItem(i, FGITEM_FileDate)
+            vPOI.UpdDate = fgItem(i, FGITEM_UpdDate)
 
             'belong to store table
             If vPOI.RNo = 0 Then
@@ -119,7 +119,7 @@ Error_Renamed:
             End If
 
             If bInsert Then
-                vPOI.RNo = ValFS(fgItem(i, 31))
+                vPOI.RNo = ValFS(fgItem(i, FGITEM_RNO2))
                 If Not vPOI.Update(goFC) Then Exit Function
             Else
                 If Not vPOI.AddNew(goFC) Then Exit Function
@@ -132,7 +132,7 @@ Error_Renamed:
                     ' The head-office row is located by the number in column 0, while the store
                     ' row uses column 31. The add-or-update choice for both comes only from column
                     ' 31.
-                    vPOI.RNo = ValFS(fgItem(i, 0))
+                    vPOI.RNo = ValFS(fgItem(i, FGITEM_RNo))
                     If Not vPOI.Update(mcntPO) Then Exit Function
                 Else
                     If Not vPOI.AddNew(mcntPO) Then Exit Function

@@ -79,8 +79,8 @@ Partial Public Class fmMDOrder
             Case "IXLATO"
                 'remark長度先不檢查
             Case Else
-                ' Outside IXLATO, the remark is limited to FGLIST_UpdDate (40) characters.
-                If Len(txtRemark2.Text) > FGLIST_UpdDate Then
+                ' Outside IXLATO, the remark is limited to 40 characters.
+                If Len(txtRemark2.Text) > 40 Then
                     sMsg = "欄位太長:備註"
                     frmMsg.ShowMsg(sMsg, "", False)
                     GoTo CloseServer

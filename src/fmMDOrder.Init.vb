@@ -364,7 +364,7 @@ L1:
         End With
 
         With fgItem
-            .Cols = FGLIST_Status
+            .Cols = 33
             lsCaption = "記錄序號|來源別|訂單類型|訂單號碼|訂貨日期|區域別|"
             lsCaption &= "送貨日期|送貨時間|付款方式|序號|類別代號|"
             lsCaption &= "類別名稱|產品名稱|單價|價別|.|總數|可提領|數量|"

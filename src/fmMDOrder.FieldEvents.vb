@@ -5,14 +5,14 @@ Partial Public Class fmMDOrder
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Column 18 holds the ordered quantity; this checks it against stock (column 17) and derives
-    ''' the shipping volume in column 19.
+    ''' Column 18 holds the ordered quantity; this checks it against what is left (column 17) and derives
+    ''' the amount in column 19.
     ''' </summary>
     Private Sub fgItem_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles fgItem.ValidateEdit
         On Error GoTo ErrHand
         lblMsg.Text = ""
 
-        Dim Temp As String, lvNowQty As Integer, lvUnitCBM As Integer, lvAvailQty As Integer, iMsg As String
+        Dim Temp As String, lvNowQty As Integer, lvOriginQty As Integer, lvAvailQty As Integer, iMsg As String
         Dim vTemp As String, vQty As String
         Temp = UCase(Trim(fgItem.EditText))
 
@@ -29,11 +29,11 @@ Partial Public Class fmMDOrder
 
                 lvNowQty = ValFS(Temp)
 
-                lvUnitCBM = ValFS(fgItem.Item(e.Row, FGITEM_OriginQty))
+                lvOriginQty = ValFS(fgItem.Item(e.Row, FGITEM_OriginQty))
                 lvAvailQty = ValFS(fgItem.Item(e.Row, FGITEM_AvailQty))
                 ' The column-32 value is subtracted from the entry before it is compared with the
                 ' available quantity in column 17.
-                lvNowQty = lvNowQty - lvUnitCBM
+                lvNowQty = lvNowQty - lvOriginQty
 
                 vTemp = fgItem.Item(e.Row, FGITEM_ItemName)
 
@@ -54,7 +54,7 @@ Partial Public Class fmMDOrder
                 If ValFS(Temp) = 0 Then
                     fgItem.Item(e.Row, FGITEM_Amt) = ""
                 Else
-                    ' Volume is quantity times the per-unit figure in column 13, e.g. 5 × 0.4 = 2.
+                    ' The amount is quantity times the price in column 13, e.g. 5 × 0.4 = 2.
                     fgItem.Item(e.Row, FGITEM_Amt) = ValFS(Temp) * ValFS(fgItem.Item(e.Row, FGITEM_Price))
                 End If
                 If gvCustApp = "STL" Then
@@ -176,7 +176,7 @@ ErrHand:
         Dim iR As Integer, vField As String
         Dim vTemp As Integer
         Dim iOri As Integer, iQty As Integer, iS2Qty As Integer, vMsg As String
-        Dim vOrgCustNo As String, vOrderNo As String, vTypeNo As String
+        Dim vOrgCustNo As String, vOrderNo As String, vItemType As String
         iR = fgItem.Row
         If iR < 1 Then      '沒有選取S1項
             vMsg = _T("請先點選S1項", "")
@@ -189,9 +189,9 @@ ErrHand:
             frmMsg.ShowMsg(vMsg, "", False)
             Exit Sub
         End If
-        vTypeNo = fgItem.Item(fgItem.Row, FGITEM_ItemType)
+        vItemType = fgItem.Item(fgItem.Row, FGITEM_ItemType)
 
-        Select Case vTypeNo
+        Select Case vItemType
             Case "S1", "SN", "SP"
                 '可以
             Case Else
@@ -210,8 +210,8 @@ ErrHand:
         ' Sub-items are the S2/S3/A1 rows directly below the main item. The first row of another
         ' type ends the group.
         For iR = iR + 1 To fgItem.Rows - 1      '指到後一項(次項)
-            vTypeNo = fgItem.Item(iR, FGITEM_ItemType)
-            Select Case vTypeNo
+            vItemType = fgItem.Item(iR, FGITEM_ItemType)
+            Select Case vItemType
                 Case "S2", "S3", "A1"
                     '可以
                 Case Else       '其他項

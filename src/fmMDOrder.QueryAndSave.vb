@@ -15,7 +15,7 @@ Partial Public Class fmMDOrder
         Dim i As Object
         Dim j As Object
         Dim sCustApp As String
-        Dim sVIP As String
+        Dim sOrderType As String
         Dim sStatus As String
 
         ' msQuerySQL must have no WHERE clause of its own, because one is appended here.
@@ -26,11 +26,11 @@ Partial Public Class fmMDOrder
         fgList.AutoSize(0, fgList.Cols - 1)
 
         fgSumItem.Visible = False
-        ' Column FGLIST_Status holds the status text and column 3 the member class.
+        ' Column FGLIST_Status holds the status text and FGLIST_OrderType the order type.
         For j = 1 To fgList.Rows - 1
             sStatus = fgList(j, FGLIST_Status)
-            sVIP = fgList(j, FGLIST_OrderType)
-            ' The status checks come before the member class, so a picked-up, shipped or voided
+            sOrderType = fgList(j, FGLIST_OrderType)
+            ' The status checks come before the order type, so a picked-up, shipped or voided
             ' "MD" order takes the status colour. Every branch sets a colour.
             If sStatus = "已取貨" Or sStatus = "已出貨" Then
 
@@ -46,7 +46,7 @@ Partial Public Class fmMDOrder
                     fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TransLateColor("&HC0C0C0", Color.White)
                 End If
 
-            ElseIf sVIP = "MD" Then
+            ElseIf sOrderType = "MD" Then
                 fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TransLateColor("&H80FF", Color.White)
 
             Else
@@ -69,7 +69,7 @@ Error_Renamed:
         ' the write.
         Dim vPOI As New PO_I
         Dim rec As Object
-        Dim bInsert As Boolean
+        Dim bUpdate As Boolean
 
         ExecAUDitems = False
 
@@ -113,12 +113,12 @@ Error_Renamed:
 
             'belong to store table
             If vPOI.RNo = 0 Then
-                bInsert = False
+                bUpdate = False
             Else
-                bInsert = True
+                bUpdate = True
             End If
 
-            If bInsert Then
+            If bUpdate Then
                 vPOI.RNo = ValFS(fgItem(i, FGITEM_RNO2))
                 If Not vPOI.Update(goFC) Then Exit Function
             Else
@@ -128,7 +128,7 @@ Error_Renamed:
             '單店APCS
             If Not mbStore Then
                 'belong to APCS table
-                If bInsert Then
+                If bUpdate Then
                     ' The head-office row is located by the number in column 0, while the store
                     ' row uses column 31. The add-or-update choice for both comes only from column
                     ' 31.
@@ -272,20 +272,20 @@ Error_Renamed:
     End Sub
     Private Sub lblProgID_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblProgID.Click
         On Error GoTo Error_Renamed
-        Dim xF As System.IO.FileInfo
-        Dim xDirectroy As String
+        Dim xFileInfo As System.IO.FileInfo
+        Dim xDirectory As String
         Dim xLocation As String
         Dim xFileName As String
         Dim xInfo As Object
         Static objToolTip As ToolTip
 
-        xDirectroy = System.Windows.Forms.Application.StartupPath
+        xDirectory = System.Windows.Forms.Application.StartupPath
         xLocation = System.Reflection.Assembly.GetExecutingAssembly.Location
         xFileName = System.IO.Path.GetFileName(xLocation)
 
-        xF = My.Computer.FileSystem.GetFileInfo(xDirectroy & "\" & xFileName)
+        xFileInfo = My.Computer.FileSystem.GetFileInfo(xDirectory & "\" & xFileName)
 
-        xInfo = xF.CreationTime
+        xInfo = xFileInfo.CreationTime
         ' One ToolTip is made on the first click and reused. It shows when the running program file
         ' was created.
         If objToolTip Is Nothing Then objToolTip = New ToolTip()

@@ -83,8 +83,7 @@ L1:
         Dim lrsZIP As FitsRS
         Dim lsShipDate As String
         Dim lsshipTerm As String, lsINVCustName As String
-        Dim lsPayType As String
-        Dim lsINVType As String, lsZIP As String
+        Dim lsZIP As String
         Dim lsAddr As String
         msHostIP = GetSetting("BKSendBHQ", "FTP", "FtpHostIP")
         lsMsg = _T("總部模式MDOrder:", "") & ", HostIP=" & msHostIP
@@ -194,15 +193,13 @@ L1:
             txtAddr.Text = lsAddr
             txtZIP.Text = "" : txtAddr1.Text = "" : txtAddr2.Text = ""
         End If
-        lsINVType = lrsPOH("InvType") & ""
-        txtINVType.Text = lsINVType
+        txtINVType.Text = lrsPOH("InvType") & ""
         txtPayedAmt.Text = ValFS(lrsPOH("PayedAmt") & "")
         txtAmt.Text = ValFS(lrsPOH("Amt") & "")
         txtOrderNo.Text = msOrderNo
         txtSourceID.Text = lrsPOH("SourceID") & ""
         txtINVCustName.Text = lrsPOH("INVCustName") & ""
-        lsPayType = lrsPOH("PayType") & ""
-        txtPayType.Text = lsPayType
+        txtPayType.Text = lrsPOH("PayType") & ""
         txtStatus.Text = lrsPOH("Status") & ""
         txtUBNo.Text = lrsPOH("UBNo") & ""
         txtRemark.Text = lrsPOH("Remark") & ""

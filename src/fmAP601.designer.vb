@@ -212,7 +212,7 @@ Partial Class fmAP601
         Me.lblMsg.Location = New System.Drawing.Point(174, 3)
         Me.lblMsg.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.lblMsg.Name = "lblMsg"
-        Me.lblMsg.Size = New System.Drawing.Size(557, FGLIST_UpdDate)
+        Me.lblMsg.Size = New System.Drawing.Size(557, 35)
         Me.lblMsg.TabIndex = 12
         Me.lblMsg.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -232,7 +232,7 @@ Partial Class fmAP601
         Me.cmdExit.CausesValidation = False
         Me.cmdExit.Location = New System.Drawing.Point(850, 1)
         Me.cmdExit.Name = "cmdExit"
-        Me.cmdExit.Size = New System.Drawing.Size(89, FGLIST_UpdDate)
+        Me.cmdExit.Size = New System.Drawing.Size(89, 35)
         Me.cmdExit.TabIndex = 10
         Me.cmdExit.Text = "結束"
         Me.cmdExit.UseVisualStyleBackColor = True
@@ -280,7 +280,7 @@ Partial Class fmAP601
         Me.lblTitle.Location = New System.Drawing.Point(313, 2)
         Me.lblTitle.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.lblTitle.Name = "lblTitle"
-        Me.lblTitle.Size = New System.Drawing.Size(300, FGLIST_UpdDate)
+        Me.lblTitle.Size = New System.Drawing.Size(300, 35)
         Me.lblTitle.TabIndex = 0
         Me.lblTitle.Text = "訂單管理作業"
         Me.lblTitle.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -384,7 +384,7 @@ Partial Class fmAP601
         Me.pag1.Controls.Add(Me.lblRemark)
         Me.pag1.Controls.Add(Me.lbl07)
         Me.pag1.Controls.Add(Me.lbl06)
-        Me.pag1.Location = New System.Drawing.Point(1, FGLIST_UpdDate)
+        Me.pag1.Location = New System.Drawing.Point(1, 35)
         Me.pag1.Name = "pag1"
         Me.pag1.Size = New System.Drawing.Size(858, 660)
         Me.pag1.TabIndex = 0
@@ -511,7 +511,7 @@ Partial Class fmAP601
         Me.txtOrderType.Font = New System.Drawing.Font("Tahoma", 12.5!)
         Me.txtOrderType.Location = New System.Drawing.Point(714, 248)
         Me.txtOrderType.Name = "txtOrderType"
-        Me.txtOrderType.Size = New System.Drawing.Size(FGLIST_FileDate, 28)
+        Me.txtOrderType.Size = New System.Drawing.Size(34, 28)
         Me.txtOrderType.TabIndex = 68
         '
         'txtUBNo
@@ -538,7 +538,7 @@ Partial Class fmAP601
         Me.txtINVType.Font = New System.Drawing.Font("Tahoma", 12.5!)
         Me.txtINVType.Location = New System.Drawing.Point(90, 248)
         Me.txtINVType.Name = "txtINVType"
-        Me.txtINVType.Size = New System.Drawing.Size(FGLIST_UpdUserID, 28)
+        Me.txtINVType.Size = New System.Drawing.Size(32, 28)
         Me.txtINVType.TabIndex = 44
         '
         'lblUpdUserID
@@ -757,7 +757,7 @@ Partial Class fmAP601
         Me.txtStatus.Location = New System.Drawing.Point(730, 106)
         Me.txtStatus.Name = "txtStatus"
         Me.txtStatus.Size = New System.Drawing.Size(74, 28)
-        Me.txtStatus.TabIndex = FGLIST_POSID
+        Me.txtStatus.TabIndex = 30
         Me.txtStatus.TabStop = False
         '
         'lblStatus
@@ -795,7 +795,7 @@ Partial Class fmAP601
         Me.lblAddr.Location = New System.Drawing.Point(38, 77)
         Me.lblAddr.Name = "lblAddr"
         Me.lblAddr.Size = New System.Drawing.Size(46, 17)
-        Me.lblAddr.TabIndex = FGLIST_UpdDate
+        Me.lblAddr.TabIndex = 35
         Me.lblAddr.Text = "地址:"
         '
         'txtTEL2
@@ -822,7 +822,7 @@ Partial Class fmAP601
         Me.lblTEL2.Location = New System.Drawing.Point(624, 44)
         Me.lblTEL2.Name = "lblTEL2"
         Me.lblTEL2.Size = New System.Drawing.Size(46, 17)
-        Me.lblTEL2.TabIndex = FGLIST_UpdUserID
+        Me.lblTEL2.TabIndex = 32
         Me.lblTEL2.Text = "手機:"
         '
         'lblTEL1
@@ -833,7 +833,7 @@ Partial Class fmAP601
         Me.lblTEL1.Location = New System.Drawing.Point(444, 43)
         Me.lblTEL1.Name = "lblTEL1"
         Me.lblTEL1.Size = New System.Drawing.Size(46, 17)
-        Me.lblTEL1.TabIndex = FGLIST_UserID
+        Me.lblTEL1.TabIndex = 31
         Me.lblTEL1.Text = "電話:"
         '
         'cmdCustTitle
@@ -841,8 +841,8 @@ Partial Class fmAP601
         Me.cmdCustTitle.Font = New System.Drawing.Font("Tahoma", 12.5!)
         Me.cmdCustTitle.Location = New System.Drawing.Point(397, 36)
         Me.cmdCustTitle.Name = "cmdCustTitle"
-        Me.cmdCustTitle.Size = New System.Drawing.Size(43, FGLIST_UserID)
-        Me.cmdCustTitle.TabIndex = FGLIST_POSID
+        Me.cmdCustTitle.Size = New System.Drawing.Size(43, 31)
+        Me.cmdCustTitle.TabIndex = 30
         Me.cmdCustTitle.TabStop = False
         Me.cmdCustTitle.Text = "Mr."
         Me.cmdCustTitle.UseVisualStyleBackColor = True
@@ -1001,7 +1001,7 @@ Partial Class fmAP601
         Me.cmdUpdS2Item.Location = New System.Drawing.Point(734, 10)
         Me.cmdUpdS2Item.Name = "cmdUpdS2Item"
         Me.cmdUpdS2Item.Size = New System.Drawing.Size(97, 36)
-        Me.cmdUpdS2Item.TabIndex = FGLIST_Remark
+        Me.cmdUpdS2Item.TabIndex = 29
         Me.cmdUpdS2Item.Text = "修正S2品項"
         Me.cmdUpdS2Item.UseVisualStyleBackColor = False
         Me.cmdUpdS2Item.Visible = False
@@ -1097,7 +1097,7 @@ Partial Class fmAP601
         Me.fgItem.NodeClosedPicture = Nothing
         Me.fgItem.NodeOpenPicture = Nothing
         Me.fgItem.OutlineCol = -1
-        Me.fgItem.RowHeightMin = FGLIST_POSID
+        Me.fgItem.RowHeightMin = 30
         Me.fgItem.SelectionMode = C1.Win.C1FlexGrid.Classic.SelModeSettings.flexSelectionByRow
         Me.fgItem.Size = New System.Drawing.Size(605, 234)
         Me.fgItem.StyleInfo = resources.GetString("fgItem.StyleInfo")
@@ -1221,7 +1221,7 @@ Partial Class fmAP601
         Me.txtUpdDate.Location = New System.Drawing.Point(320, 282)
         Me.txtUpdDate.Name = "txtUpdDate"
         Me.txtUpdDate.Size = New System.Drawing.Size(141, 28)
-        Me.txtUpdDate.TabIndex = FGLIST_StoreID
+        Me.txtUpdDate.TabIndex = 33
         Me.txtUpdDate.TabStop = False
         '
         'txtRemark
@@ -1238,7 +1238,7 @@ Partial Class fmAP601
         Me.txtFileDate.Location = New System.Drawing.Point(90, 282)
         Me.txtFileDate.Name = "txtFileDate"
         Me.txtFileDate.Size = New System.Drawing.Size(144, 28)
-        Me.txtFileDate.TabIndex = FGLIST_UpdUserID
+        Me.txtFileDate.TabIndex = 32
         Me.txtFileDate.TabStop = False
         '
         'lblRemark
@@ -1281,7 +1281,7 @@ Partial Class fmAP601
         Me.pag2.Controls.Add(Me.cmdPrintOrderList2)
         Me.pag2.Controls.Add(Me.cmdPrintOrderList)
         Me.pag2.Controls.Add(Me.fgList)
-        Me.pag2.Location = New System.Drawing.Point(1, FGLIST_UpdDate)
+        Me.pag2.Location = New System.Drawing.Point(1, 35)
         Me.pag2.Name = "pag2"
         Me.pag2.Size = New System.Drawing.Size(858, 660)
         Me.pag2.TabIndex = 1
@@ -1293,7 +1293,7 @@ Partial Class fmAP601
         Me.cmdMDOrder.Location = New System.Drawing.Point(288, 568)
         Me.cmdMDOrder.Name = "cmdMDOrder"
         Me.cmdMDOrder.Size = New System.Drawing.Size(140, 38)
-        Me.cmdMDOrder.TabIndex = FGLIST_Remark
+        Me.cmdMDOrder.TabIndex = 29
         Me.cmdMDOrder.Text = "分批交貨訂單作業"
         Me.cmdMDOrder.UseVisualStyleBackColor = True
         Me.cmdMDOrder.Visible = False
@@ -1375,7 +1375,7 @@ Partial Class fmAP601
         Me.fgList.NodeClosedPicture = Nothing
         Me.fgList.NodeOpenPicture = Nothing
         Me.fgList.OutlineCol = -1
-        Me.fgList.RowHeightMin = FGLIST_POSID
+        Me.fgList.RowHeightMin = 30
         Me.fgList.SelectionMode = C1.Win.C1FlexGrid.Classic.SelModeSettings.flexSelectionByRow
         Me.fgList.Size = New System.Drawing.Size(832, 535)
         Me.fgList.StyleInfo = resources.GetString("fgList.StyleInfo")
@@ -1389,7 +1389,7 @@ Partial Class fmAP601
         Me.pag3.Controls.Add(Me.cmdSendOrder)
         Me.pag3.Controls.Add(Me.fgFile)
         Me.pag3.Controls.Add(Me.GroupBox1)
-        Me.pag3.Location = New System.Drawing.Point(1, FGLIST_UpdDate)
+        Me.pag3.Location = New System.Drawing.Point(1, 35)
         Me.pag3.Name = "pag3"
         Me.pag3.Size = New System.Drawing.Size(858, 660)
         Me.pag3.TabIndex = 2
@@ -1416,7 +1416,7 @@ Partial Class fmAP601
         Me.fgFile.NodeClosedPicture = Nothing
         Me.fgFile.NodeOpenPicture = Nothing
         Me.fgFile.OutlineCol = -1
-        Me.fgFile.RowHeightMin = FGLIST_POSID
+        Me.fgFile.RowHeightMin = 30
         Me.fgFile.SelectionMode = C1.Win.C1FlexGrid.Classic.SelModeSettings.flexSelectionByRow
         Me.fgFile.Size = New System.Drawing.Size(569, 416)
         Me.fgFile.StyleInfo = resources.GetString("fgFile.StyleInfo")
@@ -1443,9 +1443,9 @@ Partial Class fmAP601
         Me.cmdSelectPODir.BackColor = System.Drawing.Color.Gray
         Me.cmdSelectPODir.Font = New System.Drawing.Font("Tahoma", 13.25!)
         Me.cmdSelectPODir.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.cmdSelectPODir.Location = New System.Drawing.Point(522, FGLIST_FileDate)
+        Me.cmdSelectPODir.Location = New System.Drawing.Point(522, 34)
         Me.cmdSelectPODir.Name = "cmdSelectPODir"
-        Me.cmdSelectPODir.Size = New System.Drawing.Size(41, FGLIST_UpdUserID)
+        Me.cmdSelectPODir.Size = New System.Drawing.Size(41, 32)
         Me.cmdSelectPODir.TabIndex = 81
         Me.cmdSelectPODir.Text = "..."
         Me.cmdSelectPODir.UseVisualStyleBackColor = False
@@ -1455,7 +1455,7 @@ Partial Class fmAP601
         Me.textSendDir.Font = New System.Drawing.Font("Tahoma", 13.25!)
         Me.textSendDir.Location = New System.Drawing.Point(110, 36)
         Me.textSendDir.Name = "textSendDir"
-        Me.textSendDir.Size = New System.Drawing.Size(388, FGLIST_Remark)
+        Me.textSendDir.Size = New System.Drawing.Size(388, 29)
         Me.textSendDir.TabIndex = 80
         '
         'lblFile
@@ -1484,7 +1484,7 @@ Partial Class fmAP601
         Me.pag4.Controls.Add(Me.chkPrintOrderM1)
         Me.pag4.Controls.Add(Me.chkPrintByTM)
         Me.pag4.Controls.Add(Me.chkUnlockSourceID)
-        Me.pag4.Location = New System.Drawing.Point(1, FGLIST_UpdDate)
+        Me.pag4.Location = New System.Drawing.Point(1, 35)
         Me.pag4.Name = "pag4"
         Me.pag4.Size = New System.Drawing.Size(858, 660)
         Me.pag4.TabIndex = 3
@@ -1505,7 +1505,7 @@ Partial Class fmAP601
         Me.txtM1Printer.BackColor = System.Drawing.Color.Aquamarine
         Me.txtM1Printer.Location = New System.Drawing.Point(470, 286)
         Me.txtM1Printer.Name = "txtM1Printer"
-        Me.txtM1Printer.Size = New System.Drawing.Size(217, FGLIST_POSID)
+        Me.txtM1Printer.Size = New System.Drawing.Size(217, 30)
         Me.txtM1Printer.TabIndex = 13
         Me.txtM1Printer.Visible = False
         '
@@ -1682,7 +1682,7 @@ Partial Class fmAP601
         Me.cmdLast.Image = CType(resources.GetObject("cmdLast.Image"), System.Drawing.Image)
         Me.cmdLast.Location = New System.Drawing.Point(50, 336)
         Me.cmdLast.Name = "cmdLast"
-        Me.cmdLast.Size = New System.Drawing.Size(37, FGLIST_UpdUserID)
+        Me.cmdLast.Size = New System.Drawing.Size(37, 32)
         Me.cmdLast.TabIndex = 13
         Me.cmdLast.UseVisualStyleBackColor = True
         '
@@ -1691,7 +1691,7 @@ Partial Class fmAP601
         Me.cmdFirst.Image = CType(resources.GetObject("cmdFirst.Image"), System.Drawing.Image)
         Me.cmdFirst.Location = New System.Drawing.Point(11, 336)
         Me.cmdFirst.Name = "cmdFirst"
-        Me.cmdFirst.Size = New System.Drawing.Size(36, FGLIST_UpdUserID)
+        Me.cmdFirst.Size = New System.Drawing.Size(36, 32)
         Me.cmdFirst.TabIndex = 12
         Me.cmdFirst.UseVisualStyleBackColor = True
         '
@@ -1779,7 +1779,7 @@ Partial Class fmAP601
         Me.cmdNext.Image = CType(resources.GetObject("cmdNext.Image"), System.Drawing.Image)
         Me.cmdNext.Location = New System.Drawing.Point(49, 300)
         Me.cmdNext.Name = "cmdNext"
-        Me.cmdNext.Size = New System.Drawing.Size(37, FGLIST_UpdUserID)
+        Me.cmdNext.Size = New System.Drawing.Size(37, 32)
         Me.cmdNext.TabIndex = 4
         Me.cmdNext.UseVisualStyleBackColor = True
         '
@@ -1788,7 +1788,7 @@ Partial Class fmAP601
         Me.cmdPrevious.Image = CType(resources.GetObject("cmdPrevious.Image"), System.Drawing.Image)
         Me.cmdPrevious.Location = New System.Drawing.Point(10, 300)
         Me.cmdPrevious.Name = "cmdPrevious"
-        Me.cmdPrevious.Size = New System.Drawing.Size(37, FGLIST_UpdUserID)
+        Me.cmdPrevious.Size = New System.Drawing.Size(37, 32)
         Me.cmdPrevious.TabIndex = 2
         Me.cmdPrevious.UseVisualStyleBackColor = True
         '

@@ -124,7 +124,7 @@ Partial Class fmMDOrder
         Me.pnlTop.Location = New System.Drawing.Point(0, 0)
         Me.pnlTop.Margin = New System.Windows.Forms.Padding(4)
         Me.pnlTop.Name = "pnlTop"
-        Me.pnlTop.Size = New System.Drawing.Size(1016, FGLIST_UpdDate)
+        Me.pnlTop.Size = New System.Drawing.Size(1016, 40)
         Me.pnlTop.TabIndex = 2
         '
         'lblDate
@@ -158,7 +158,7 @@ Partial Class fmMDOrder
         Me.lblTitle.Location = New System.Drawing.Point(314, 1)
         Me.lblTitle.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.lblTitle.Name = "lblTitle"
-        Me.lblTitle.Size = New System.Drawing.Size(339, FGLIST_POSID)
+        Me.lblTitle.Size = New System.Drawing.Size(339, 35)
         Me.lblTitle.TabIndex = 0
         Me.lblTitle.Text = "大宗訂單作業畫面"
         Me.lblTitle.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -169,7 +169,7 @@ Partial Class fmMDOrder
         Me.pnlMain.Controls.Add(Me.pnlBottom)
         Me.pnlMain.Controls.Add(Me.TabPage)
         Me.pnlMain.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.pnlMain.Location = New System.Drawing.Point(0, FGLIST_UpdDate)
+        Me.pnlMain.Location = New System.Drawing.Point(0, 40)
         Me.pnlMain.Margin = New System.Windows.Forms.Padding(4)
         Me.pnlMain.Name = "pnlMain"
         Me.pnlMain.Size = New System.Drawing.Size(1016, 698)
@@ -221,7 +221,7 @@ Partial Class fmMDOrder
         Me.cmdExit.Location = New System.Drawing.Point(916, 4)
         Me.cmdExit.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.cmdExit.Name = "cmdExit"
-        Me.cmdExit.Size = New System.Drawing.Size(92, FGLIST_StoreID)
+        Me.cmdExit.Size = New System.Drawing.Size(92, 38)
         Me.cmdExit.TabIndex = 10
         Me.cmdExit.Text = "離開"
         Me.cmdExit.UseVisualStyleBackColor = True
@@ -232,7 +232,7 @@ Partial Class fmMDOrder
         Me.TabPage.Controls.Add(Me.pag2)
         Me.TabPage.Controls.Add(Me.pag3)
         Me.TabPage.Font = New System.Drawing.Font("Tahoma", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.TabPage.ItemSize = New System.Drawing.Size(120, FGLIST_UserID)
+        Me.TabPage.ItemSize = New System.Drawing.Size(120, 36)
         Me.TabPage.Location = New System.Drawing.Point(3, 3)
         Me.TabPage.Name = "TabPage"
         Me.TabPage.SelectedIndex = 2
@@ -290,7 +290,7 @@ Partial Class fmMDOrder
         Me.pag1.Controls.Add(Me.lblVIPNo)
         Me.pag1.Controls.Add(Me.txtOrderDate)
         Me.pag1.Controls.Add(Me.lblOrderDate)
-        Me.pag1.Location = New System.Drawing.Point(1, FGLIST_FileDate)
+        Me.pag1.Location = New System.Drawing.Point(1, 39)
         Me.pag1.Name = "pag1"
         Me.pag1.Size = New System.Drawing.Size(1005, 599)
         Me.pag1.TabIndex = 0
@@ -318,7 +318,7 @@ Partial Class fmMDOrder
         '
         Me.lblOrderType.AutoSize = True
         Me.lblOrderType.Font = New System.Drawing.Font("新細明體", 11.5!)
-        Me.lblOrderType.Location = New System.Drawing.Point(443, FGLIST_POSID)
+        Me.lblOrderType.Location = New System.Drawing.Point(443, 35)
         Me.lblOrderType.Name = "lblOrderType"
         Me.lblOrderType.Size = New System.Drawing.Size(76, 16)
         Me.lblOrderType.TabIndex = 113
@@ -336,7 +336,7 @@ Partial Class fmMDOrder
         '
         Me.lblINVType.AutoSize = True
         Me.lblINVType.Font = New System.Drawing.Font("新細明體", 11.5!)
-        Me.lblINVType.Location = New System.Drawing.Point(FGLIST_Status, 181)
+        Me.lblINVType.Location = New System.Drawing.Point(33, 181)
         Me.lblINVType.Name = "lblINVType"
         Me.lblINVType.Size = New System.Drawing.Size(108, 16)
         Me.lblINVType.TabIndex = 111
@@ -456,7 +456,7 @@ Partial Class fmMDOrder
         '
         Me.lblRemark.AutoSize = True
         Me.lblRemark.Font = New System.Drawing.Font("新細明體", 12.5!)
-        Me.lblRemark.Location = New System.Drawing.Point(FGLIST_Status, 232)
+        Me.lblRemark.Location = New System.Drawing.Point(33, 232)
         Me.lblRemark.Name = "lblRemark"
         Me.lblRemark.Size = New System.Drawing.Size(80, 17)
         Me.lblRemark.TabIndex = 99
@@ -513,7 +513,7 @@ Partial Class fmMDOrder
         '
         Me.lblOrderNo.AutoSize = True
         Me.lblOrderNo.Font = New System.Drawing.Font("新細明體", 12.5!)
-        Me.lblOrderNo.Location = New System.Drawing.Point(231, FGLIST_POSID)
+        Me.lblOrderNo.Location = New System.Drawing.Point(231, 35)
         Me.lblOrderNo.Name = "lblOrderNo"
         Me.lblOrderNo.Size = New System.Drawing.Size(80, 17)
         Me.lblOrderNo.TabIndex = 95
@@ -630,7 +630,7 @@ Partial Class fmMDOrder
         Me.txtTEL2.Location = New System.Drawing.Point(707, 74)
         Me.txtTEL2.Name = "txtTEL2"
         Me.txtTEL2.Size = New System.Drawing.Size(144, 28)
-        Me.txtTEL2.TabIndex = FGLIST_UserID
+        Me.txtTEL2.TabIndex = 36
         '
         'txtTEL1
         '
@@ -638,7 +638,7 @@ Partial Class fmMDOrder
         Me.txtTEL1.Location = New System.Drawing.Point(524, 75)
         Me.txtTEL1.Name = "txtTEL1"
         Me.txtTEL1.Size = New System.Drawing.Size(127, 28)
-        Me.txtTEL1.TabIndex = FGLIST_POSID
+        Me.txtTEL1.TabIndex = 35
         '
         'lblTEL2
         '
@@ -648,7 +648,7 @@ Partial Class fmMDOrder
         Me.lblTEL2.Location = New System.Drawing.Point(657, 80)
         Me.lblTEL2.Name = "lblTEL2"
         Me.lblTEL2.Size = New System.Drawing.Size(46, 17)
-        Me.lblTEL2.TabIndex = FGLIST_UpdDate
+        Me.lblTEL2.TabIndex = 40
         Me.lblTEL2.Text = "手機:"
         '
         'lblTEL1
@@ -659,7 +659,7 @@ Partial Class fmMDOrder
         Me.lblTEL1.Location = New System.Drawing.Point(477, 79)
         Me.lblTEL1.Name = "lblTEL1"
         Me.lblTEL1.Size = New System.Drawing.Size(46, 17)
-        Me.lblTEL1.TabIndex = FGLIST_FileDate
+        Me.lblTEL1.TabIndex = 39
         Me.lblTEL1.Text = "電話:"
         '
         'txtCustName
@@ -668,7 +668,7 @@ Partial Class fmMDOrder
         Me.txtCustName.Location = New System.Drawing.Point(290, 74)
         Me.txtCustName.Name = "txtCustName"
         Me.txtCustName.Size = New System.Drawing.Size(136, 28)
-        Me.txtCustName.TabIndex = FGLIST_Remark
+        Me.txtCustName.TabIndex = 34
         '
         'txtVIPNo
         '
@@ -676,7 +676,7 @@ Partial Class fmMDOrder
         Me.txtVIPNo.Location = New System.Drawing.Point(122, 74)
         Me.txtVIPNo.Name = "txtVIPNo"
         Me.txtVIPNo.Size = New System.Drawing.Size(82, 28)
-        Me.txtVIPNo.TabIndex = FGLIST_Status
+        Me.txtVIPNo.TabIndex = 33
         '
         'lblCustName
         '
@@ -686,7 +686,7 @@ Partial Class fmMDOrder
         Me.lblCustName.Location = New System.Drawing.Point(210, 80)
         Me.lblCustName.Name = "lblCustName"
         Me.lblCustName.Size = New System.Drawing.Size(80, 17)
-        Me.lblCustName.TabIndex = FGLIST_StoreID
+        Me.lblCustName.TabIndex = 38
         Me.lblCustName.Text = "客戶名稱:"
         '
         'lblVIPNo
@@ -694,10 +694,10 @@ Partial Class fmMDOrder
         Me.lblVIPNo.AutoSize = True
         Me.lblVIPNo.Font = New System.Drawing.Font("新細明體", 12.5!)
         Me.lblVIPNo.ForeColor = System.Drawing.Color.Blue
-        Me.lblVIPNo.Location = New System.Drawing.Point(FGLIST_UpdDate, 79)
+        Me.lblVIPNo.Location = New System.Drawing.Point(40, 79)
         Me.lblVIPNo.Name = "lblVIPNo"
         Me.lblVIPNo.Size = New System.Drawing.Size(80, 17)
-        Me.lblVIPNo.TabIndex = FGLIST_UpdUserID
+        Me.lblVIPNo.TabIndex = 37
         Me.lblVIPNo.Text = "會員編號:"
         '
         'txtOrderDate
@@ -713,7 +713,7 @@ Partial Class fmMDOrder
         Me.lblOrderDate.AutoSize = True
         Me.lblOrderDate.Font = New System.Drawing.Font("新細明體", 12.5!)
         Me.lblOrderDate.ForeColor = System.Drawing.Color.Blue
-        Me.lblOrderDate.Location = New System.Drawing.Point(FGLIST_StoreID, FGLIST_POSID)
+        Me.lblOrderDate.Location = New System.Drawing.Point(38, 35)
         Me.lblOrderDate.Name = "lblOrderDate"
         Me.lblOrderDate.Size = New System.Drawing.Size(80, 17)
         Me.lblOrderDate.TabIndex = 27
@@ -725,7 +725,7 @@ Partial Class fmMDOrder
         Me.pag2.Controls.Add(Me.cmdAddnew)
         Me.pag2.Controls.Add(Me.fgSumItem)
         Me.pag2.Controls.Add(Me.fgList)
-        Me.pag2.Location = New System.Drawing.Point(1, FGLIST_FileDate)
+        Me.pag2.Location = New System.Drawing.Point(1, 39)
         Me.pag2.Name = "pag2"
         Me.pag2.Size = New System.Drawing.Size(1005, 599)
         Me.pag2.TabIndex = 1
@@ -766,7 +766,7 @@ Partial Class fmMDOrder
         Me.fgSumItem.NodeOpenPicture = Nothing
         Me.fgSumItem.OutlineCol = -1
         Me.fgSumItem.RowHeightMin = 30
-        Me.fgSumItem.SelectionMode = C1.Win.C1FlexGrid.Classic.SelModeSettings.[Single]
+        Me.fgSumItem.SelectionMode = C1.Win.C1FlexGrid.Classic.SelModeSettings.flexSelectionFree
         Me.fgSumItem.Size = New System.Drawing.Size(840, 286)
         Me.fgSumItem.StyleInfo = resources.GetString("fgSumItem.StyleInfo")
         Me.fgSumItem.TabIndex = 24
@@ -786,7 +786,7 @@ Partial Class fmMDOrder
         Me.fgList.NodeOpenPicture = Nothing
         Me.fgList.OutlineCol = -1
         Me.fgList.RowHeightMin = 30
-        Me.fgList.SelectionMode = C1.Win.C1FlexGrid.Classic.SelModeSettings.[Single]
+        Me.fgList.SelectionMode = C1.Win.C1FlexGrid.Classic.SelModeSettings.flexSelectionFree
         Me.fgList.Size = New System.Drawing.Size(976, 256)
         Me.fgList.StyleInfo = resources.GetString("fgList.StyleInfo")
         Me.fgList.TabIndex = 23
@@ -823,7 +823,7 @@ Partial Class fmMDOrder
         Me.pag3.Controls.Add(Me.txtShipDate)
         Me.pag3.Controls.Add(Me.lblShipDate)
         Me.pag3.Controls.Add(Me.fgItem)
-        Me.pag3.Location = New System.Drawing.Point(1, FGLIST_FileDate)
+        Me.pag3.Location = New System.Drawing.Point(1, 39)
         Me.pag3.Name = "pag3"
         Me.pag3.Size = New System.Drawing.Size(1005, 599)
         Me.pag3.TabIndex = 2
@@ -1059,7 +1059,7 @@ Partial Class fmMDOrder
         Me.lblShipTerm.AutoSize = True
         Me.lblShipTerm.Font = New System.Drawing.Font("新細明體", 12.5!)
         Me.lblShipTerm.ForeColor = System.Drawing.Color.Blue
-        Me.lblShipTerm.Location = New System.Drawing.Point(667, FGLIST_Remark)
+        Me.lblShipTerm.Location = New System.Drawing.Point(667, 34)
         Me.lblShipTerm.Name = "lblShipTerm"
         Me.lblShipTerm.Size = New System.Drawing.Size(80, 17)
         Me.lblShipTerm.TabIndex = 32
@@ -1070,7 +1070,7 @@ Partial Class fmMDOrder
         Me.lblShipTime.AutoSize = True
         Me.lblShipTime.Font = New System.Drawing.Font("新細明體", 12.5!)
         Me.lblShipTime.ForeColor = System.Drawing.Color.Blue
-        Me.lblShipTime.Location = New System.Drawing.Point(467, FGLIST_Status)
+        Me.lblShipTime.Location = New System.Drawing.Point(467, 33)
         Me.lblShipTime.Name = "lblShipTime"
         Me.lblShipTime.Size = New System.Drawing.Size(80, 17)
         Me.lblShipTime.TabIndex = 31
@@ -1089,7 +1089,7 @@ Partial Class fmMDOrder
         Me.lblShipDate.AutoSize = True
         Me.lblShipDate.Font = New System.Drawing.Font("新細明體", 12.5!)
         Me.lblShipDate.ForeColor = System.Drawing.Color.Blue
-        Me.lblShipDate.Location = New System.Drawing.Point(246, FGLIST_Remark)
+        Me.lblShipDate.Location = New System.Drawing.Point(246, 34)
         Me.lblShipDate.Name = "lblShipDate"
         Me.lblShipDate.Size = New System.Drawing.Size(80, 17)
         Me.lblShipDate.TabIndex = 30
@@ -1108,7 +1108,7 @@ Partial Class fmMDOrder
         Me.fgItem.NodeOpenPicture = Nothing
         Me.fgItem.OutlineCol = -1
         Me.fgItem.RowHeightMin = 30
-        Me.fgItem.SelectionMode = C1.Win.C1FlexGrid.Classic.SelModeSettings.[Single]
+        Me.fgItem.SelectionMode = C1.Win.C1FlexGrid.Classic.SelModeSettings.flexSelectionFree
         Me.fgItem.Size = New System.Drawing.Size(857, 341)
         Me.fgItem.StyleInfo = resources.GetString("fgItem.StyleInfo")
         Me.fgItem.TabIndex = 25

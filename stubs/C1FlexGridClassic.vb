@@ -37,7 +37,7 @@ End Namespace
 
 Namespace C1.Win.C1FlexGrid.Classic
     Public Enum SelModeSettings
-        [Single]
+        flexSelectionFree
         flexSelectionByRow
         flexSelectionListBox
     End Enum
@@ -104,7 +104,7 @@ Namespace C1.Win.C1FlexGrid.Classic
                 .RowHeadersVisible = False : .ReadOnly = True
                 .EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
             End With
-            SelectionMode = SelModeSettings.Single
+            SelectionMode = SelModeSettings.flexSelectionFree
             Controls.Add(mGrid)
         End Sub
 
@@ -415,7 +415,7 @@ Namespace C1.Win.C1FlexGrid.Classic
             End Get
             Set(value As SelModeSettings)
                 mSelMode = value
-                mGrid.SelectionMode = If(value = SelModeSettings.Single, DataGridViewSelectionMode.CellSelect, DataGridViewSelectionMode.FullRowSelect)
+                mGrid.SelectionMode = If(value = SelModeSettings.flexSelectionFree, DataGridViewSelectionMode.CellSelect, DataGridViewSelectionMode.FullRowSelect)
                 mGrid.MultiSelect = value = SelModeSettings.flexSelectionListBox
             End Set
         End Property

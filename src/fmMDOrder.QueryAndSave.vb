@@ -11,7 +11,7 @@ Partial Public Class fmMDOrder
     '-- for grid index
 
     Private Sub QueryPO()
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrHandler
         Dim i As Object
         Dim j As Object
         Dim sCustApp As String
@@ -55,15 +55,15 @@ Partial Public Class fmMDOrder
             End If
         Next j
 
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+ErrHandler:
         ErrorProc("fmMDOrder_QueryPO")
         Resume Next
     End Sub
     Private Function ExecAUDitems() As Boolean
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrHandler
         Dim i As Object
         ' One PO_I instance is reused for every grid row. Each pass reassigns every field before
         ' the write.
@@ -144,14 +144,14 @@ Error_Renamed:
         ' Reached only when every row was written: a row that fails to save, or an error, leaves
         ' the result False.
         ExecAUDitems = True
-Exit_Renamed:
+ExitProc:
         Exit Function
-Error_Renamed:
+ErrHandler:
         ErrorProc("ExecAUDitems")
-        Resume Exit_Renamed
+        Resume ExitProc
     End Function
     Private Function MoveData(ByRef puRec As PO_H) As Boolean
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrHandler
         Dim sTemp As String = ""
         Dim sRemark As String = ""
         MoveData = False
@@ -214,12 +214,12 @@ Error_Renamed:
 
         puRec.StoreID = bmBK3.gStoreID
         MoveData = True
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Function
-Error_Renamed:
+ErrHandler:
         ErrorProc("MoveData")
-        Resume Exit_Renamed
+        Resume ExitProc
     End Function
     Public Sub New()
 
@@ -232,14 +232,14 @@ Error_Renamed:
     End Sub
 
     Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrHandler
         ' A modal form is only hidden by Close, so the instance and its fields stay for the next time it is
         ' shown.
         Me.Close()
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+ErrHandler:
         ErrorProc("cmdExit_Click")
         Resume Next
     End Sub
@@ -247,7 +247,7 @@ Error_Renamed:
 
     Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
 
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrHandler
         Dim szWeek As String = ""
         Dim sDate As String
         Dim sTime As String
@@ -258,10 +258,10 @@ Error_Renamed:
         ' error file.
         lblMode.Text = sTime
 
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+ErrHandler:
         ErrorSave("Timer1_Tick", "")
         Resume Next
     End Sub
@@ -271,7 +271,7 @@ Error_Renamed:
         lblMsg.Text = ""
     End Sub
     Private Sub lblProgID_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblProgID.Click
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrHandler
         Dim xFileInfo As System.IO.FileInfo
         Dim xDirectory As String
         Dim xLocation As String
@@ -291,16 +291,16 @@ Error_Renamed:
         If objToolTip Is Nothing Then objToolTip = New ToolTip()
         objToolTip.SetToolTip(lblProgID, xInfo)
 
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+ErrHandler:
         ErrorProc("lblProgID_Click")
         Resume Next
     End Sub
 
     Private Sub lblDate_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblDate.DoubleClick
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrHandler
         Dim vMsg As String
         Dim vTime As String = ""
 
@@ -312,15 +312,15 @@ Error_Renamed:
             DisplblMsg(lblMsg, vMsg, 0)
         End If
 
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+ErrHandler:
         ErrorProc("lblDate_DoubleClick")
         Resume Next
     End Sub
     Private Sub lblMode_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblMode.DoubleClick
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrHandler
         Dim vMsg As String
         Dim vTime As String = ""
 
@@ -331,15 +331,15 @@ Error_Renamed:
             DisplblMsg(lblMsg, vMsg, 0)
         End If
 
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+ErrHandler:
         ErrorProc("lblMode_DoubleClick")
         Resume Next
     End Sub
     Private Sub txtShipZIP_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtShipZIP.DoubleClick
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrHandler
         Dim sZip As String
         Dim rsZip As FitsRS
         Dim sCity As String
@@ -372,16 +372,16 @@ Error_Renamed:
         txtShipAddr2.Text = sArea
         txtShipZIP.Text = sZip
 
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+ErrHandler:
         ErrorProc("fmAP601_txtShipZIP_DblClick")
         Resume Next
     End Sub
 
     Private Sub txtShipAddr1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtShipAddr1.DoubleClick
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrHandler
         Dim rsZip As FitsRS
         Dim sCity As String
         Dim sArea As String
@@ -397,10 +397,10 @@ Error_Renamed:
         ' A new city clears the area, since the previous area may not belong to it.
         txtShipAddr2.Text = ""
 
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+ErrHandler:
         ErrorProc("fmAP601_txtShipAddr1_DblClick")
         Resume Next
     End Sub
@@ -410,7 +410,7 @@ Error_Renamed:
     End Sub
 
     Private Sub txtShipAddr2_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtShipAddr2.DoubleClick
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrHandler
         Dim rsZip As FitsRS
         Dim sArea As String
         Dim sZip As Object
@@ -441,10 +441,10 @@ Error_Renamed:
         End If
         txtShipZIP.Text = sZip
 
-Exit_Renamed:
+ExitProc:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+ErrHandler:
         ErrorProc("txtShipAddr2_DoubleClick")
         Resume Next
     End Sub

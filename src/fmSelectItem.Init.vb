@@ -230,8 +230,8 @@ ErrorHandler:
             .ColHidden(FGTMP_DelMark) = True
             .ColHidden(FGTMP_MenuRemark) = True
             .ColHidden(FGTMP_AvailQty) = True
-            .ColHidden(Fgtmp_ItemCode) = True
-            .ColHidden(Fgtmp_CtrlFlag) = True
+            .ColHidden(FGTMP_ItemCode) = True
+            .ColHidden(FGTMP_CtrlFlag) = True
             .ColHidden(16) = True
             .ColHidden(FGTMP_Price2) = True
             .ColHidden(FGTMP_Price3) = True

@@ -152,8 +152,8 @@ Partial Public Class fmSelectItem
     Const FGTMP_KPType As Integer = 9
     Const FGTMP_DelMark As Integer = 11
     Const FGTMP_AvailQty As Integer = 13
-    Const Fgtmp_ItemCode As Integer = 14
-    Const Fgtmp_CtrlFlag As Integer = 15
+    Const FGTMP_ItemCode As Integer = 14
+    Const FGTMP_CtrlFlag As Integer = 15
     Const FGTMP_Price1 As Integer = 16
     Const FGTMP_Price1Cap As Integer = 19
     Const FGTMP_Price2Cap As Integer = 20

@@ -104,7 +104,7 @@ ErrorHandler:
                 SetTypeRow = 6
             ElseIf lInt_Tmp > 24 Then
                 SetTypeRow = 5
-            ElseIf lInt_Tmp > FGTMP_Price3 Then
+            ElseIf lInt_Tmp > 18 Then
                 SetTypeRow = 4
             Else
                 SetTypeRow = 3

@@ -66,27 +66,26 @@ Partial Public Class fmSelectItem
 
         'MenuTypeFontSize 菜單類別字体 傳票參數
         If GetParamValue("MenuTypeFontSize", mvMenuTypeFontSize, Nothing) = False Then
-            mvMenuTypeFontSize = FGTMP_MenuRemark
+            mvMenuTypeFontSize = 12
         Else
             mvMenuTypeFontSize = Val(mvMenuTypeFontSize)
         End If
-        ' The allowed size is 7 to 18 (FGTMP_Price3). Outside that range it falls back to 12
-        ' (FGTMP_MenuRemark).
-        If mvMenuTypeFontSize > FGTMP_Price3 _
+        ' The allowed size is 7 to 18. Outside that range it falls back to 12.
+        If mvMenuTypeFontSize > 18 _
             Or mvMenuTypeFontSize < 7 Then
-            mvMenuTypeFontSize = FGTMP_MenuRemark
+            mvMenuTypeFontSize = 12
         End If
 
         'MenuItemFontSize 菜單項目字体 傳票參數
         If GetParamValue("MenuItemFontSize", mvMenuItemFontSize, Nothing) = False Then
-            mvMenuItemFontSize = FGTMP_DelMark
+            mvMenuItemFontSize = 11
         Else
             mvMenuItemFontSize = Val(mvMenuItemFontSize)
         End If
-        ' The allowed size is 7 to 18. Outside that range it falls back to 11 (FGTMP_DelMark).
-        If mvMenuItemFontSize > FGTMP_Price3 _
+        ' The allowed size is 7 to 18. Outside that range it falls back to 11.
+        If mvMenuItemFontSize > 18 _
             Or mvMenuItemFontSize < 7 Then
-            mvMenuItemFontSize = FGTMP_DelMark
+            mvMenuItemFontSize = 11
         End If
 
         'POS02LeftFormat 左邊顯示格式 傳票參數

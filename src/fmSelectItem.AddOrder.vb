@@ -196,17 +196,17 @@ ErrProc:
                         If i = .Rows - 1 Or i < 1 Then
                             AddFgTmp(oOrd, 0)
                             fgTmp.Row = fgTmp.Rows - 1
-                            fgTmp.Cell(CellPropertySettings.flexcpAlignment, fgTmp.Row, 1) = AlignmentSettings.flexAlignRightCenter
+                            fgTmp.Cell(CellPropertySettings.flexcpAlignment, fgTmp.Row, FGTMP_ItemName) = AlignmentSettings.flexAlignRightCenter
                         Else
                             AddFgTmp(oOrd, i + 1)
                             fgTmp.Row = fgTmp.Rows - 1
                             ' Insertion shifts later rows, so column 0 is renumbered from the
                             ' inserted row down.
                             For jj = i + 1 To fgTmp.Rows - 1
-                                fgTmp(jj, 0) = jj - ValFS(fgTmp.Tag)
+                                fgTmp(jj, FGTMP_ListNo) = jj - ValFS(fgTmp.Tag)
                             Next
                             fgTmp.Row = i + 1
-                            fgTmp.Cell(CellPropertySettings.flexcpAlignment, fgTmp.Row, 1) = AlignmentSettings.flexAlignRightCenter
+                            fgTmp.Cell(CellPropertySettings.flexcpAlignment, fgTmp.Row, FGTMP_ItemName) = AlignmentSettings.flexAlignRightCenter
                         End If
                     End With
                 ' MM items add no row here. Only the set dialog is shown.

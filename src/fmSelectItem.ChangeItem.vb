@@ -87,12 +87,12 @@ Partial Public Class fmSelectItem
             ' Columns follow the AddFgTmp layout: column 7 is the replaced line's ItemType, 8 its
             ' TypeNo, 5 its unit price, 6 its PriceType and 9 its KPType. The branches below test
             ' the old line's type, not the new item's.
-            Dim lsItemNote As Object = fgTmp.Item(fgTmp.Row, 7)
-            Dim lvTypeNo As Object = fgTmp.Item(fgTmp.Row, 8)
-            Dim ldDiscount As Decimal = ValFS(fgTmp.Item(fgTmp.Row, 5))
-            Dim lvPrice As Object = fgTmp.Item(fgTmp.Row, 6)
-            Dim lvQty As Object = ValFS(fgTmp.Item(fgTmp.Row, 3))
-            Dim lvTypeNo9 As Object = fgTmp.Item(fgTmp.Row, 9)
+            Dim lsItemNote As Object = fgTmp.Item(fgTmp.Row, FGTMP_ItemType)
+            Dim lvTypeNo As Object = fgTmp.Item(fgTmp.Row, FGTMP_TypeNo)
+            Dim ldDiscount As Decimal = ValFS(fgTmp.Item(fgTmp.Row, FGTMP_Price))
+            Dim lvPrice As Object = fgTmp.Item(fgTmp.Row, FGTMP_PriceType)
+            Dim lvQty As Object = ValFS(fgTmp.Item(fgTmp.Row, FGTMP_Qty))
+            Dim lvTypeNo9 As Object = fgTmp.Item(fgTmp.Row, FGTMP_KPType)
             Dim lsMenuNote As String = fgTmp.Item(fgTmp.Row, FGTMP_MenuRemark)
 
             '不能更換退單
@@ -257,13 +257,13 @@ Partial Public Class fmSelectItem
                     fgTmp.Row = fgTmp.Rows - 1
                 End If
             Else
-                fgTmp.Item(fgTmp.Row, 3) = lvQty - ldQty
-                fgTmp.Item(fgTmp.Row, 4) = ldDiscount * (lvQty - ldQty)
+                fgTmp.Item(fgTmp.Row, FGTMP_Qty) = lvQty - ldQty
+                fgTmp.Item(fgTmp.Row, FGTMP_Amt) = ldDiscount * (lvQty - ldQty)
                 AddFgTmp(loNewItem, liRow)
                 ' The insert shifted every later row down by one, so column 0 is rewritten to the
                 ' row index less the Tag offset.
                 For liR = liRow + 1 To fgTmp.Rows - 1
-                    fgTmp(liR, 0) = liR - ValFS(fgTmp.Tag)
+                    fgTmp(liR, FGTMP_ListNo) = liR - ValFS(fgTmp.Tag)
                 Next liR
                 fgTmp.Row = liRow
             End If
@@ -275,10 +275,10 @@ Partial Public Class fmSelectItem
 
             Select Case lsItemType
                 Case "S2", "S3", "SX"
-                    fgTmp.Cell(Classic.CellPropertySettings.flexcpAlignment, fgTmp.Row, 1) = Classic.AlignmentSettings.flexAlignRightCenter
+                    fgTmp.Cell(Classic.CellPropertySettings.flexcpAlignment, fgTmp.Row, FGTMP_ItemName) = Classic.AlignmentSettings.flexAlignRightCenter
                 Case "A1", "T1"
-                    fgTmp.Cell(Classic.CellPropertySettings.flexcpAlignment, fgTmp.Row, 1) = Classic.AlignmentSettings.flexAlignRightCenter
-                    fgTmp.Cell(Classic.CellPropertySettings.flexcpForeColor, fgTmp.Row, 1) = Color.Red
+                    fgTmp.Cell(Classic.CellPropertySettings.flexcpAlignment, fgTmp.Row, FGTMP_ItemName) = Classic.AlignmentSettings.flexAlignRightCenter
+                    fgTmp.Cell(Classic.CellPropertySettings.flexcpForeColor, fgTmp.Row, FGTMP_ItemName) = Color.Red
             End Select
 
             cmdPrice3.Tag = ldPrice3
@@ -432,7 +432,7 @@ ErrProc:
 
             ' For STL, side items (S2, SX, A1) cannot be reduced directly.
             If gvCustApp = "STL" Then
-                Select Case fgTmp.Item(liRow, 7)
+                Select Case fgTmp.Item(liRow, FGTMP_ItemType)
                     Case "S2", "SX", "A1"
                         lsMsg = "本項目為附餐項目, 請調整S1項"
                         frmMsg.ShowMsg(lsMsg, "", False)
@@ -440,11 +440,11 @@ ErrProc:
                 End Select
             End If
 
-            lsOldQty = fgTmp.Item(liRow, 3)
+            lsOldQty = fgTmp.Item(liRow, FGTMP_Qty)
             ldOldQty = Val(lsOldQty)
             ' Column 5 is the unit price, and the amount is recomputed from it: quantity 3 at 25
             ' becomes 2 for 50.
-            ldOldUPrice = fgTmp.Item(liRow, 5)
+            ldOldUPrice = fgTmp.Item(liRow, FGTMP_Price)
 
 
             ldOldQty = ldOldQty - 1
@@ -457,10 +457,10 @@ ErrProc:
             Else
 
 
-                fgTmp.Item(liRow, 3) = ldOldQty
+                fgTmp.Item(liRow, FGTMP_Qty) = ldOldQty
 
                 ldOldAmt = ldOldQty * ldOldUPrice
-                fgTmp.Item(liRow, 4) = ldOldAmt
+                fgTmp.Item(liRow, FGTMP_Amt) = ldOldAmt
                 AdjustS2Qty(ldOldQty)
 
                 CalcTotal()

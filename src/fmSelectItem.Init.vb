@@ -216,23 +216,23 @@ ErrorHandler:
 
             .FontSize = 13
 
-            .Item(0, 1) = _T("品名", "")
-            .Item(0, 2) = _T("價別", "")
-            .Item(0, 3) = _T("數", "")
-            .Item(0, 4) = _T("金額", "")
+            .Item(0, FGTMP_ItemName) = _T("品名", "")
+            .Item(0, FGTMP_PriceCap) = _T("價別", "")
+            .Item(0, FGTMP_Qty) = _T("數", "")
+            .Item(0, FGTMP_Amt) = _T("金額", "")
             .Item(0, FGTMP_ItemNote) = _T("口味", "")
-            .ColHidden(8) = True
-            .ColHidden(5) = True
-            .ColHidden(6) = True
-            .ColHidden(7) = True
-            .ColHidden(9) = True
+            .ColHidden(FGTMP_TypeNo) = True
+            .ColHidden(FGTMP_Price) = True
+            .ColHidden(FGTMP_PriceType) = True
+            .ColHidden(FGTMP_ItemType) = True
+            .ColHidden(FGTMP_KPType) = True
 
             .ColHidden(FGTMP_DelMark) = True
             .ColHidden(FGTMP_MenuRemark) = True
             .ColHidden(FGTMP_AvailQty) = True
             .ColHidden(FGTMP_ItemCode) = True
             .ColHidden(FGTMP_CtrlFlag) = True
-            .ColHidden(16) = True
+            .ColHidden(FGTMP_Price1) = True
             .ColHidden(FGTMP_Price2) = True
             .ColHidden(FGTMP_Price3) = True
             .ColHidden(FGTMP_Price1Cap) = True
@@ -241,11 +241,11 @@ ErrorHandler:
             .ColHidden(FGTMP_ServType) = True
             '此欄是存該行資料在資料庫內行內容
             .ColHidden(FGTMP_RNo) = True
-            .ColWidth(0) = 24
-            .ColWidth(1) = 180
-            .ColWidth(2) = 43
-            .ColWidth(3) = 30
-            .ColWidth(4) = 60
+            .ColWidth(FGTMP_ListNo) = 24
+            .ColWidth(FGTMP_ItemName) = 180
+            .ColWidth(FGTMP_PriceCap) = 43
+            .ColWidth(FGTMP_Qty) = 30
+            .ColWidth(FGTMP_Amt) = 60
             .ColWidth(FGTMP_ItemNote) = 60
 
         End With

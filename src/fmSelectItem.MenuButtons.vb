@@ -533,14 +533,14 @@ ErrorHandler:
 
         ' Grid columns used: 1 item name, 3 unit price, 4 amount, 5 quantity, 7 code, 8 type, and
         ' FGTMP_ItemNote for the note text.
-        lsCode = fgTmp(fgTmp.Row, 7)
-        lsType = Val(fgTmp(fgTmp.Row, 8))
+        lsCode = fgTmp(fgTmp.Row, FGTMP_ItemType)
+        lsType = Val(fgTmp(fgTmp.Row, FGTMP_TypeNo))
         lsNote = fgTmp(fgTmp.Row, FGTMP_ItemNote)
-        lsQty = Val(fgTmp(fgTmp.Row, 5))
-        lsItemName = fgTmp(fgTmp.Row, 1)
-        lsUP = Val(fgTmp(fgTmp.Row, 3))
-        lsKey = Val(fgTmp(fgTmp.Row, 4))
-        lsRowQty = Val(fgTmp(fgTmp.Row, 5))
+        lsQty = Val(fgTmp(fgTmp.Row, FGTMP_Price))
+        lsItemName = fgTmp(fgTmp.Row, FGTMP_ItemName)
+        lsUP = Val(fgTmp(fgTmp.Row, FGTMP_Qty))
+        lsKey = Val(fgTmp(fgTmp.Row, FGTMP_Amt))
+        lsRowQty = Val(fgTmp(fgTmp.Row, FGTMP_Price))
 
 
         lsKeyy = lCmd.Text
@@ -556,16 +556,16 @@ ErrorHandler:
                 ' The amount moves by unit price times the note's quantity. For example, a unit
                 ' price of 50 with a Tag of 1 adds 50 to column 4 and 1 to column 5.
                 lsKey = lsKey - (lsUP * lsAddQty)
-                fgTmp(fgTmp.Row, 5) = lsRowQty - lsAddQty
-                fgTmp(fgTmp.Row, 4) = lsKey
+                fgTmp(fgTmp.Row, FGTMP_Price) = lsRowQty - lsAddQty
+                fgTmp(fgTmp.Row, FGTMP_Amt) = lsKey
                 lsMsg = _T("口味備註", "") & ":" & lsNote
                 Call CalcTotal()
             End If
         Else
             If (lsAddQty <> 0) Then
                 lsKey = lsKey + (lsUP * lsAddQty)
-                fgTmp(fgTmp.Row, 5) = lsRowQty + lsAddQty
-                fgTmp(fgTmp.Row, 4) = lsKey
+                fgTmp(fgTmp.Row, FGTMP_Price) = lsRowQty + lsAddQty
+                fgTmp(fgTmp.Row, FGTMP_Amt) = lsKey
                 lsMsg = _T("口味備註", "") & ":" & lsNote & " " & _T("加價", "") & ":" & lsUP * lsAddQty
                 Call CalcTotal()
             End If
@@ -624,25 +624,25 @@ ErrorHandler:
         ldKey5 = 0
 
         For i = 1 To fgTmp.Rows - 1
-            ldSub = ldSub + ValFS(fgTmp(i, 4))
-            ldKey5 = fgTmp(i, 5)
+            ldSub = ldSub + ValFS(fgTmp(i, FGTMP_Amt))
+            ldKey5 = fgTmp(i, FGTMP_Price)
             If (ldKey5 < 0) Then
-                ldKeyNeg = ldKeyNeg + ValFS(fgTmp(i, 4))
+                ldKeyNeg = ldKeyNeg + ValFS(fgTmp(i, FGTMP_Amt))
             Else
-                ldKey = ldKey + ValFS(fgTmp(i, 4))
+                ldKey = ldKey + ValFS(fgTmp(i, FGTMP_Amt))
             End If
 
             ' Counting applies only when mvCountItem is "Y". "HC" rows are also added to mvCount.
             ' S2, A1 and T1 rows are never counted. Other rows count only when the quantity is not
             ' negative.
             If (mvCountItem = "Y") Then
-                Select Case (fgTmp(i, 7))
+                Select Case (fgTmp(i, FGTMP_ItemType))
                     Case "HC"
-                        mvCount = mvCount + Val(fgTmp(i, 3))
-                        If (Val(fgTmp(i, 5)) >= 0) Then mvPickCount = mvPickCount + Val(fgTmp(i, 3))
+                        mvCount = mvCount + Val(fgTmp(i, FGTMP_Qty))
+                        If (Val(fgTmp(i, FGTMP_Price)) >= 0) Then mvPickCount = mvPickCount + Val(fgTmp(i, FGTMP_Qty))
                     Case "S2", "A1", "T1"
                     Case Else
-                        If (Val(fgTmp(i, 5)) >= 0) Then mvPickCount = mvPickCount + Val(fgTmp(i, 3))
+                        If (Val(fgTmp(i, FGTMP_Price)) >= 0) Then mvPickCount = mvPickCount + Val(fgTmp(i, FGTMP_Qty))
                 End Select
             End If
         Next

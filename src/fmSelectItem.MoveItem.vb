@@ -21,10 +21,10 @@ Partial Public Class fmSelectItem
 
         ' The last row has no following row, so it is never adjusted.
         If Not fgTmp.Row = fgTmp.Rows - 1 Then
-            Select Case fgTmp(fgTmp.Row, 7)
+            Select Case fgTmp(fgTmp.Row, FGTMP_ItemType)
                 Case "S1", "SN", "TK", "SP", "SD"
                     '調整此單品後段的S2(附餐)為配合主品的數量
-                    Select Case fgTmp(fgTmp.Row + 1, 7)
+                    Select Case fgTmp(fgTmp.Row + 1, FGTMP_ItemType)
                         Case "S2", "S3", "SX", "A1", "IA"
                             lnS2Qty = bmBase.ValFS(piS1Qty)
                             ' Users of "STL" and zero quantities are never asked to confirm.
@@ -47,7 +47,7 @@ Partial Public Class fmSelectItem
                             If lnS2Qty = 0 Then
                                 '都設定為0可直接將附餐移除
                                 Do While lnRow <= fgTmp.Rows - 1
-                                    Select Case fgTmp(lnRow, 7)
+                                    Select Case fgTmp(lnRow, FGTMP_ItemType)
                                         Case "S2", "SX", "S3", "A1", "IA"
                                             ' Removing a row shifts the next row up into lnRow, so
                                             ' the index is not advanced.
@@ -59,20 +59,20 @@ Partial Public Class fmSelectItem
                             Else
 
                                 For loRow = lnRow To fgTmp.Rows - 1
-                                    lcDebug = fgTmp(loRow, 1) & "=>"
+                                    lcDebug = fgTmp(loRow, FGTMP_ItemName) & "=>"
                                     lcDebug = lcDebug & fgTmp.RowData(loRow) & "*"
                                     Console.WriteLine(lcDebug)
-                                    Select Case fgTmp(loRow, 7)
+                                    Select Case fgTmp(loRow, FGTMP_ItemType)
                                         Case "S2", "SX", "S3", "A1", "IA"
                                             ' RowData above 1 is a per-unit multiplier. For
                                             ' example, main quantity 3, RowData 2 and price 50
                                             ' give quantity 6 and amount 300.
                                             If bmBase.ValFS(fgTmp.RowData(loRow)) > 1 Then
-                                                fgTmp(loRow, 3) = lnS2Qty * bmBase.ValFS(fgTmp.RowData(loRow))
-                                                fgTmp(loRow, 4) = lnS2Qty * bmBase.ValFS(fgTmp.RowData(loRow)) * bmBase.ValFS(fgTmp(loRow, 5))
+                                                fgTmp(loRow, FGTMP_Qty) = lnS2Qty * bmBase.ValFS(fgTmp.RowData(loRow))
+                                                fgTmp(loRow, FGTMP_Amt) = lnS2Qty * bmBase.ValFS(fgTmp.RowData(loRow)) * bmBase.ValFS(fgTmp(loRow, FGTMP_Price))
                                             Else
-                                                fgTmp(loRow, 3) = lnS2Qty
-                                                fgTmp(loRow, 4) = lnS2Qty * bmBase.ValFS(fgTmp(loRow, 5))
+                                                fgTmp(loRow, FGTMP_Qty) = lnS2Qty
+                                                fgTmp(loRow, FGTMP_Amt) = lnS2Qty * bmBase.ValFS(fgTmp(loRow, FGTMP_Price))
                                             End If
                                         Case Else
                                             Exit For
@@ -120,27 +120,27 @@ ErrProc:
 
             ' Only column 1 keeps its alignment and colour through the swap. Every column's text
             ' and the row's RowData move with it.
-            loFs1 = fgTmp.Cell(CellPropertySettings.flexcpAlignment, fgTmp.Row, 1)
-            loFs2 = fgTmp.Cell(CellPropertySettings.flexcpForeColor, fgTmp.Row, 1)
+            loFs1 = fgTmp.Cell(CellPropertySettings.flexcpAlignment, fgTmp.Row, FGTMP_ItemName)
+            loFs2 = fgTmp.Cell(CellPropertySettings.flexcpForeColor, fgTmp.Row, FGTMP_ItemName)
             loRowData = fgTmp.RowData(fgTmp.Row)
 
             loTemp = fgTmp.Cell(CellPropertySettings.flexcpText, loRow, 0, loRow, fgTmp.Cols - 1)
             fgTmp.Cell(CellPropertySettings.flexcpText, loRow, 0, loRow, fgTmp.Cols - 1) = fgTmp.Cell(CellPropertySettings.flexcpText, loRow - 1, 0, loRow - 1, fgTmp.Cols - 1)
 
-            fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow, 1) = fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow - 1, 1)
-            fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow, 1) = fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow - 1, 1)
+            fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow, FGTMP_ItemName) = fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow - 1, FGTMP_ItemName)
+            fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow, FGTMP_ItemName) = fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow - 1, FGTMP_ItemName)
             fgTmp.RowData(loRow) = fgTmp.RowData(loRow - 1)
 
             fgTmp.Cell(CellPropertySettings.flexcpText, loRow - 1, 0, loRow - 1, fgTmp.Cols - 1) = loTemp
-            fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow - 1, 1) = loFs2
-            fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow - 1, 1) = loFs1
+            fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow - 1, FGTMP_ItemName) = loFs2
+            fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow - 1, FGTMP_ItemName) = loFs1
             fgTmp.RowData(loRow - 1) = loRowData
             fgTmp.Row = loRow - 1
 
             ' Line numbers count only unlocked rows (row minus Tag) and are renumbered from the
             ' changed row down.
             For loRow = fgTmp.Row To fgTmp.Rows - 1
-                fgTmp(loRow, 0) = loRow - bmBase.ValFS(fgTmp.Tag)
+                fgTmp(loRow, FGTMP_ListNo) = loRow - bmBase.ValFS(fgTmp.Tag)
             Next loRow
         End If
 
@@ -175,27 +175,27 @@ ErrProc:
             ' The last row has nothing below it to swap with.
             If loRow < fgTmp.Rows - 1 Then
 
-                loFs1 = fgTmp.Cell(CellPropertySettings.flexcpAlignment, fgTmp.Row, 1)
-                loFs2 = fgTmp.Cell(CellPropertySettings.flexcpForeColor, fgTmp.Row, 1)
+                loFs1 = fgTmp.Cell(CellPropertySettings.flexcpAlignment, fgTmp.Row, FGTMP_ItemName)
+                loFs2 = fgTmp.Cell(CellPropertySettings.flexcpForeColor, fgTmp.Row, FGTMP_ItemName)
                 loRowData = fgTmp.RowData(fgTmp.Row)
 
                 loTemp = fgTmp.Cell(CellPropertySettings.flexcpText, loRow, 0, loRow, fgTmp.Cols - 1)
                 fgTmp.Cell(CellPropertySettings.flexcpText, loRow, 0, loRow, fgTmp.Cols - 1) = fgTmp.Cell(CellPropertySettings.flexcpText, loRow + 1, 0, loRow + 1, fgTmp.Cols - 1)
 
-                fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow, 1) = fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow + 1, 1)
-                fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow, 1) = fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow + 1, 1)
+                fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow, FGTMP_ItemName) = fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow + 1, FGTMP_ItemName)
+                fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow, FGTMP_ItemName) = fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow + 1, FGTMP_ItemName)
                 fgTmp.RowData(loRow) = fgTmp.RowData(loRow + 1)
 
                 fgTmp.Cell(CellPropertySettings.flexcpText, loRow + 1, 0, loRow + 1, fgTmp.Cols - 1) = loTemp
-                fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow + 1, 1) = loFs2
-                fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow + 1, 1) = loFs1
+                fgTmp.Cell(CellPropertySettings.flexcpForeColor, loRow + 1, FGTMP_ItemName) = loFs2
+                fgTmp.Cell(CellPropertySettings.flexcpAlignment, loRow + 1, FGTMP_ItemName) = loFs1
                 fgTmp.RowData(loRow + 1) = loRowData
 
                 fgTmp.Row = loRow + 1
 
                 ' Renumbering starts at the original position because both swapped rows changed.
                 For loRow = fgTmp.Row - 1 To fgTmp.Rows - 1
-                    fgTmp(loRow, 0) = loRow - bmBase.ValFS(fgTmp.Tag)
+                    fgTmp(loRow, FGTMP_ListNo) = loRow - bmBase.ValFS(fgTmp.Tag)
                 Next loRow
             End If
         End If

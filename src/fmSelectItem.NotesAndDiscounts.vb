@@ -22,7 +22,7 @@ Partial Public Class fmSelectItem
         If liPos < 1 Then GoTo EXIT_cmdItemNote_Click
 
         ' Electronic vouchers (column 7 "EV") cannot take flavour notes.
-        lvBuy = fgTmp(fgTmp.Row, 7)
+        lvBuy = fgTmp(fgTmp.Row, FGTMP_ItemType)
         If lvBuy = "EV" Then
             lsMsg = _T("電子票券不可以設定口味", "")
             frmMsg.ShowMsg(lsMsg, "", False)
@@ -30,11 +30,11 @@ Partial Public Class fmSelectItem
         End If
 
         lsItemNote = fgTmp(fgTmp.Row, FGTMP_ItemNote)
-        lcAdd = Val(fgTmp(fgTmp.Row, 5))
-        lsCaption = fgTmp(fgTmp.Row, 1)
-        lcCurrQty = Val(fgTmp(fgTmp.Row, 3))
-        lcAmt = Val(fgTmp(fgTmp.Row, 4))
-        lcCurrPrice = Val(fgTmp(fgTmp.Row, 5))
+        lcAdd = Val(fgTmp(fgTmp.Row, FGTMP_Price))
+        lsCaption = fgTmp(fgTmp.Row, FGTMP_ItemName)
+        lcCurrQty = Val(fgTmp(fgTmp.Row, FGTMP_Qty))
+        lcAmt = Val(fgTmp(fgTmp.Row, FGTMP_Amt))
+        lcCurrPrice = Val(fgTmp(fgTmp.Row, FGTMP_Price))
 
         '處理口味
         If lcCurrQty < 0 Then
@@ -89,7 +89,7 @@ Partial Public Class fmSelectItem
                 Else
                     GoTo EXIT_cmdItemNote_Click
                 End If
-            ElseIf fgTmp(fgTmp.Row, 9) = "NI" And lcAdd >= 0 Then
+            ElseIf fgTmp(fgTmp.Row, FGTMP_KPType) = "NI" And lcAdd >= 0 Then
                 If frmANumKey.ShowInput(lsItemNote, "") = True Then
                     If Len(lsItemNote) > 30 Then
                         lsMsg = _T("最多輸入30碼", "")
@@ -129,8 +129,8 @@ SELECT_ItemNote:
 
             lsNotePrice = ""
             lsKeyInHer = ""
-            liType = Val(fgTmp(fgTmp.Row, 8))
-            lsType = fgTmp(fgTmp.Row, 6)
+            liType = Val(fgTmp(fgTmp.Row, FGTMP_TypeNo))
+            lsType = fgTmp(fgTmp.Row, FGTMP_PriceType)
             If Not fmItemNote.ShowForm(liType, lsKeyInHer, lsNotePrice, "") Then GoTo EXIT_cmdItemNote_Click
             ' A numeric add-on raises both the unit price and the amount. Example: qty 2 at 50
             ' (amount 100) with +10 becomes price 60, amount 120.
@@ -139,8 +139,8 @@ SELECT_ItemNote:
                 If lcAddPrice <> 0 Then
                     '----------- 價格
                     lcAmt = lcAmt + lcCurrQty * lcAddPrice
-                    fgTmp(fgTmp.Row, 5) = lcCurrPrice + lcAddPrice
-                    fgTmp(fgTmp.Row, 4) = lcAmt
+                    fgTmp(fgTmp.Row, FGTMP_Price) = lcCurrPrice + lcAddPrice
+                    fgTmp(fgTmp.Row, FGTMP_Amt) = lcAmt
 
                     lsMsg = _T("口味備註:", "") & lsItemNote & _T(" 加價:", "") & lcCurrQty * lcAddPrice
                     CalcTotal()
@@ -160,7 +160,7 @@ SELECT_ItemNote:
                 Select Case lsType
                     Case "1"
                         '計算差額: 目前的價格-備註價格
-                        lcPurPrice = ValFS(fgTmp(liPos, 16))
+                        lcPurPrice = ValFS(fgTmp(liPos, FGTMP_Price1))
                         lcAddPrice = lcCurrPrice - lcPurPrice
                     Case "2"
                         lcPurPrice = ValFS(fgTmp(liPos, FGTMP_Price2))
@@ -172,8 +172,8 @@ SELECT_ItemNote:
 
                 If lcAddPrice > 0 Then
                     '----------- 價格
-                    fgTmp(fgTmp.Row, 5) = lcPurPrice
-                    fgTmp(fgTmp.Row, 4) = lcCurrQty * lcPurPrice
+                    fgTmp(fgTmp.Row, FGTMP_Price) = lcPurPrice
+                    fgTmp(fgTmp.Row, FGTMP_Amt) = lcCurrQty * lcPurPrice
                     WriteLog("cmdItemNote_click:" & _T("清除加價", ""))
                     CalcTotal()
                 End If
@@ -197,16 +197,16 @@ SELECT_ItemNote:
                         If Mid(lsItemNote, 2) = _T("退項", "") Then
                             ' "退項" negates quantity and amount, so applying it twice restores the
                             ' original signs.
-                            fgTmp(liPos, 3) = ValFS(fgTmp(liPos, 3)) * -1
-                            fgTmp(liPos, 4) = ValFS(fgTmp(liPos, 4)) * -1
+                            fgTmp(liPos, FGTMP_Qty) = ValFS(fgTmp(liPos, FGTMP_Qty)) * -1
+                            fgTmp(liPos, FGTMP_Amt) = ValFS(fgTmp(liPos, FGTMP_Amt)) * -1
                             CalcTotal()
                         End If
                     Next
                 Case Else
                     fgTmp(fgTmp.Row, FGTMP_ItemNote) = lsItemNote
                     If lsItemNote = _T("退項", "") Then
-                        fgTmp(fgTmp.Row, 3) = ValFS(fgTmp(fgTmp.Row, 3)) * -1
-                        fgTmp(fgTmp.Row, 4) = ValFS(fgTmp(fgTmp.Row, 4)) * -1
+                        fgTmp(fgTmp.Row, FGTMP_Qty) = ValFS(fgTmp(fgTmp.Row, FGTMP_Qty)) * -1
+                        fgTmp(fgTmp.Row, FGTMP_Amt) = ValFS(fgTmp(fgTmp.Row, FGTMP_Amt)) * -1
                         CalcTotal()
                     End If
             End Select
@@ -268,8 +268,8 @@ ERR_cmdItemNote_Click:
         DoEvents()
 
         Dim lsType, lsPoints As String
-        lsPoints = fgTmp(liPos, 8)
-        lsType = fgTmp(liPos, 7)
+        lsPoints = fgTmp(liPos, FGTMP_TypeNo)
+        lsType = fgTmp(liPos, FGTMP_ItemType)
         ' Items with 100 or more in column 8, or type "ND", may be discounted only when
         ' mvDiscountNDItem is "Y". Names ending in "*ND" follow the same rule below.
         If Val(lsPoints) >= 100 Or lsType = "ND" Then
@@ -284,7 +284,7 @@ ERR_cmdItemNote_Click:
 CheckND_Ok:
         '20170705
         '品名加上*ND的商品
-        lsItemName = fgTmp(liPos, 1)
+        lsItemName = fgTmp(liPos, FGTMP_ItemName)
         If RightFS(lsItemName, 3) = "*ND" Then
             If mvDiscountNDItem = "Y" Then
                 GoTo CheckND_OK2
@@ -297,11 +297,11 @@ CheckND_Ok:
 CheckND_OK2:
         ''''  -------------------------------
 
-        lcLastQty = Val(fgTmp(liPos, 3))
-        lcPrice = Val(fgTmp(liPos, 5))
-        lcAmt = Val(fgTmp(liPos, 4))
-        lsMenuKey = fgTmp(liPos, 6)
-        lsKPType = fgTmp(liPos, 2)
+        lcLastQty = Val(fgTmp(liPos, FGTMP_Qty))
+        lcPrice = Val(fgTmp(liPos, FGTMP_Price))
+        lcAmt = Val(fgTmp(liPos, FGTMP_Amt))
+        lsMenuKey = fgTmp(liPos, FGTMP_PriceType)
+        lsKPType = fgTmp(liPos, FGTMP_PriceCap)
         ' Free or negative-priced lines cannot be discounted.
         If lcPrice <= 0 Then GoTo EXIT_cmdItemDO_Click
 
@@ -372,7 +372,7 @@ DoNext:
         ' contain "ND".
         If InStr(lsKPType, "ND") <= 0 Then lsMenuKey = "ND" & lsKPType
 
-        fgTmp(liPos, 2) = lsMenuKey
+        fgTmp(liPos, FGTMP_PriceCap) = lsMenuKey
 
         Dim vItem As OrderItem
         vItem.ItemName = lsItemName & "-" & lsPriceDesc

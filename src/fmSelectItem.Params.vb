@@ -275,10 +275,10 @@ ErrorHandler:
         lRow = fgTmp.Row
         ' Row 0 is the header, so nothing happens without a selected data row.
         If lRow >= 1 Then
-            lQty = CDec(fgTmp.Item(lRow, 3))
-            lReturn = ValFS(fgTmp.Item(lRow, 5))
-            sPerCent = fgTmp.Item(lRow, 6)
-            sContent = fgTmp.Item(lRow, 2)
+            lQty = CDec(fgTmp.Item(lRow, FGTMP_Qty))
+            lReturn = ValFS(fgTmp.Item(lRow, FGTMP_Price))
+            sPerCent = fgTmp.Item(lRow, FGTMP_PriceType)
+            sContent = fgTmp.Item(lRow, FGTMP_PriceCap)
             ' These are open-price lines, where the price is typed in instead of taken from a
             ' price tier. Cancelling the input leaves the row unchanged.
             If (sPerCent = "N") Or (sContent = bmBase._T("時價", "")) Or (sContent = bmBase._T("[換]", "")) Then
@@ -297,22 +297,22 @@ ErrorHandler:
                 ' recomputed.
                 Select Case psPriceType
                     Case "1"
-                        lReturn = fgTmp.Item(lRow, 16)
-                        fgTmp.Item(lRow, 2) = fgTmp.Item(lRow, FGTMP_Price1Cap)
-                        fgTmp.Item(lRow, 6) = psPriceType
+                        lReturn = fgTmp.Item(lRow, FGTMP_Price1)
+                        fgTmp.Item(lRow, FGTMP_PriceCap) = fgTmp.Item(lRow, FGTMP_Price1Cap)
+                        fgTmp.Item(lRow, FGTMP_PriceType) = psPriceType
                     Case "2"
                         lReturn = fgTmp.Item(lRow, FGTMP_Price2)
-                        fgTmp.Item(lRow, 2) = fgTmp.Item(lRow, FGTMP_Price2Cap)
-                        fgTmp.Item(lRow, 6) = psPriceType
+                        fgTmp.Item(lRow, FGTMP_PriceCap) = fgTmp.Item(lRow, FGTMP_Price2Cap)
+                        fgTmp.Item(lRow, FGTMP_PriceType) = psPriceType
                     Case "3"
                         lReturn = fgTmp.Item(lRow, FGTMP_Price3)
-                        fgTmp.Item(lRow, 2) = fgTmp.Item(lRow, FGTMP_Price3Cap)
-                        fgTmp.Item(lRow, 6) = psPriceType
+                        fgTmp.Item(lRow, FGTMP_PriceCap) = fgTmp.Item(lRow, FGTMP_Price3Cap)
+                        fgTmp.Item(lRow, FGTMP_PriceType) = psPriceType
                 End Select
             End If
-            fgTmp.Item(lRow, 5) = lReturn
+            fgTmp.Item(lRow, FGTMP_Price) = lReturn
             ' Column 4 is quantity times unit price. For example, 2 × 45 = 90.
-            fgTmp.Item(lRow, 4) = lQty * lReturn
+            fgTmp.Item(lRow, FGTMP_Amt) = lQty * lReturn
             CalcTotal()
         End If
 ExitHandler:

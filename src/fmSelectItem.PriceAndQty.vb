@@ -36,13 +36,13 @@ Partial Public Class fmSelectItem
         liRow = fgTmp.Row
         ' Column 16 is price level 1. Unlike levels 2 and 3, it still shows with a default caption
         ' when its caption column is empty.
-        If Val(fgTmp.Item(liRow, 16)) = C_ITEMPRICEOFF Then
+        If Val(fgTmp.Item(liRow, FGTMP_Price1)) = C_ITEMPRICEOFF Then
             cmdPrice1.Visible = False
         Else
             If fgTmp.Item(liRow, FGTMP_Price1Cap) = "" Then
-                cmdPrice1.Text = _T("價格", "") & fgTmp.Item(liRow, 16)
+                cmdPrice1.Text = _T("價格", "") & fgTmp.Item(liRow, FGTMP_Price1)
             Else
-                cmdPrice1.Text = fgTmp.Item(liRow, FGTMP_Price1Cap) & vbCrLf & fgTmp.Item(liRow, 16)
+                cmdPrice1.Text = fgTmp.Item(liRow, FGTMP_Price1Cap) & vbCrLf & fgTmp.Item(liRow, FGTMP_Price1)
             End If
             cmdPrice1.Visible = True
         End If
@@ -80,7 +80,7 @@ Partial Public Class fmSelectItem
             ' For this customer app, rows whose column 7 is S2, SX or A1 follow their S1 item and
             ' cannot be changed here.
             If bmBK3.gvCustApp = "IXLATO" Then
-                Select Case fgTmp.Item(liRow, 7)
+                Select Case fgTmp.Item(liRow, FGTMP_ItemType)
                     Case "S2", "SX", "A1"
                         lsMsg = "本項目為附餐項目, 請調整S1項"
                         frmMsg.ShowMsg(lsMsg, "", False)
@@ -98,11 +98,11 @@ Partial Public Class fmSelectItem
                 Exit Sub
             End If
 
-            ldPrice = fgTmp.Item(liRow, 5)
+            ldPrice = fgTmp.Item(liRow, FGTMP_Price)
             ' The line amount is always quantity times unit price, e.g. 3 × 45 = 135 in column 4.
             ldYuan = ldQty * ldPrice
-            fgTmp.Item(liRow, 3) = ldQty
-            fgTmp.Item(liRow, 4) = ldYuan
+            fgTmp.Item(liRow, FGTMP_Qty) = ldQty
+            fgTmp.Item(liRow, FGTMP_Amt) = ldYuan
             AdjustS2Qty(ldQty)
             CalcTotal()
         End If
@@ -146,12 +146,12 @@ ErrHand:
                     GoTo ExitProc
                 End If
             End If
-            lsProdNo = fgTmp.Item(liRow, 8)
-            lsKey = fgTmp.Item(liRow, 1)
-            liCode = Val(fgTmp.Item(liRow, 3))
-            ldPrice = Val(fgTmp.Item(liRow, 5))
-            lsDiscntType = fgTmp.Item(liRow, 6)
-            lsName = fgTmp.Item(liRow, 2)
+            lsProdNo = fgTmp.Item(liRow, FGTMP_TypeNo)
+            lsKey = fgTmp.Item(liRow, FGTMP_ItemName)
+            liCode = Val(fgTmp.Item(liRow, FGTMP_Qty))
+            ldPrice = Val(fgTmp.Item(liRow, FGTMP_Price))
+            lsDiscntType = fgTmp.Item(liRow, FGTMP_PriceType)
+            lsName = fgTmp.Item(liRow, FGTMP_PriceCap)
 
             ' Zero-priced rows, such as complimentary or repair items, are never discounted.
             If ldPrice <= 0 Then GoTo ExitProc
@@ -213,11 +213,11 @@ ErrHand:
                 ldDisPrice2 = Format(ldDisPrice2, gAmtFmt)
             End If
             ldYuan = ldDisPrice2 * liCode
-            fgTmp.Item(liRow, 5) = ldDisPrice2
-            fgTmp.Item(liRow, 6) = "D"
+            fgTmp.Item(liRow, FGTMP_Price) = ldDisPrice2
+            fgTmp.Item(liRow, FGTMP_PriceType) = "D"
             ' The percentage goes back onto the name, e.g. "Tea" becomes "Tea85%".
-            fgTmp.Item(liRow, 2) = lsName & lsCode & "%"
-            fgTmp.Item(liRow, 4) = ldYuan
+            fgTmp.Item(liRow, FGTMP_PriceCap) = lsName & lsCode & "%"
+            fgTmp.Item(liRow, FGTMP_Amt) = ldYuan
 
             CalcTotal()
         End If
@@ -292,11 +292,11 @@ ErrHand:
         liRow = fgTmp.Row
         If liRow < 1 Then Exit Sub
 
-        ldQty = ValFS(fgTmp.Item(liRow, 3))
-        ldPrice = ValFS(fgTmp.Item(liRow, 5))
-        ldYuan = ValFS(fgTmp.Item(liRow, 4))
-        lsDiscntType = fgTmp.Item(liRow, 6)
-        lsName = fgTmp.Item(liRow, 2)
+        ldQty = ValFS(fgTmp.Item(liRow, FGTMP_Qty))
+        ldPrice = ValFS(fgTmp.Item(liRow, FGTMP_Price))
+        ldYuan = ValFS(fgTmp.Item(liRow, FGTMP_Amt))
+        lsDiscntType = fgTmp.Item(liRow, FGTMP_PriceType)
+        lsName = fgTmp.Item(liRow, FGTMP_PriceCap)
         ' In repair mode, the entered note replaces the item note and the price is zeroed. A
         ' cancelled entry still zeroes the row and leaves the note empty.
         If msMode5G = "Y" Then
@@ -309,9 +309,9 @@ ErrHand:
 
 
             fgTmp.Item(liRow, FGTMP_ItemNote) = vReason
-            fgTmp.Item(liRow, 5) = 0
+            fgTmp.Item(liRow, FGTMP_Price) = 0
 
-            fgTmp.Item(liRow, 4) = 0
+            fgTmp.Item(liRow, FGTMP_Amt) = 0
         ElseIf ldQty < 1 Then
             lsMsg = _T("數量小於1,無法設定招待", "")
             frmMsg.ShowMsg(lsMsg, "", False)
@@ -319,7 +319,7 @@ ErrHand:
             fgTmp.Item(liRow, FGTMP_DelMark) = ""
             fgTmp.Item(liRow, FGTMP_ItemNote) = ""
             ldYuan = ldQty * ldPrice
-            fgTmp.Item(liRow, 4) = ldYuan
+            fgTmp.Item(liRow, FGTMP_Amt) = ldYuan
         Else
             ldPrice = 0
 
@@ -358,7 +358,7 @@ ErrHand:
             End If
             ' Only the amount is zeroed; column 5 keeps the unit price so the reversal branch can
             ' recompute quantity × price.
-            fgTmp.Item(liRow, 4) = 0  '0600310
+            fgTmp.Item(liRow, FGTMP_Amt) = 0  '0600310
             fgTmp.Item(liRow, FGTMP_DelMark) = lsCode
         End If
         CalcTotal()
@@ -409,21 +409,21 @@ ErrHand:
 
 
         If bmBK3.gvCustApp = "IXLATO" Then
-            Select Case fgTmp.Item(liRow, 7)
+            Select Case fgTmp.Item(liRow, FGTMP_ItemType)
                 Case "S2", "SX", "A1"
                     lsMsg = "本項目為附餐項目, 請調整S1項"
                     frmMsg.ShowMsg(lsMsg, "", False)
                     Exit Sub
             End Select
         End If
-        lsQty = fgTmp.Item(liRow, 3)
+        lsQty = fgTmp.Item(liRow, FGTMP_Qty)
         ' Quantity goes up by exactly one, and the amount and dependent S2 rows follow.
         ldQty = Val(lsQty)
-        ldPrice = fgTmp.Item(liRow, 5)
+        ldPrice = fgTmp.Item(liRow, FGTMP_Price)
         ldQty = ldQty + 1
-        fgTmp.Item(liRow, 3) = ldQty
+        fgTmp.Item(liRow, FGTMP_Qty) = ldQty
         ldYuan = ldQty * ldPrice
-        fgTmp.Item(liRow, 4) = ldYuan
+        fgTmp.Item(liRow, FGTMP_Amt) = ldYuan
         AdjustS2Qty(ldQty)
         CalcTotal()
 

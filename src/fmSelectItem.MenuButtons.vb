@@ -153,8 +153,8 @@ ErrorHandler:
 
             While (RS.EOF = False)
                 mNoteButtonList(i).Text = RS("ItemNote")
-                ' Remark is stored in Tag because cmdMenuNote_Click reads it as the quantity this
-                ' note adds.
+                ' Remark is stored in Tag because cmdMenuNote_Click reads it as the price this note
+                ' adds.
                 mNoteButtonList(i).Tag = RS("Remark")
                 mNoteButtonList(i).Visible = True
                 i = i + 1
@@ -515,7 +515,7 @@ ErrorHandler:
 
         Dim lCmd As Button
         Dim lsMsg As String
-        Dim lsKey, lsNote, lsUP, lsType, lsQty, lsCode, lsKeyy, lsItemName, lsAddQty, lsRowQty
+        Dim lsKey, lsNote, lsQty, lsType, lsPrice, lsCode, lsKeyy, lsItemName, lsAddPrice, lsRowPrice
         Dim lsTypeNo As String
 
         lCmd = TryCast(sender, Button)
@@ -531,42 +531,42 @@ ErrorHandler:
         If fgTmp.Row < 1 Then GoTo ExitHandler
 
 
-        ' Grid columns used: 1 item name, 3 unit price, 4 amount, 5 quantity, 7 code, 8 type, and
-        ' FGTMP_ItemNote for the note text.
+        ' Grid columns used: 1 item name, 3 quantity, 4 amount, 5 unit price, 7 item type, 8 type
+        ' number, and FGTMP_ItemNote for the note text.
         lsCode = fgTmp(fgTmp.Row, FGTMP_ItemType)
         lsType = Val(fgTmp(fgTmp.Row, FGTMP_TypeNo))
         lsNote = fgTmp(fgTmp.Row, FGTMP_ItemNote)
-        lsQty = Val(fgTmp(fgTmp.Row, FGTMP_Price))
+        lsPrice = Val(fgTmp(fgTmp.Row, FGTMP_Price))
         lsItemName = fgTmp(fgTmp.Row, FGTMP_ItemName)
-        lsUP = Val(fgTmp(fgTmp.Row, FGTMP_Qty))
+        lsQty = Val(fgTmp(fgTmp.Row, FGTMP_Qty))
         lsKey = Val(fgTmp(fgTmp.Row, FGTMP_Amt))
-        lsRowQty = Val(fgTmp(fgTmp.Row, FGTMP_Price))
+        lsRowPrice = Val(fgTmp(fgTmp.Row, FGTMP_Price))
 
 
         lsKeyy = lCmd.Text
-        lsAddQty = Val(lCmd.Tag)
+        lsAddPrice = Val(lCmd.Tag)
 
         ' The note works as a toggle. If the button text is already in the note, it is removed
-        ' (with its "." separator first) and its quantity and price change are reversed. Otherwise
-        ' both are added.
+        ' (with its "." separator first) and its change to the price and amount is reversed.
+        ' Otherwise both are added.
         If (InStr(1, lsNote, lsKeyy) > 0) Then
             lsNote = Replace(lsNote, "." & lsKeyy, "", , , vbBinaryCompare)
             lsNote = Replace(lsNote, lsKeyy, "", , , vbBinaryCompare)
-            If (lsAddQty <> 0) Then
-                ' The amount moves by unit price times the note's quantity. For example, a unit
-                ' price of 50 with a Tag of 1 adds 50 to column 4 and 1 to column 5.
-                lsKey = lsKey - (lsUP * lsAddQty)
-                fgTmp(fgTmp.Row, FGTMP_Price) = lsRowQty - lsAddQty
+            If (lsAddPrice <> 0) Then
+                ' The amount moves by quantity times the note's price. For example, a quantity of 2
+                ' with a Tag of 30 moves column 4 by 60 and column 5 by 30.
+                lsKey = lsKey - (lsQty * lsAddPrice)
+                fgTmp(fgTmp.Row, FGTMP_Price) = lsRowPrice - lsAddPrice
                 fgTmp(fgTmp.Row, FGTMP_Amt) = lsKey
                 lsMsg = _T("口味備註", "") & ":" & lsNote
                 Call CalcTotal()
             End If
         Else
-            If (lsAddQty <> 0) Then
-                lsKey = lsKey + (lsUP * lsAddQty)
-                fgTmp(fgTmp.Row, FGTMP_Price) = lsRowQty + lsAddQty
+            If (lsAddPrice <> 0) Then
+                lsKey = lsKey + (lsQty * lsAddPrice)
+                fgTmp(fgTmp.Row, FGTMP_Price) = lsRowPrice + lsAddPrice
                 fgTmp(fgTmp.Row, FGTMP_Amt) = lsKey
-                lsMsg = _T("口味備註", "") & ":" & lsNote & " " & _T("加價", "") & ":" & lsUP * lsAddQty
+                lsMsg = _T("口味備註", "") & ":" & lsNote & " " & _T("加價", "") & ":" & lsQty * lsAddPrice
                 Call CalcTotal()
             End If
 

@@ -130,9 +130,9 @@ ErrHand:
 
     Private Sub cmdItemDiscount_Click(sender As Object, e As EventArgs) Handles cmdItemDiscount.Click
         On Error GoTo ErrHand
-        Dim liRow As Integer, lsKey As String, liCode As Decimal, ldDisPrice2 As Decimal, ldQty As Integer
+        Dim liRow As Integer, lsKey As String, ldQty As Decimal, ldDisPrice2 As Decimal, liPercent As Integer
         Dim ldPrice As Decimal, ldYuan As Decimal, lsProdNo As String, lsDiscntType As String
-        Dim lsMsg As String = "", lsPass As String, lsName As String, lsCode As String
+        Dim lsMsg As String = "", lsPass As String, lsPriceCap As String, lsCode As String
         lsPass = ""
         If fgTmp.Rows > 1 Then
             liRow = fgTmp.Row
@@ -148,10 +148,10 @@ ErrHand:
             End If
             lsProdNo = fgTmp.Item(liRow, FGTMP_TypeNo)
             lsKey = fgTmp.Item(liRow, FGTMP_ItemName)
-            liCode = Val(fgTmp.Item(liRow, FGTMP_Qty))
+            ldQty = Val(fgTmp.Item(liRow, FGTMP_Qty))
             ldPrice = Val(fgTmp.Item(liRow, FGTMP_Price))
             lsDiscntType = fgTmp.Item(liRow, FGTMP_PriceType)
-            lsName = fgTmp.Item(liRow, FGTMP_PriceCap)
+            lsPriceCap = fgTmp.Item(liRow, FGTMP_PriceCap)
 
             ' Zero-priced rows, such as complimentary or repair items, are never discounted.
             If ldPrice <= 0 Then GoTo ExitProc
@@ -182,8 +182,8 @@ ErrHand:
             ' The picked code is a percentage such as "85%". It becomes 85, so a price of 125
             ' gives 106.25 before rounding.
             lsCode = Replace(lsCode, "%", "")
-            ldQty = Val(lsCode)
-            ldDisPrice2 = ldPrice * ldQty / 100
+            liPercent = Val(lsCode)
+            ldDisPrice2 = ldPrice * liPercent / 100
             If gAmtFmt = "#,##0" Then
 
                 ' Whole-number format: "1" rounds down (106), "2" rounds up (107), and anything
@@ -212,11 +212,11 @@ ErrHand:
             Else
                 ldDisPrice2 = Format(ldDisPrice2, gAmtFmt)
             End If
-            ldYuan = ldDisPrice2 * liCode
+            ldYuan = ldDisPrice2 * ldQty
             fgTmp.Item(liRow, FGTMP_Price) = ldDisPrice2
             fgTmp.Item(liRow, FGTMP_PriceType) = "D"
-            ' The percentage goes back onto the name, e.g. "Tea" becomes "Tea85%".
-            fgTmp.Item(liRow, FGTMP_PriceCap) = lsName & lsCode & "%"
+            ' The percentage goes onto the price caption, e.g. "Large" becomes "Large85%".
+            fgTmp.Item(liRow, FGTMP_PriceCap) = lsPriceCap & lsCode & "%"
             fgTmp.Item(liRow, FGTMP_Amt) = ldYuan
 
             CalcTotal()

@@ -240,7 +240,7 @@ ERR_cmdItemNote_Click:
         Dim lvQty As Object
         Dim lsItemName As String
         Dim lsMenuKey As String
-        Dim lsKPType As String
+        Dim lsPriceCap As String
 
         On Error GoTo ERR_cmdItemDO_Click
 
@@ -267,12 +267,12 @@ ERR_cmdItemNote_Click:
         cmdItemDO.Visible = False
         DoEvents()
 
-        Dim lsType, lsPoints As String
-        lsPoints = fgTmp(liPos, FGTMP_TypeNo)
+        Dim lsType, lsTypeNo As String
+        lsTypeNo = fgTmp(liPos, FGTMP_TypeNo)
         lsType = fgTmp(liPos, FGTMP_ItemType)
         ' Items with 100 or more in column 8, or type "ND", may be discounted only when
         ' mvDiscountNDItem is "Y". Names ending in "*ND" follow the same rule below.
-        If Val(lsPoints) >= 100 Or lsType = "ND" Then
+        If Val(lsTypeNo) >= 100 Or lsType = "ND" Then
             If mvDiscountNDItem = "Y" Then
                 GoTo CheckND_Ok
             Else
@@ -301,14 +301,14 @@ CheckND_OK2:
         lcPrice = Val(fgTmp(liPos, FGTMP_Price))
         lcAmt = Val(fgTmp(liPos, FGTMP_Amt))
         lsMenuKey = fgTmp(liPos, FGTMP_PriceType)
-        lsKPType = fgTmp(liPos, FGTMP_PriceCap)
+        lsPriceCap = fgTmp(liPos, FGTMP_PriceCap)
         ' Free or negative-priced lines cannot be discounted.
         If lcPrice <= 0 Then GoTo EXIT_cmdItemDO_Click
 
 
         ' A menu key starting with "D", or "ND" in column 2 (set below), marks a line already
         ' discounted, so a second discount is refused until the original price is restored.
-        If Mid(lsMenuKey, 1, 1) = "D" Or InStr(lsKPType, "ND") > 0 Then
+        If Mid(lsMenuKey, 1, 1) = "D" Or InStr(lsPriceCap, "ND") > 0 Then
             lsMsg = _T("本品項已折扣過,請先恢復原價再折價", "")
             frmMsg.ShowMsg(lsMsg, "", False)
             GoTo EXIT_cmdItemDO_Click
@@ -367,16 +367,16 @@ CheckND_OK2:
         lcDiscountPrice = lcPrice - lcPriceDiscount
 
 DoNext:
-        lsMenuKey = lsKPType
+        lsMenuKey = lsPriceCap
         ' Marks the discounted line in column 2 with an "ND" prefix when it does not already
         ' contain "ND".
-        If InStr(lsKPType, "ND") <= 0 Then lsMenuKey = "ND" & lsKPType
+        If InStr(lsPriceCap, "ND") <= 0 Then lsMenuKey = "ND" & lsPriceCap
 
         fgTmp(liPos, FGTMP_PriceCap) = lsMenuKey
 
         Dim vItem As OrderItem
         vItem.ItemName = lsItemName & "-" & lsPriceDesc
-        vItem.TypeNo = lsPoints
+        vItem.TypeNo = lsTypeNo
         vItem.KPType = "DO"
         vItem.ItemType = "NS"
         ' The original line is left unchanged; the discount is a separate negative line. Example:

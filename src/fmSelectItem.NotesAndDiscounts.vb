@@ -6,7 +6,7 @@ Partial Public Class fmSelectItem
 
     Private Sub cmdItemNote_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdItemNote.Click
         Dim lsKeyInHer As String
-        Dim lvBuy As Object
+        Dim lvItemType As Object
         Dim lsNotePrice As String
         Dim lsMsg As String = ""
         Dim lsCaption As String
@@ -22,8 +22,8 @@ Partial Public Class fmSelectItem
         If liPos < 1 Then GoTo EXIT_cmdItemNote_Click
 
         ' Electronic vouchers (column 7 "EV") cannot take flavour notes.
-        lvBuy = fgTmp(fgTmp.Row, FGTMP_ItemType)
-        If lvBuy = "EV" Then
+        lvItemType = fgTmp(fgTmp.Row, FGTMP_ItemType)
+        If lvItemType = "EV" Then
             lsMsg = _T("電子票券不可以設定口味", "")
             frmMsg.ShowMsg(lsMsg, "", False)
             GoTo EXIT_cmdItemNote_Click

@@ -87,12 +87,12 @@ Partial Public Class fmSelectItem
             ' Columns follow the AddFgTmp layout: column 7 is the replaced line's ItemType, 8 its
             ' TypeNo, 5 its unit price, 6 its PriceType and 9 its KPType. The branches below test
             ' the old line's type, not the new item's.
-            Dim lsItemNote As Object = fgTmp.Item(fgTmp.Row, FGTMP_ItemType)
+            Dim lsOldItemType As Object = fgTmp.Item(fgTmp.Row, FGTMP_ItemType)
             Dim lvTypeNo As Object = fgTmp.Item(fgTmp.Row, FGTMP_TypeNo)
-            Dim ldDiscount As Decimal = ValFS(fgTmp.Item(fgTmp.Row, FGTMP_Price))
-            Dim lvPrice As Object = fgTmp.Item(fgTmp.Row, FGTMP_PriceType)
+            Dim ldOldPrice As Decimal = ValFS(fgTmp.Item(fgTmp.Row, FGTMP_Price))
+            Dim lvOldPriceType As Object = fgTmp.Item(fgTmp.Row, FGTMP_PriceType)
             Dim lvQty As Object = ValFS(fgTmp.Item(fgTmp.Row, FGTMP_Qty))
-            Dim lvTypeNo9 As Object = fgTmp.Item(fgTmp.Row, FGTMP_KPType)
+            Dim lvOldKPType As Object = fgTmp.Item(fgTmp.Row, FGTMP_KPType)
             Dim lsMenuNote As String = fgTmp.Item(fgTmp.Row, FGTMP_MenuRemark)
 
             '不能更換退單
@@ -104,7 +104,7 @@ Partial Public Class fmSelectItem
 
             Dim lvRemark As Object = lrsTmp("Remark") & ""
             Dim ldNewPrice As Decimal = ldPrice1
-            Dim lsPriceType As String = lvPrice, lsPriceCap As String = getPriceCap(piTypeNo, "1")
+            Dim lsPriceType As String = lvOldPriceType, lsPriceCap As String = getPriceCap(piTypeNo, "1")
 
             lsKPtype = UCase(lsKPtype)
             ' A KPtype starting with "-" marks the item as suspended.
@@ -148,14 +148,14 @@ Partial Public Class fmSelectItem
             ' caption, and if the new item is not itself a side type it takes the old type at
             ' price 0. A1/T1 lines can be swapped only for LYSL, and only for an item of the same
             ' type.
-            Select Case lsItemNote
+            Select Case lsOldItemType
                 Case "S2", "SX"
                     lsPriceCap = _T("[換]", "")
                     lvNewTypeNo = lvTypeNo
                     Select Case lsItemType
                         Case "S2", "S3", "SX"
                         Case Else
-                            lsItemType = lsItemNote
+                            lsItemType = lsOldItemType
                             ldNewPrice = 0
                     End Select
                 Case "S3"
@@ -164,13 +164,13 @@ Partial Public Class fmSelectItem
                     Select Case lsItemType
                         Case "S2", "SX", "S3"
                         Case Else
-                            lsItemType = lsItemNote
+                            lsItemType = lsOldItemType
                             ldNewPrice = 0
                     End Select
                 Case "A1", "T1"
                     If gvCustApp = "LYSL" Then
 
-                        If lsItemType <> lsItemNote Then
+                        If lsItemType <> lsOldItemType Then
 
                             lsMsg = _T("類別不同, 無法換菜", "")
                             frmMsg.ShowMsg(lsMsg, 5, False)
@@ -217,10 +217,10 @@ Partial Public Class fmSelectItem
 
             ' The old line's kitchen print type is kept for AK/KA and for GPL. Otherwise the new
             ' item's upper-cased KPtype is used.
-            If lvTypeNo9 = "AK" Or lvTypeNo9 = "KA" Then
-                lsKPtype = lvTypeNo9
+            If lvOldKPType = "AK" Or lvOldKPType = "KA" Then
+                lsKPtype = lvOldKPType
             ElseIf gvCustApp = "GPL" Then
-                lsKPtype = lvTypeNo9
+                lsKPtype = lvOldKPType
             End If
 
             Dim lbNoChangeItemType As Object
@@ -258,7 +258,7 @@ Partial Public Class fmSelectItem
                 End If
             Else
                 fgTmp.Item(fgTmp.Row, FGTMP_Qty) = lvQty - ldQty
-                fgTmp.Item(fgTmp.Row, FGTMP_Amt) = ldDiscount * (lvQty - ldQty)
+                fgTmp.Item(fgTmp.Row, FGTMP_Amt) = ldOldPrice * (lvQty - ldQty)
                 AddFgTmp(loNewItem, liRow)
                 ' The insert shifted every later row down by one, so column 0 is rewritten to the
                 ' row index less the Tag offset.

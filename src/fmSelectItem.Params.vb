@@ -271,17 +271,17 @@ ErrorHandler:
         Dim lQty As Decimal
         Dim lRow As Integer
         Dim sContent As String
-        Dim sPerCent As String
+        Dim sPriceType As String
         lRow = fgTmp.Row
         ' Row 0 is the header, so nothing happens without a selected data row.
         If lRow >= 1 Then
             lQty = CDec(fgTmp.Item(lRow, FGTMP_Qty))
             lReturn = ValFS(fgTmp.Item(lRow, FGTMP_Price))
-            sPerCent = fgTmp.Item(lRow, FGTMP_PriceType)
+            sPriceType = fgTmp.Item(lRow, FGTMP_PriceType)
             sContent = fgTmp.Item(lRow, FGTMP_PriceCap)
             ' These are open-price lines, where the price is typed in instead of taken from a
             ' price tier. Cancelling the input leaves the row unchanged.
-            If (sPerCent = "N") Or (sContent = bmBase._T("時價", "")) Or (sContent = bmBase._T("[換]", "")) Then
+            If (sPriceType = "N") Or (sContent = bmBase._T("時價", "")) Or (sContent = bmBase._T("[換]", "")) Then
                 If frmNumKey.ShowInput(sTempPrice, bmBase._T("請輸入價格", "") & "..", "") = False Then
                     GoTo ExitHandler
                 End If

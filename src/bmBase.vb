@@ -118,16 +118,11 @@ Public Module bmBase
     ''' A VB colour written "&amp;Hbbggrr" (blue, green, red; a trailing &amp; allowed) as a Color;
     ''' pbBGR False reads it as "&amp;Hrrggbb". Anything else gives pDefault.
     ''' </summary>
-    Public Function TranlateColor(ByVal psColor As String, ByVal pDefault As Color, Optional ByVal pbBGR As Boolean = True) As Color
+    Public Function TranslateColor(ByVal psColor As String, ByVal pDefault As Color, Optional ByVal pbBGR As Boolean = True) As Color
         Dim liColor As Integer
         If UCase(Left(psColor, 2)) <> "&H" OrElse Not Integer.TryParse(Mid(psColor, 3).TrimEnd("&"c), NumberStyles.HexNumber, CultureInfo.InvariantCulture, liColor) Then Return pDefault
         If pbBGR Then Return ColorTranslator.FromOle(liColor)
         Return Color.FromArgb(255, Color.FromArgb(liColor))
-    End Function
-
-    ''' <summary>TranlateColor under the spelling the list grids use.</summary>
-    Public Function TransLateColor(ByVal psColor As String, ByVal pDefault As Color) As Color
-        Return TranlateColor(psColor, pDefault)
     End Function
 
     ''' <summary>The current date-time as SQL for goFC's kind of database (upddate = …).</summary>

@@ -231,22 +231,22 @@ ErrHandler:
             ' Rows of order type MD get their own colour.
             vOrderType = fgList(rowindex, FGLIST_OrderType)
             If vStatus = "已取貨" Or vStatus = "已出貨" Then
-                fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HC0FFC0", System.Drawing.Color.White)
+                fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TranslateColor("&HC0FFC0", System.Drawing.Color.White)
             Else
                 If vStatus = "已出貨*" Then
-                    fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HC0C0FF", System.Drawing.Color.White)
+                    fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TranslateColor("&HC0C0FF", System.Drawing.Color.White)
                 Else
                     If vStatus = "已作廢" Then
-                        fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HFFFFC0", System.Drawing.Color.White)
+                        fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TranslateColor("&HFFFFC0", System.Drawing.Color.White)
                         ' For STL the voided colour set just above is replaced.
                         If gvCustApp = "STL" Then
-                            fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HC0C0C0", System.Drawing.Color.White)
+                            fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TranslateColor("&HC0C0C0", System.Drawing.Color.White)
                         End If
                     Else
                         If vOrderType = "MD" Then
-                            fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&H80FF", System.Drawing.Color.White)
+                            fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TranslateColor("&H80FF", System.Drawing.Color.White)
                         Else
-                            fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TransLateColor("&HFFFFFF", System.Drawing.Color.White)
+                            fgList.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, rowindex, 0, rowindex, fgList.Cols - 1) = TranslateColor("&HFFFFFF", System.Drawing.Color.White)
                         End If
                     End If
                 End If

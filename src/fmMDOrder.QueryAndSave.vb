@@ -34,23 +34,23 @@ Partial Public Class fmMDOrder
             ' "MD" order takes the status colour. Every branch sets a colour.
             If sStatus = "已取貨" Or sStatus = "已出貨" Then
 
-                fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TransLateColor("&HC0FFC0", Color.White)
+                fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TranslateColor("&HC0FFC0", Color.White)
             ElseIf sStatus = "已出貨*" Then
-                fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TransLateColor("&HC0C0FF", Color.White)
+                fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TranslateColor("&HC0C0FF", Color.White)
             ElseIf sStatus = "已作廢" Then
-                fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TransLateColor("&HFFFFC0", Color.White)
+                fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TranslateColor("&HFFFFC0", Color.White)
 
                 ' For this customer application, voided rows get a second colour that overrides
                 ' the one just set.
                 If gvCustApp = "IXLATO" Then
-                    fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TransLateColor("&HC0C0C0", Color.White)
+                    fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TranslateColor("&HC0C0C0", Color.White)
                 End If
 
             ElseIf sOrderType = "MD" Then
-                fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TransLateColor("&H80FF", Color.White)
+                fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TranslateColor("&H80FF", Color.White)
 
             Else
-                fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TransLateColor("&HFFFFFF", Color.White)
+                fgList.Cell(CellPropertySettings.flexcpBackColor, j, 0, j, fgList.Cols - 1) = TranslateColor("&HFFFFFF", Color.White)
 
             End If
         Next j

@@ -66,7 +66,7 @@ Partial Public Class fmSelectItem
 
             ' An ImgFile value starting with "&H" is read as a button colour rather than a file.
             If (Mid(lsImgFile, 1, 2) = "&H") Then
-                mItemButtonList(liRow).BackColor = TranlateColor(lsImgFile, Drawing.Color.AliceBlue, True)
+                mItemButtonList(liRow).BackColor = TranslateColor(lsImgFile, Drawing.Color.AliceBlue, True)
                 mItemButtonList(liRow).FlatStyle = System.Windows.Forms.FlatStyle.Standard
             End If
 

@@ -396,7 +396,7 @@ ErrorHandler:
             ' Only a remark starting with "&H" changes the colour, with Cyan as the fallback.
             ' Other buttons get the yellow AddButtonToPanel gave them.
             If bmBase.LeftFS(varTmp, 2) = "&H" Then
-                bTmp.BackColor = bmBase.TranlateColor(varTmp, System.Drawing.Color.Cyan, True)
+                bTmp.BackColor = bmBase.TranslateColor(varTmp, System.Drawing.Color.Cyan, True)
             End If
             oRS.MoveNext()
         Loop

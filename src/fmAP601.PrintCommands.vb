@@ -3,8 +3,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Public Class fmAP601
     Inherits System.Windows.Forms.Form
 
-    Private d As Integer
-
     Private Sub cmdPrintOrderList2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintOrderList2.Click
         On Error GoTo ErrorHandler
         Dim lvAction, lvMsg As String

@@ -84,7 +84,7 @@ Partial Class fmSelectItem
         Me.lblMsg.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.lblMsg.Name = "lblMsg"
         Me.lblMsg.Size = New System.Drawing.Size(916, 35)
-        Me.lblMsg.TabIndex = FGTMP_MenuRemark
+        Me.lblMsg.TabIndex = 12
         Me.lblMsg.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'cmdExit
@@ -92,7 +92,7 @@ Partial Class fmSelectItem
         Me.cmdExit.Location = New System.Drawing.Point(936, 3)
         Me.cmdExit.Name = "cmdExit"
         Me.cmdExit.Size = New System.Drawing.Size(75, 35)
-        Me.cmdExit.TabIndex = FGTMP_ItemNote
+        Me.cmdExit.TabIndex = 10
         Me.cmdExit.TabStop = False
         Me.cmdExit.Text = "離開"
         Me.cmdExit.UseVisualStyleBackColor = True
@@ -129,7 +129,7 @@ Partial Class fmSelectItem
         Me.pnlMenu.Controls.Add(Me.pnlItemAdjust)
         Me.pnlMenu.Controls.Add(Me.pnlFunc)
         Me.pnlMenu.Controls.Add(Me.pnlMenuType)
-        Me.pnlMenu.Location = New System.Drawing.Point(FGTMP_ItemNote, 7)
+        Me.pnlMenu.Location = New System.Drawing.Point(10, 7)
         Me.pnlMenu.Name = "pnlMenu"
         Me.pnlMenu.Size = New System.Drawing.Size(580, 675)
         Me.pnlMenu.TabIndex = 9
@@ -255,7 +255,7 @@ Partial Class fmSelectItem
         '
         Me.cmdMenuItem.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.cmdMenuItem.Font = New System.Drawing.Font("新細明體", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
-        Me.cmdMenuItem.Location = New System.Drawing.Point(FGTMP_Price3Cap, FGTMP_Price2Cap)
+        Me.cmdMenuItem.Location = New System.Drawing.Point(21, 20)
         Me.cmdMenuItem.Name = "cmdMenuItem"
         Me.cmdMenuItem.Size = New System.Drawing.Size(100, 40)
         Me.cmdMenuItem.TabIndex = 78
@@ -340,7 +340,7 @@ Partial Class fmSelectItem
         '
         Me.cmdMenuType.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.cmdMenuType.Font = New System.Drawing.Font("新細明體", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
-        Me.cmdMenuType.Location = New System.Drawing.Point(FGTMP_ServType, FGTMP_Price3)
+        Me.cmdMenuType.Location = New System.Drawing.Point(22, 18)
         Me.cmdMenuType.Name = "cmdMenuType"
         Me.cmdMenuType.Size = New System.Drawing.Size(100, 40)
         Me.cmdMenuType.TabIndex = 77
@@ -355,7 +355,7 @@ Partial Class fmSelectItem
         Me.pnlTop.Margin = New System.Windows.Forms.Padding(4)
         Me.pnlTop.Name = "pnlTop"
         Me.pnlTop.Size = New System.Drawing.Size(423, 40)
-        Me.pnlTop.TabIndex = FGTMP_ItemNote
+        Me.pnlTop.TabIndex = 10
         '
         'lblTitle
         '
